@@ -1,0 +1,647 @@
+Imports System.IO
+Imports System.Text
+Imports System.Threading
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private thread_copiaza As Thread
+    Private thread_statistica_listview As Thread
+    Private thread_status As Thread
+
+    Public Shared Event actiune_sistem As LogMessageHandler
+
+    Private aplicatie_start As Boolean
+
+    Private data_timp As DataTimp
+    Private backup_curent As Backup
+    Private formClosing_se_declanseaza_programatic As Boolean
+    Private data_ora_pornire_backup As Date
+    Private info_interval As DataTimp.info_interval
+    Private pornire_service_cu_intarziere As Integer
+    Private verificare_actualizari_indreptata_de_utiliz As Boolean
+    Private operatie_in_curs As Boolean
+    Private serviciu_pornit_actualizare_sistem As Boolean
+    Private backupuri_sunt_active As Boolean
+    Private exista_backupuri_active As Boolean
+    Private thread_status_activ As Boolean
+    Private service_se_inchide As Boolean
+    Private status_strip_status_Text As String
+
+    Private Sub ExecutaBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+
+        ' Count - 1 picks the last selected item. With nothing selected the index is -1 and the
+        ' lookup throws, so the menu needs a selection. The same holds in the other handlers that
+        ' read SelectedItems.
+        Dim index As Integer = ListView1.SelectedItems.Count() - 1
+        backup_curent = DirectCast(ListView1.SelectedItems(index).Tag, Backup)
+
+        If backup_curent.IsDirectory() = True Then
+            If backup_curent.Sursa_sa_copiaza().Exists = True Then
+
+                exista_backupuri_active = True
+                TextBox1.Clear()
+                Me.UseWaitCursor = True
+                status_strip_status_Text = StringTable.LookupString(382281148)
+                Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), status_strip_status_Text, 3)
+                controale_activare_dezactivare()
+
+                ' LastIndexOf returns -1 when the separator is absent, and + 1 turns that into 0,
+                ' so the whole path is kept. Substring(0, 2) takes the first two characters, such
+                ' as "C:" for a local path, and throws on a shorter name.
+                StatusLabel6.Text = backup_curent.Sursa_sa_copiaza().FullName.Substring(backup_curent.Sursa_sa_copiaza().FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1) & StringTable.LookupString(382281192) & backup_curent.Sursa_sa_copiaza().FullName.Substring(0, 2) & StringTable.LookupString(382282868)
+
+                ' The worker receives the backup as its start parameter rather than reading
+                ' backup_curent, which the next manual start overwrites. IsBackground lets the
+                ' process end without waiting for it.
+                thread_statistica_listview = New Thread(AddressOf RunBackupWorker)
+                thread_statistica_listview.IsBackground = True
+                thread_statistica_listview.Start(backup_curent)
+
+                ' This thread only marshals back to the UI thread. The start time and the duration
+                ' timer are therefore set on the UI thread after the worker has been started.
+                Dim DExecutaBackupManual_PornesteBackup As New Thread(AddressOf Me.DPornesteBackup)
+                DExecutaBackupManual_PornesteBackup.IsBackground = True
+                DExecutaBackupManual_PornesteBackup.Start()
+
+                ' Shared event: the handlers attached to it are called for any Form1 instance.
+                ' With no handler attached, RaiseEvent does nothing.
+                RaiseEvent actiune_sistem(StringTable.LookupString(382281200) & backup_curent.Sursa_sa_copiaza().FullName & StringTable.LookupString(382281192) & backup_curent.GetBackupType().ToString & StringTable.LookupString(382281006) & data_timp.LongTime() & StringTable.LookupString(382281008))
+
+            Else
+                MessageBox.Show(StringTable.LookupString(382281019) & backup_curent.Sursa_sa_copiaza().FullName & StringTable.LookupString(382281061), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        Else
+            MessageBox.Show(StringTable.LookupString(382281356), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+        ' Set on every path, including the two warnings.
+        GetStatusTextBox.Text = StringTable.LookupString(382281417)
+    End Sub
+
+    Private Sub DeschideFoderToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+        ' Uses the first selected item, while the backup handlers use the last.
+        salt_la_Folder_sau_Fisier(ListView1.SelectedItems(0).Text)
+        Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382281634), 3)
+    End Sub
+    Private Sub DeschideFoderFtpToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+        salt_la_Folder_sau_Fisier(ListView1.SelectedItems(0).SubItems(1).Text)
+        Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382281659), 3)
+    End Sub
+    Private Sub DeschideFisierBackupToolStripMenuItem3_Click(sender As Object, e As EventArgs)
+        Dim backup_selectat As Backup
+        Try
+            Dim index As Integer = ListView1.SelectedItems.Count() - 1
+
+            backup_selectat = DirectCast(ListView1.SelectedItems(index).Tag, Backup)
+            If Not backup_selectat.GetLogFile() Is Nothing Then
+                If backup_selectat.GetLogFile().Exists = True Then
+                    ' The log file path is passed as the argument to the looked-up program. Its
+                    ' absence, or a null log file, shows the same message.
+                    Process.Start(StringTable.LookupString(382281695), backup_selectat.GetLogFile().FullName)
+                    Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382281705), 3)
+                Else
+                    MessageBox.Show(StringTable.LookupString(382281487) _
+                                    , StringTable.LookupString(382274759),
+                                    MessageBoxButtons.OK, MessageBoxIcon.Information)
+
+                End If
+            Else
+                MessageBox.Show(StringTable.LookupString(382281487) _
+                                  , StringTable.LookupString(382274759),
+                                  MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+
+
+        Catch ex As Exception
+            MessageBox.Show(StringTable.LookupString(382281528) & ex.Message, StringTable.LookupString(382274759),
+      MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+    Private Sub SetariBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+        GetStatusTextBox.Text = StringTable.LookupString(382281573)
+        Dim backup_selectat As Backup
+        Dim index As Integer = ListView1.SelectedItems.Count() - 1
+        backup_selectat = DirectCast(ListView1.SelectedItems(index).Tag, Backup)
+        setari_backup(backup_selectat)
+
+    End Sub
+    Private Sub setari_backup(ByVal param_backup As Backup)
+        Try
+            Dim formular_setari As New Setari_Form
+
+            If param_backup.IsDirectory() = True Then
+                formular_setari.Text = StringTable.LookupString(382280145) & param_backup.Sursa_sa_copiaza().FullName & StringTable.LookupString(382280167) & param_backup.GetBackupType().ToString & StringTable.LookupString(382282868)
+            Else
+                formular_setari.Text = StringTable.LookupString(382280145) & param_backup.Sursa_sa_copiaza_ftp().FullName & StringTable.LookupString(382280167) & param_backup.GetBackupType().ToString & StringTable.LookupString(382282868)
+            End If
+
+            formular_setari.ShowErrorMessageCheckBox.Visible = False
+            ' Pages are removed rather than hidden, so they are absent from the dialog. TabPage01
+            ' and GetTabPage28 are removed for every group; the Select below removes more per
+            ' group index. Any other index keeps the rest.
+            formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage01)
+
+            formular_setari.TabControl2.Controls.Remove(formular_setari.GetTabPage28)
+
+            Select Case param_backup.GetGroupIndex()
+                Case 0
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage6)
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage4)
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.GeneralTabPage)
+                Case 1
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage03)
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage4)
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.GeneralTabPage)
+                Case 2
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage03)
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.GeneralTabPage)
+                Case 3
+                    formular_setari.CheckBox02.Enabled = False
+                    formular_setari.ToolStripStatusLabel6.Enabled = False
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage03)
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage6)
+                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage4)
+
+            End Select
+
+
+            ' The dialog starts from the backup's current settings and returns edits in
+            ' setari_backup_buffer.
+            formular_setari.setari_backup_parametrii_initiali = param_backup.param_backup
+
+            formular_setari.ShowDialog()
+
+            If formular_setari.au_fost_modificari = True Then
+
+                ' The backup's settings are replaced only when the dialog reports changes. Closing
+                ' it without changes keeps param_backup as it was.
+                param_backup.param_backup = formular_setari.setari_backup_buffer
+
+                ' Retention is updated with the new number of days, the folder from vs_sa_copiaza
+                ' and the auto-delete flag just stored.
+                UpdateRetention(formular_setari.setari_backup_buffer.zile_stergere, param_backup.vs_sa_copiaza().FullName, param_backup.param_backup.sterge_automat)
+
+            End If
+            If Not formular_setari Is Nothing Then
+                formular_setari = Nothing
+            End If
+            ' Checked whether or not the dialog changed anything. And, not AndAlso, evaluates all
+            ' three parts. The warning appears only for FTP backups whose server and user are both
+            ' empty.
+            If param_backup.GetBackupType() = Backup.BackupType.FTP And param_backup.param_backup.parametrii_ftp.server_ftp = String.Empty And param_backup.param_backup.parametrii_ftp.utilizator = String.Empty Then
+                MessageBox.Show(StringTable.LookupString(382280174) _
+                              , StringTable.LookupString(382274759),
+                              MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(StringTable.LookupString(382280046) & ex.Message, StringTable.LookupString(382274759),
+     MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub pornire_Backup_task(sender As Object, e As EventArgs)
+        StartLoadingThread()
+        GetStatusTextBox.Text = StringTable.LookupString(382280358)
+    End Sub
+    Private Sub ButtonSelectAll_Click(sender As Object, e As EventArgs)
+        TextBox1.Clear()
+    End Sub
+
+    Private Sub DeschideSursaToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+        GetStatusTextBox.Text = StringTable.LookupString(382280198)
+        salt_la_Folder_sau_Fisier(ListView2.SelectedItems(0).Text)
+        Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382280292) & ListView2.SelectedItems(0).Text, 3)
+
+    End Sub
+
+    Private Sub CheckBox2_Click(sender As Object, e As EventArgs)
+        Try
+            GetStatusTextBox.Text = StringTable.LookupString(382280588)
+            If CheckBox2.Checked = True Then
+                mesaj_status_bar(StringTable.LookupString(382286898), 3)
+            Else
+                mesaj_status_bar(StringTable.LookupString(382286951), 3)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(StringTable.LookupString(382287253) & ex.Message, StringTable.LookupString(382274759),
+     MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs)
+
+        Try
+            GetStatusTextBox.Text = StringTable.LookupString(382287287)
+            If ListView1.Items.Count() <> 0 Then
+                If CheckBoxAllCheck.Checked = True Then
+                    Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382287396), 3)
+                Else
+                    Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382287588), 3)
+                End If
+            End If
+            ' Every row follows the CheckBoxAllCheck state. For an empty list the loop does
+            ' nothing and no status message is shown.
+            For Each Items As ListViewItem In ListView1.Items
+                If CheckBoxAllCheck.Checked = False Then
+                    Items.Checked = False
+
+                Else
+                    Items.Checked = True
+                End If
+            Next
+
+        Catch ex As Exception
+
+            MessageBox.Show(StringTable.LookupString(382287461) & ex.Message, StringTable.LookupString(382274759),
+     MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Sub
+    Private Sub ListView1_KeyDown(sender As Object, e As KeyEventArgs)
+        Try
+            Select Case e.KeyValue
+                ' With Ctrl held, e.Control is True, which is -1 with all bits set, so the case
+                ' value is Keys.A and Ctrl+A matches. Without Ctrl the value is 0, so a plain A
+                ' falls to Case Else. The other keys here ignore modifiers.
+                Case Keys.A And e.Control
+                    For Each Items As ListViewItem In ListView1.Items
+                        Items.Selected = True
+                    Next
+                    Exit Sub
+                Case Keys.F5
+                    If SplitButton2.Enabled = True Then
+                        OnPauseClicked(sender, e)
+                    End If
+                Case Keys.F12
+                    OnStartBackupClicked(sender, e)
+                Case Keys.F2
+                    ' F2 cycles the profile 0 -> 1 -> 2 -> 3 -> 0. Any other index, such as -1
+                    ' with nothing selected, is left unchanged.
+                    If GetProfileComboBox.SelectedIndex = 0 Then
+                        GetProfileComboBox.SelectedIndex = 1
+                    ElseIf GetProfileComboBox.SelectedIndex = 1 Then
+                        GetProfileComboBox.SelectedIndex = 2
+                    ElseIf GetProfileComboBox.SelectedIndex = 2 Then
+                        GetProfileComboBox.SelectedIndex = 3
+
+                    ElseIf GetProfileComboBox.SelectedIndex = 3 Then
+                        GetProfileComboBox.SelectedIndex = 0
+                    End If
+                Case Keys.Insert
+                    If SplitButton1.Enabled = True Then
+                        StartBackup(ActionKind.Vector_goleste, String.Empty)
+                    End If
+                Case Keys.Delete
+                    If ToolButton1.Enabled = True Then
+                        RemoveSelectedBackups()
+                    End If
+                Case Keys.F9
+                    If MenuItem29.Enabled = True Then
+                        OnStopClicked(sender, e)
+                    End If
+                Case Keys.F1
+                    OnOpenAppFolderClicked(sender, e)
+                Case Else
+                    Exit Sub
+            End Select
+        Catch ex As Exception
+            MessageBox.Show(StringTable.LookupString(382287763) & ex.Message, StringTable.LookupString(382274759),
+     MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+
+    End Sub
+
+    Private Sub aplicatie_start_ca_aplicatie_shown(ByVal sender As Object, ByVal e As EventArgs)
+        Me.Text = StringTable.LookupString(382276384)
+
+        If AppSettingsAccessor.GetSettings().inchide_calculatorul = True Then
+            GetInfoLabel.Visible = True
+        Else
+            GetInfoLabel.Visible = False
+        End If
+
+        If AppSettingsAccessor.GetSettings().aplicatie_porneste_Automat = True Then
+            GetHintLabel.Visible = True
+        Else
+            GetHintLabel.Visible = False
+        End If
+
+        Try
+
+            Dim verificare_consitecenta As Int32 = 0
+
+            ' The file is opened before the File.Exists test below. A missing file therefore
+            ' throws here and ends in the Catch, which also shows a message and closes the form.
+            ' FileShare.Read keeps other writers out while the checksum is read.
+            Using chk As New IO.FileStream(IO.Path.Combine(cale_aplicatie, StringTable.LookupString(382287794)), IO.FileMode.Open, IO.FileAccess.Read, FileShare.Read)
+                Dim crc As New CRC32
+                verificare_consitecenta = crc.ComputeChecksum(chk)
+            End Using
+
+            ' InitializeApplication runs only when the file exists and its CRC32 equals this fixed
+            ' value. Any other content closes the main form.
+            If File.Exists(IO.Path.Combine(cale_aplicatie, StringTable.LookupString(382287794))) = True And verificare_consitecenta = 1716698219 Then
+                InitializeApplication()
+            Else
+                MessageBox.Show(StringTable.LookupString(382287835) & cale_aplicatie & StringTable.LookupString(382287631) _
+                     , StringTable.LookupString(382274759),
+                     MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, StringTable.LookupString(382274759),
+         MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Close()
+        End Try
+
+    End Sub
+
+
+    Private Sub aplicatie_start_ca_aplicatie_formClosing(ByVal sender As Object, e As FormClosingEventArgs)
+        Try
+            ' And binds tighter than Or, so this whole condition is true whenever
+            ' formClosing_se_declanseaza_programatic is set, whatever the other flags hold.
+            ' Otherwise the list is saved only when no backup is active, start-up finished, no
+            ' shutdown is in progress, no operation is running and no system update is running.
+            If Not backupuri_sunt_active = True And aplicatie_start = True And Not service_se_inchide = True And Not operatie_in_curs = True And Not serviciu_pornit_actualizare_sistem = True Or formClosing_se_declanseaza_programatic = True Then
+
+
+                Me.UseWaitCursor = True
+                salveaza_lista_si_parametrii()
+
+            ElseIf Not backupuri_sunt_active = True And Not aplicatie_start = True And Not service_se_inchide = True Then
+
+                MessageBox.Show(StringTable.LookupString(382287714) _
+                     , StringTable.LookupString(382274759),
+                      MessageBoxButtons.OK, MessageBoxIcon.Information)
+                e.Cancel = True
+                Exit Sub
+
+            ElseIf backupuri_sunt_active = True Or service_se_inchide = True Then
+                If e.CloseReason = CloseReason.UserClosing Then
+
+
+                    MessageBox.Show(StringTable.LookupString(382286018) _
+                         , StringTable.LookupString(382274759),
+                         MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    e.Cancel = True
+                    Exit Sub
+
+                Else
+                    ' Reached only for close reasons other than UserClosing, such as a Windows
+                    ' shutdown or Task Manager. These closes are not cancelled; the copy thread is
+                    ' aborted instead. thread_copiaza must already have been created when this
+                    ' branch runs.
+                    thread_copiaza.Abort()
+                End If
+
+
+            ElseIf serviciu_pornit_actualizare_sistem = True Then
+
+                MessageBox.Show(StringTable.LookupString(382285846) _
+                     , StringTable.LookupString(382274759),
+                      MessageBoxButtons.OK, MessageBoxIcon.Information)
+                e.Cancel = True
+
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show(StringTable.LookupString(382285939) & ex.Message, StringTable.LookupString(382274985),
+             MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+
+            ' Runs after every branch, including the Catch. An exception above leaves e.Cancel
+            ' False, so the form still closes and the closing is logged.
+            If Not e.Cancel Then
+                RaiseEvent actiune_sistem(StringTable.LookupString(382286233))
+                If e.CloseReason = CloseReason.TaskManagerClosing Then
+                    RaiseEvent actiune_sistem(StringTable.LookupString(382286289) & data_timp.LongTime() & StringTable.LookupString(382282868))
+
+                ElseIf e.CloseReason = CloseReason.WindowsShutDown Then
+                    RaiseEvent actiune_sistem(StringTable.LookupString(382286093) & data_timp.LongTime() & StringTable.LookupString(382282868))
+
+                ElseIf e.CloseReason = CloseReason.UserClosing Then
+                    RaiseEvent actiune_sistem(StringTable.LookupString(382286182) & data_timp.LongTime() & StringTable.LookupString(382282868))
+
+                End If
+            End If
+        End Try
+    End Sub
+
+    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs)
+
+        Select Case GetProfileComboBox.SelectedIndex
+            Case 0
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286513)
+                MenuItem15.Enabled = True
+                MenuItem17.Enabled = True
+                MenuItem16.Enabled = True
+                MenuItem12.Enabled = True
+                CheckBox2.Enabled = True
+            Case 1
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286438)
+                MenuItem15.Enabled = True
+                MenuItem17.Enabled = True
+                MenuItem16.Enabled = True
+                MenuItem12.Enabled = True
+                CheckBox2.Enabled = True
+            Case 2
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286609)
+                MenuItem15.Enabled = True
+                MenuItem17.Enabled = True
+                MenuItem16.Enabled = True
+                MenuItem12.Enabled = True
+                CheckBox2.Enabled = True
+            ' Profile 3 turns off these menu items and CheckBox2; profiles 0 to 2 turn them on.
+            Case 3
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382285041)
+                MenuItem15.Enabled = False
+                MenuItem17.Enabled = False
+                MenuItem16.Enabled = False
+                MenuItem12.Enabled = False
+                CheckBox2.Enabled = False
+        End Select
+
+    End Sub
+
+    Private Sub ListView1VERIFICA_BUTOANELE_INT_SCHIMBARE_LISTVIEW1(sender As Object, e As EventArgs)
+
+        ' Without a selection, the item actions are off. MenuItem20 follows only the activity
+        ' flags.
+        If ListView1.SelectedItems.Count() = 0 Then
+            MenuItem18.Enabled = False
+            MenuItem30.Enabled = False
+            ToolStripMenuItem5.Enabled = False
+            GetMainMenuItem.Enabled = False
+
+
+            If backupuri_sunt_active = True Or exista_backupuri_active = True Or service_se_inchide = True Then
+                MenuItem20.Enabled = False
+
+            Else
+                MenuItem20.Enabled = True
+            End If
+
+        ElseIf backupuri_sunt_active = True And exista_backupuri_active = False Then
+            MenuItem20.Enabled = False
+            MenuItem18.Enabled = False
+            GetMainMenuItem.Enabled = False
+            MenuItem30.Enabled = True
+            ToolStripMenuItem5.Enabled = False
+        ElseIf backupuri_sunt_active = False And exista_backupuri_active = True Then
+            MenuItem20.Enabled = False
+            MenuItem18.Enabled = False
+            GetMainMenuItem.Enabled = False
+            MenuItem30.Enabled = True
+            ToolStripMenuItem5.Enabled = False
+        ElseIf backupuri_sunt_active = False And exista_backupuri_active = False Then
+            If service_se_inchide = True Then
+                MenuItem18.Enabled = False
+                ToolStripMenuItem5.Enabled = False
+                GetMainMenuItem.Enabled = False
+                MenuItem20.Enabled = False
+                MenuItem30.Enabled = True
+                ToolStripMenuItem5.Enabled = True
+            Else
+                MenuItem18.Enabled = True
+                MenuItem20.Enabled = False
+                GetMainMenuItem.Enabled = True
+                MenuItem30.Enabled = True
+                ToolStripMenuItem5.Enabled = True
+            End If
+        End If
+    End Sub
+
+    Private Sub Timer_interval_de_timp_pornire_backup_trece_Tick(sender As Object, e As EventArgs)
+
+        Dim data_timp_noua As New DataTimp
+
+        If backupuri_sunt_active = True Or exista_backupuri_active = True Then
+            ' Elapsed time from the backup start to now. Hours, minutes and seconds are each
+            ' passed through CInt and the same format string. The timer stops itself once no
+            ' backup is active.
+            info_interval = data_timp_noua.GetInterval(data_ora_pornire_backup, Now)
+            GetStatusLabel.Text = CInt(info_interval.Hours).ToString(StringTable.LookupString(382285293)) &
+            StringTable.LookupString(382285300) & CInt(info_interval.minute).ToString(StringTable.LookupString(382285293)) & StringTable.LookupString(382285300) & CInt(info_interval.secunde).ToString(StringTable.LookupString(382285293))
+        Else
+            GetUpdateTimer.Stop()
+        End If
+
+    End Sub
+    Private Sub DPornesteBackup()
+        Me.Invoke(New UiActionHandler(AddressOf PorneBackups))
+    End Sub
+    Private Sub PorneBackups()
+        ' Shared start time: the duration timer and the countdown both measure from it. Whichever
+        ' sets it last defines both.
+        data_ora_pornire_backup = Now()
+        GetStatusLabel.Text = StringTable.LookupString(382275718)
+        GetStatusLabel.Image = ImageList1.Images(14)
+        GetUpdateTimer.Start()
+
+    End Sub
+    Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs)
+        If verificare_actualizari_indreptata_de_utiliz = False Then
+            ' The countdown text is shown only when the check was not started by the user. It
+            ' counts seconds since data_ora_pornire_backup, which actualizarea_programata resets
+            ' just before starting the timer.
+            StatusLabel1.Text = StringTable.LookupString(382285308) & pornire_service_cu_intarziere - DateDiff(DateInterval.Second, data_ora_pornire_backup, Now) & StringTable.LookupString(382285095)
+        End If
+        ' Stops when exactly one second remains. For example, with a delay of 30 and a start at
+        ' 10:00:00, a tick at 10:00:29 gives 30 - 29 = 1 and stops the timer. A check started by
+        ' the user stops it on the first tick.
+        If pornire_service_cu_intarziere - DateDiff(DateInterval.Second, data_ora_pornire_backup, Now) = 1 Or verificare_actualizari_indreptata_de_utiliz = True Then
+            GetBackupTimer.Stop()
+        End If
+
+    End Sub
+
+    Private Sub start_verificare_actualizari_de_utilizator()
+        Me.Invoke(New UiActionHandler(AddressOf actualizarea_programata))
+    End Sub
+    Private Sub actualizarea_programata()
+        data_ora_pornire_backup = Now
+        GetBackupTimer.Start()
+    End Sub
+
+    Private Sub MeniuStatus_Opening(sender As Object, e As EventArgs)
+        ' The menu item is usable only while the status thread runs; CheckActualizaManual_Click
+        ' needs that thread to abort it.
+        If thread_status_activ = True Then
+            GetProfileMenuItem.Enabled = True
+        Else
+            GetProfileMenuItem.Enabled = False
+        End If
+    End Sub
+
+    Private Sub CheckActualizaManual_Click(sender As Object, e As EventArgs)
+        If thread_status_activ = True Then
+
+            ' After aborting the status thread, rows whose third column still holds the
+            ' in-progress text are reset. Other rows keep their text.
+            thread_status.Abort()
+            thread_status_activ = False
+
+            For Each Items As ListViewItem In ListView1.Items
+                If Items.SubItems(2).Text = StringTable.LookupString(382285127) Then
+
+                    Items.SubItems(2).Text = StringTable.LookupString(382285137)
+
+                End If
+
+            Next
+
+            Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382285157),
+    4)
+
+        Else
+            MessageBox.Show(StringTable.LookupString(382285442), StringTable.LookupString(382274759),
+         MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
+
+    Private Sub status_StatusBar_pauza_unui_backup(sender As Object, e As EventArgs)
+        GetStatusTextBox.Text = StringTable.LookupString(382285488)
+
+    End Sub
+
+    Private Sub Button7_Click(sender As Object, e As EventArgs)
+        GetStatusTextBox.Text = StringTable.LookupString(382285412)
+    End Sub
+
+    Private Sub Button10_Click(sender As Object, e As EventArgs)
+        GetStatusTextBox.Text = StringTable.LookupString(382285582)
+    End Sub
+
+    ''' <summary>
+    ''' Both scrie_in_log_aplicatie and log_aplicatie_pt_email must be set. If the write throws, the
+    ''' line is not added to the e-mail buffer, and the error is shown, not rethrown.
+    ''' </summary>
+    Private Sub scrie_in_log_aplicatie_citeste_log_aplicatie(ByVal e As String)
+        Try
+            scrie_in_log_aplicatie.WriteLine(e)
+            log_aplicatie_pt_email.AppendLine(e)
+        Catch ex As Exception
+            MessageBox.Show(StringTable.LookupString(382285665) & ex.Message & StringTable.LookupString(382283926), StringTable.LookupString(382274985),
+     MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Sub
+
+#Region "mesaje care se scriu in text box interface"
+    Private Sub mesaj_actiune_in_textbox(ByVal e As Object)
+
+        TextBox1.AppendText(CStr(e))
+        TextBox1.ScrollToCaret()
+    End Sub
+    ''' <summary>
+    ''' Invoke blocks the calling thread until the text has been added on the UI thread.
+    ''' </summary>
+    Private Sub mesaj_actiune_in_log(ByVal e As String)
+        Me.Invoke(New BackupItemHandler(AddressOf mesaj_actiune_in_textbox), e)
+        Application.DoEvents()
+
+    End Sub
+#End Region
+
+End Class

@@ -1,0 +1,285 @@
+Imports System.IO
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports System.Management
+Imports System.Threading
+Imports System.Windows.Forms
+Imports Microsoft.Win32.TaskScheduler
+Imports System.Runtime.InteropServices
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    'variabile declarate 
+
+    'Threaduri 
+
+#Region "Setari"
+    Public Sub salveaza_lista_si_parametrii()
+
+
+        _logSink?.Invoke("Scriu c:\Setari.dat")
+        AppSettingsAccessor.GetSettings.destinatie_fixa = CheckBox2.Checked
+        Dim bf_setari As BinaryFormatter = New BinaryFormatter()
+        Dim lista_backupuri As List(Of Backup) = New List(Of Backup)
+        For Each item_lv As ListViewItem In ListViewListaBackupuri.Items
+            lista_backupuri.Add(item_lv.Tag)
+        Next
+        'scriere setari generale
+        Try
+            Using stream_params_generale As FileStream = New FileStream(IO.Path.Combine(cale_fisiere_Setari, "Setari.dat"), FileMode.Create)
+                bf_setari.Serialize(stream_params_generale, setari_backup_general)
+            End Using
+        Catch ex As Exception
+            _logSink?.Invoke("Eroare la scrierea listei de Backupuri:" & _timeStamper.LongTime & " : " & ex.Message)
+            MessageBox.Show(ex.Message, "Eroare scriere setari generale", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        'scriere setari backup
+        If declansare_eroare_fatala_serializare = False Then
+            If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat")) Then
+                Try
+                    System.IO.File.Delete(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"))
+                Catch ex As Exception
+                    MessageBox.Show("Eroare stergere fisier existent: " & ex.Message, "Eroare Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
+
+            End If
+
+            Try
+                Using Stream_Process_List As FileStream = New FileStream(IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"), FileMode.Create)
+                    bf_setari.Serialize(Stream_Process_List, lista_backupuri)
+                End Using
+            Catch ex As Exception
+                _logSink?.Invoke(_timeStamper.LongTime & "Eroare la scrierea listei de Backupuri:" & ex.Message)
+                MessageBox.Show(ex.Message, "Eroare scriere lista Backupuri", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End Try
+        Else
+            _logSink?.Invoke("Declansa eroare fatala: " & _timeStamper.LongTime & " Nu se mai scriu Setarile Backupului")
+        End If
+
+    End Sub
+    Private Sub LoadBackupState()
+
+        'Citeste setari
+        If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat")) Then
+            Try
+                Dim lista_backupuri As List(Of Backup)
+                Using Stream_Process_List As FileStream = New FileStream(IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"), FileMode.Open)
+                    Dim bf_setari As BinaryFormatter = New BinaryFormatter()
+                    Dim obj As Object = bf_setari.Deserialize(Stream_Process_List)
+                    lista_backupuri = CType(obj, List(Of Backup))
+                End Using
+                Try
+                    Me.Invoke(New BackupItemHandler(AddressOf PopulateBackupList), lista_backupuri)
+                Catch ex As Exception
+                    MessageBox.Show("Eroare Form Loader: " & System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat") & " - probabil Backup invalid." & vbNewLine & vbNewLine & "Se va reseta aplicatia!", "Eroare initializare lista", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    _logSink?.Invoke("Eroare Form Loader ... Reset Backup." & _timeStamper.LongTime & " Nu se mai scriu Setarile Backupului")
+                    ListViewListaBackupuri.Items.Clear()
+
+                    If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat")) Then
+                        Try
+                            System.IO.File.Delete(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"))
+                        Catch exq As Exception
+                            MessageBox.Show("Eroare stergere fisier: " & System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat") & " - " & exq.Message, "Eroare reset Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End Try
+                    End If
+                End Try
+            Catch ex As Exception
+                _logSink?.Invoke("Eroare Form Loader." & _timeStamper.LongTime & " Nu se mai scriu Setarile Backupului")
+                MessageBox.Show(Global.StringTable.LookupString(382284763) & ex.Message, Global.StringTable.LookupString(382284567), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat")) Then
+                    Try
+                        System.IO.File.Delete(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"))
+                    Catch exq As Exception
+                        MessageBox.Show("Eroare stergere fisier: " & System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat") & " - " & exq.Message, "Eroare reset Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Finally
+                        Me.Invoke(New UiActionHandler(AddressOf ExitApplication))
+                    End Try
+                End If
+            End Try
+
+        Else
+            'daca nu exista fisierul cu lista backupuri
+            Me.Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
+        End If
+
+
+        'citeste setari backup general 
+        If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "Setari.dat")) Then
+            Try
+                Using stream_params_generale As FileStream = New FileStream(IO.Path.Combine(cale_fisiere_Setari, "Setari.dat"), FileMode.Open)
+                    Dim bf_setari_generale = New BinaryFormatter()
+                    setari_backup_general = bf_setari_generale.Deserialize(stream_params_generale)
+
+                    If setari_backup_general.lista_unitati_mapate.Count <> 0 Then
+                        _logSink?.Invoke("Extrag unitatile din setarile speciale ale programului!")
+
+                        For Each unitate As Backup.unitatate_retea In setari_backup_general.lista_unitati_mapate
+                            _logSink?.Invoke("Adaugat " & unitate.GetDrive.Name.ToString & Chr(9) & unitate.GetMappedPath & Chr(9) & IIf(unitate.IsForcedMappingOnSave = True, "✓", String.Empty) & Chr(9) & IIf(unitate.IsPersistent = True, "F", String.Empty) & Chr(9) & IIf(unitate.GetUser <> String.Empty, "P", String.Empty) & Chr(9) & IIf(unitate.GetPassword <> String.Empty, "U", String.Empty))
+                        Next
+                    End If
+
+                End Using
+            Catch ex As Exception
+                _logSink?.Invoke("Eroare la serializarea setarilor Generale:" & _timeStamper.LongTime & " Nu se mai scriu Setarile Backupului")
+                MessageBox.Show("Eroare la preluarea Setarilor Generale din fisierul: '" & System.IO.Path.Combine(cale_fisiere_Setari, "Setari.dat") & "' : ", "Eroare preluare setari Generale", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "Setari.dat")) Then
+                    Try
+                        System.IO.File.Delete(System.IO.Path.Combine(cale_fisiere_Setari, "Setari.dat"))
+                    Catch exq As Exception
+                        MessageBox.Show("Eroare stergere fisier: " & System.IO.Path.Combine(cale_fisiere_Setari, "Setari.dat") & " - " & exq.Message, "Eroare reset Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    End Try
+
+                End If
+            End Try
+        End If
+    End Sub
+    Private Sub PopulateBackupList(ByVal e As Object)
+        For Each backup_in_lista As Backup In e
+            If backup_in_lista.IsDirectory Then
+                ListViewListaBackupuri.Items.Add(backup_in_lista.SourceDirectory.FullName).Group = ListViewListaBackupuri.Groups(backup_in_lista.GetGroupIndex)
+            Else
+                ListViewListaBackupuri.Items.Add(backup_in_lista.SourceFile.FullName).Group = ListViewListaBackupuri.Groups(backup_in_lista.GetGroupIndex)
+            End If
+            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).Checked = True
+            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).Tag = backup_in_lista
+            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.DestinationDirectory.FullName)
+            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add("În curs de calcul...")
+            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.GetPerformedDate)
+            If backup_in_lista.GetBackupType <> Backup.BackupType.FTP Then
+                ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.GetStatus.ToString)
+            ElseIf backup_in_lista.GetBackupType = Backup.BackupType.FTP Then
+                ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.GetFtpUploadStatus.ToString)
+            End If
+            If backup_in_lista.param_backup.sterge_automat Then
+                ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.param_backup.zile_stergere.ToString & " zile vechime")
+            Else
+                ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add("Nu")
+            End If
+            backup_in_lista.SetCurrentItem(ListViewListaBackupuri.Items.Count - 1)
+
+        Next
+
+        If Not AppSettingsAccessor.GetSettings.aplicatie_porneste_Automat Then
+            InitializeListItems()
+        Else
+            StartLoadingThread()
+        End If
+        controale_activare_dezactivare()
+    End Sub
+#End Region
+
+
+    Private Sub InitializeListItems()
+        Dim lista_inregistrari_pt_calc_info_sursa As New List(Of Backup)
+        _backgroundThread = New System.Threading.Thread(AddressOf reimprospateaza_info_sursa)
+        _backgroundThread.IsBackground = True
+        StartLoadingThread()
+        For Each ListViewITEM As ListViewItem In ListViewListaBackupuri.Items
+            ListViewITEM.SubItems(2).Text = ("În curs de calcul...")
+            Dim elementul_curent As Backup = ListViewITEM.Tag
+
+            elementul_curent.SetCurrentItem(ListViewITEM.Index)
+
+            If elementul_curent.IsDirectory = True Then
+                Dim dirSursa As IO.DirectoryInfo = New IO.DirectoryInfo(ListViewITEM.Text)
+                Dim dirDest As IO.DirectoryInfo = New IO.DirectoryInfo(ListViewITEM.SubItems(1).Text)
+                If dirSursa.Exists = True And dirDest.Exists = True Then
+                    lista_inregistrari_pt_calc_info_sursa.Add(elementul_curent)
+                    If (elementul_curent.GetStatus = Backup.tip_status.Eroare And elementul_curent.GetBackupType <> Backup.BackupType.FTP) Or (elementul_curent.GetFtpUploadStatus = Backup.tip_status.Eroare And elementul_curent.GetBackupType = Backup.BackupType.FTP) Then
+                        ListViewITEM.Font = New Font(ListViewITEM.Font, ListViewITEM.Font.Style And FontStyle.Regular And FontStyle.Regular)
+                        ListViewITEM.ForeColor = Color.Red
+                    Else
+                        ListViewITEM.Font = New Font(ListViewITEM.Font, ListViewITEM.Font.Style And FontStyle.Regular And FontStyle.Regular)
+                        ListViewITEM.ForeColor = Color.Black
+                    End If
+                    ListViewITEM.Checked = True
+                Else
+                    ListViewITEM.Font = New Font(ListViewITEM.Font, ListViewITEM.Font.Style Or FontStyle.Strikeout Or FontStyle.Italic)
+                    ListViewITEM.ForeColor = Color.Red
+                    ListViewITEM.Checked = True
+                End If
+            Else
+
+                Dim dirSursa As IO.FileInfo = New IO.FileInfo(ListViewITEM.Text)
+                Dim dirDest As IO.DirectoryInfo = New IO.DirectoryInfo(ListViewITEM.SubItems(1).Text)
+                If dirSursa.Exists = True And dirDest.Exists = True Then
+                    lista_inregistrari_pt_calc_info_sursa.Add(elementul_curent)
+                    If (elementul_curent.GetStatus = Backup.tip_status.Eroare And elementul_curent.GetBackupType <> Backup.BackupType.FTP) Or (elementul_curent.GetFtpUploadStatus = Backup.tip_status.Eroare And elementul_curent.GetBackupType = Backup.BackupType.FTP) Then
+                        ListViewITEM.Font = New Font(ListViewITEM.Font, ListViewITEM.Font.Style And FontStyle.Regular And FontStyle.Regular)
+                        ListViewITEM.ForeColor = Color.Red
+                    Else
+                        ListViewITEM.Font = New Font(ListViewITEM.Font, ListViewITEM.Font.Style And FontStyle.Regular And FontStyle.Regular)
+                        ListViewITEM.ForeColor = Color.Black
+                    End If
+                    ListViewITEM.Checked = True
+                Else
+                    ListViewITEM.Font = New Font(ListViewITEM.Font, ListViewITEM.Font.Style Or FontStyle.Strikeout Or FontStyle.Italic)
+                    ListViewITEM.ForeColor = Color.Red
+                    ListViewITEM.Checked = True
+                End If
+            End If
+        Next
+
+        If _isAutoStarting = False Then
+            Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), "Aștept finalizarea calculului informațiilor despre surse ...", 3)
+        End If
+        _backgroundThread.Start(lista_inregistrari_pt_calc_info_sursa)
+    End Sub
+    Public Sub reimprospateaza_info_sursa(ByVal lista_inregistrari_pt_calc_info_sursa As Object)
+
+        For Each backup_de_calculat As Backup In lista_inregistrari_pt_calc_info_sursa
+            CalculateSourceInfo(backup_de_calculat)
+        Next
+    End Sub
+    Private Sub CalculateSourceInfo(ByVal e As Object)
+        _isCalculatingInfo = True
+        Dim elementul_curent As Backup = CType(e, Backup)
+
+        If elementul_curent.IsDirectory = True Then
+            elementul_curent.info_sursa_inceput = directoare.GetDirectorySummary(elementul_curent.SourceDirectory.FullName)
+            If ListViewListaBackupuri.Items.Count > elementul_curent.GetCurrentItem Then Me.Invoke(New DirectoryProgressHandler(AddressOf SetDirectoryInfoText), elementul_curent.GetCurrentItem, elementul_curent.info_sursa_inceput)
+        Else
+            elementul_curent.info_sursa_inceput_fisier = directoare.GetFileSummary(elementul_curent.SourceFile.FullName)
+            If ListViewListaBackupuri.Items.Count > elementul_curent.GetCurrentItem Then Me.Invoke(New FileProgressHandler(AddressOf SetFileInfoText), elementul_curent.GetCurrentItem, elementul_curent.info_sursa_inceput_fisier)
+        End If
+
+        If elementul_curent IsNot Nothing Then elementul_curent = Nothing
+
+        _isCalculatingInfo = False
+    End Sub
+    Private Sub SetDirectoryInfoText(ByVal e As Integer, ByVal info As directoare.info_director)
+        ListViewListaBackupuri.Items(e).SubItems(2).Text = info.ToSummaryString
+    End Sub
+    Private Sub SetFileInfoText(ByVal e As Integer, ByVal info As directoare.info_fisier)
+        ListViewListaBackupuri.Items(e).SubItems(2).Text = info.ToSummaryString
+    End Sub
+
+
+    Private Sub StartLoadingThread()
+        Dim thread_culegere_info_exlusa As System.Threading.Thread
+        thread_culegere_info_exlusa = New System.Threading.Thread(AddressOf LoadListViewData)
+        thread_culegere_info_exlusa.IsBackground = True
+        thread_culegere_info_exlusa.Start()
+    End Sub
+    Private Sub LoadListViewData()
+        Dim info_harti_Unitati As New DriveInventory
+        info_harti_Unitati.LoadDrives()
+        Me.Invoke(New BackupItemHandler(AddressOf FillListView), info_harti_Unitati.Drives)
+        info_harti_Unitati = Nothing
+    End Sub
+    Private Sub FillListView(ByVal harti As Object)
+
+        ListView2.Items.Clear()
+        For Each par As DriveInventory.DriveEntry In harti
+            ListView2.Items.Add(par.Disc, par.cod_partitie)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.NumePartitie)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.Capacitate)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.EspatiuLiber)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.FileSystem)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.MediaType)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.Label)
+        Next
+
+    End Sub
+
+End Class

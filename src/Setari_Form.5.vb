@@ -1,0 +1,570 @@
+Partial Public Class Setari_Form
+    Inherits System.Windows.Forms.Form
+
+    Private Sub CenterHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382305356)
+    End Sub
+
+    Private Sub LeftHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382305691)
+    End Sub
+
+    Private Sub LeftHeaderLabelTwo(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382305642)
+    End Sub
+
+    ''' <summary>
+    ''' The four mail radio buttons are exclusive, so each handler flags only its own button against
+    ''' its stored setting and clears the other three; at most one of the four is ever flagged.
+    ''' </summary>
+    Private Sub OnSendMailChecked(ByVal sender As Object, ByVal e As EventArgs)
+        If GetRadioButton51.Checked Then
+            DisableMailFields()
+        ElseIf GetRadioButton53.Checked Or RadioButton_Doar_la_erori.Checked Or GetRadioButton48.Checked Then
+            EnableMailFields()
+            ' EnableMailFields turns the group boxes back on but not the buttons, so their state
+            ' is worked out here from the field contents.
+            UpdateMailButtonStates()
+        End If
+        If AppSettingsAccessor.GetSettings().mail_nu_trimite <> GetRadioButton51.Checked Then
+            _changedControls(GetRadioButton51.GetHashCode) = True
+        Else
+            _changedControls(GetRadioButton51.GetHashCode) = False
+        End If
+        _changedControls(GetRadioButton53.GetHashCode) = False
+        _changedControls(RadioButton_Doar_la_erori.GetHashCode) = False
+        _changedControls(GetRadioButton48.GetHashCode) = False
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnSendMailAddressChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If AppSettingsAccessor.GetSettings().mail_trimite <> GetRadioButton53.Checked Then
+            _changedControls(GetRadioButton53.GetHashCode) = True
+        Else
+            _changedControls(GetRadioButton53.GetHashCode) = False
+        End If
+        _changedControls(GetRadioButton51.GetHashCode) = False
+        _changedControls(RadioButton_Doar_la_erori.GetHashCode) = False
+        _changedControls(GetRadioButton48.GetHashCode) = False
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnErrorMailChecked(ByVal sender As Object, ByVal e As EventArgs)
+        If AppSettingsAccessor.GetSettings().mail_eroare <> RadioButton_Doar_la_erori.Checked Then
+            _changedControls(RadioButton_Doar_la_erori.GetHashCode) = True
+        Else
+            _changedControls(RadioButton_Doar_la_erori.GetHashCode) = False
+        End If
+        _changedControls(GetRadioButton51.GetHashCode) = False
+        _changedControls(GetRadioButton53.GetHashCode) = False
+        _changedControls(GetRadioButton48.GetHashCode) = False
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnAttentionMailChecked(ByVal sender As Object, ByVal e As EventArgs)
+        If AppSettingsAccessor.GetSettings().mail_eroare_atentionari <> GetRadioButton48.Checked Then
+            _changedControls(GetRadioButton48.GetHashCode) = True
+        Else
+            _changedControls(GetRadioButton48.GetHashCode) = False
+        End If
+        _changedControls(GetRadioButton51.GetHashCode) = False
+        _changedControls(GetRadioButton53.GetHashCode) = False
+        _changedControls(RadioButton_Doar_la_erori.GetHashCode) = False
+        RefreshApplyButton()
+    End Sub
+
+    ''' <summary>
+    ''' Runs on key events only, so the flag tracks keyboard edits; text set from code does not
+    ''' update it. Surrounding spaces are ignored in the comparison.
+    ''' </summary>
+    Private Sub CheckMailLocationKey(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If AppSettingsAccessor.GetSettings().nume_locatie_mail <> GetTextBox43.Text.Trim Then
+            _changedControls(GetTextBox43.GetHashCode) = True
+        Else
+            _changedControls(GetTextBox43.GetHashCode) = False
+        End If
+        UpdateMailButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub FilterMailCharacterInput(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        ' Letters, digits and control keys such as Backspace pass, plus one extra character from
+        ' the table; every other key is dropped and shows a warning each time.
+        If Char.IsLetter(e.KeyChar) Or Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
+            e.Handled = False
+        Else
+            If e.KeyChar = StringTable.LookupString(382272132) Then
+                e.Handled = False
+            Else
+                e.Handled = True
+                MessageBox.Show(StringTable.LookupString(382305877), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub CheckMailServerKey(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If AppSettingsAccessor.GetSettings().server_mail <> GetTextBox40.Text.Trim Then
+            _changedControls(GetTextBox40.GetHashCode) = True
+        Else
+            _changedControls(GetTextBox40.GetHashCode) = False
+        End If
+        UpdateMailButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub CheckMailPortKey(ByVal sender As Object, ByVal e As KeyEventArgs)
+        ' The stored port is compared as text, e.g. 25 matches "25" but not "025".
+        If AppSettingsAccessor.GetSettings().port_server_mail.ToString <> GetTextBox34.Text.Trim Then
+            _changedControls(GetTextBox34.GetHashCode) = True
+        Else
+            _changedControls(GetTextBox34.GetHashCode) = False
+        End If
+        UpdateMailButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+    ''' <summary>
+    ''' Never cancels validation; an emptied port box is refilled with the default text.
+    ''' </summary>
+    Private Sub RestoreEmptyPortText(ByVal sender As Object, ByVal e As ComponentModel.CancelEventArgs)
+        If GetTextBox34.Text = String.Empty Then
+            GetTextBox34.Text = StringTable.LookupString(382298173)
+        End If
+    End Sub
+
+    Private Sub FilterPortDigits(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        ' Order matters: this test blocks non-digits and, once the box already holds six
+        ' characters, every key, and the Backspace test below then overrides it so Backspace (code
+        ' 8) always works.
+        If Asc(e.KeyChar) < Asc("0") Or Asc(e.KeyChar) > Asc("9") Or GetTextBox34.Text.Length > 5 Then
+            e.Handled = True
+        End If
+        ' Must stay after the test above, otherwise Backspace would be blocked as a non-digit or
+        ' at full length.
+        If Asc(e.KeyChar) = 8 Then
+            e.Handled = False
+        End If
+    End Sub
+
+    Private Sub CheckMailUserKey(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If AppSettingsAccessor.GetSettings().utilizator_mail <> GetTextBox38.Text.Trim Then
+            _changedControls(GetTextBox38.GetHashCode) = True
+        Else
+            _changedControls(GetTextBox38.GetHashCode) = False
+        End If
+        UpdateMailButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub CheckMailPasswordKey(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If AppSettingsAccessor.GetSettings().parola_mail <> GetTextBox36.Text.Trim Then
+            _changedControls(GetTextBox36.GetHashCode) = True
+        Else
+            _changedControls(GetTextBox36.GetHashCode) = False
+        End If
+        UpdateMailButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub CheckRecipientKey(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If AppSettingsAccessor.GetSettings().adresa_mail_destinatar <> GetTextBox31.Text.Trim Then
+            _changedControls(GetTextBox31.GetHashCode) = True
+        Else
+            _changedControls(GetTextBox31.GetHashCode) = False
+        End If
+        UpdateMailButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub ValidateRecipientEmails(ByVal sender As Object, ByVal e As EventArgs)
+        Dim emails() As String = GetTextBox31.Text.Trim.Split(";")
+        Dim email As String
+        For Each email In emails
+            If email.Trim <> String.Empty Then
+                If verifica_adresa_email(email.Trim) = False Then
+                    MessageBox.Show(StringTable.LookupString(382305914) & email.Trim & StringTable.LookupString(382306205), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    GetTextBox31.Focus()
+                End If
+            End If
+        Next
+    End Sub
+
+    Private Sub ValidateSenderEmail(ByVal sender As Object, ByVal e As EventArgs)
+        ' Unlike the recipients, an invalid sender is cleared after the message.
+        If GetTextBox46.Text <> String.Empty Then
+            If verifica_adresa_email(GetTextBox46.Text.Trim) = False Then
+                MessageBox.Show(StringTable.LookupString(382305914) & GetTextBox46.Text.Trim & StringTable.LookupString(382306205), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                GetTextBox46.Focus()
+                GetTextBox46.Text = String.Empty
+            End If
+        End If
+    End Sub
+
+    Private Sub CheckSenderKey(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If AppSettingsAccessor.GetSettings().adresa_mail_expeditor <> GetTextBox46.Text.Trim Then
+            _changedControls(GetTextBox46.GetHashCode) = True
+        Else
+            _changedControls(GetTextBox46.GetHashCode) = False
+        End If
+        UpdateMailButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub ResetMailSettings(ByVal sender As Object, ByVal e As EventArgs)
+        Dim raspunsmessagebox As DialogResult = MessageBox.Show(StringTable.LookupString(382306268), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        If raspunsmessagebox = Windows.Forms.DialogResult.Yes Then
+            GetRadioButton51.Checked = True
+            GetTextBox43.Text = String.Empty
+            GetTextBox40.Text = String.Empty
+            GetTextBox34.Text = StringTable.LookupString(382306100)
+            GetTextBox38.Text = String.Empty
+            GetTextBox36.Text = String.Empty
+            GetTextBox31.Text = String.Empty
+            GetTextBox46.Text = String.Empty
+            ' Text set from code raises no key events, so the field flags are not refreshed;
+            ' flagging the recipient box is what records the reset as a change.
+            _changedControls(GetTextBox31.GetHashCode) = True
+            RefreshApplyButton()
+        End If
+    End Sub
+
+    Private Sub SendTestMail(ByVal sender As Object, ByVal e As EventArgs)
+        Dim emails() As String
+        Dim email As String
+        Try
+            emails = GetTextBox31.Text.Split(";")
+            ' Each recipient gets its own message and client; the first failure leaves the loop,
+            ' so recipients before it have already been sent to and confirmed.
+            For Each email In emails
+                If email <> String.Empty Then
+                    Dim subiect As String = String.Empty
+                    subiect = StringTable.LookupString(382306111)
+                    ' The From address joins the name from GetTextBox43 and the address from
+                    ' GetTextBox46 with table strings.
+                    Dim mymessage As New System.Net.Mail.MailMessage(StringTable.LookupString(382293800) & GetTextBox43.Text.Trim & StringTable.LookupString(382293808) & GetTextBox46.Text.Trim, email.Trim, StringTable.LookupString(382304756), subiect)
+                    ' An empty or non-numeric port makes Integer.Parse throw, which the last Catch
+                    ' reports; RestoreEmptyPortText refills an empty box on leaving it.
+                    Dim mysmtp As New System.Net.Mail.SmtpClient(GetTextBox40.Text.Trim, Integer.Parse(GetTextBox34.Text.Trim))
+                    mysmtp.Credentials = New System.Net.NetworkCredential(GetTextBox38.Text.Trim, GetTextBox36.Text.Trim)
+                    mysmtp.Send(mymessage)
+                    MessageBox.Show(StringTable.LookupString(382304529) & email.Trim & StringTable.LookupString(382304582), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End If
+            Next
+        Catch ex1 As System.Net.Mail.SmtpFailedRecipientException
+            MessageBox.Show(StringTable.LookupString(382304585) & GetTextBox31.Text.Trim & StringTable.LookupString(382304942), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Catch ex2 As System.Net.Mail.SmtpException
+            ' GetBaseException gives the innermost error, so the message shows the underlying
+            ' socket or authentication cause rather than the generic SMTP wrapper.
+            Dim be As Exception = ex2.GetBaseException
+            MessageBox.Show(StringTable.LookupString(382304945) & be.Message, StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Catch ex3 As Exception
+            MessageBox.Show(StringTable.LookupString(382304945) & ex3.Message, StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+    End Sub
+
+    Private Sub EnableMailFields()
+        GetGroupBox41.Enabled = True
+        GetGroupBox32.Enabled = True
+        GetGroupBox29.Enabled = True
+    End Sub
+
+    Private Sub DisableMailFields()
+        ' Disabling also turns off both mail buttons, which enabling does not restore.
+        GetButton50.Enabled = False
+        GetButton49.Enabled = False
+
+        GetGroupBox41.Enabled = False
+        GetGroupBox32.Enabled = False
+        GetGroupBox29.Enabled = False
+    End Sub
+
+    Private Sub UpdateMailButtonStates()
+        If GetRadioButton51.Checked = False Then
+            ' Uses untrimmed text, so a field holding only spaces counts as filled. Button49 needs
+            ' any one of the six fields filled.
+            If GetTextBox40.Text = String.Empty And GetTextBox43.Text = String.Empty And GetTextBox38.Text = String.Empty And GetTextBox36.Text = String.Empty And GetTextBox31.Text = String.Empty And GetTextBox46.Text = String.Empty Then
+                GetButton49.Enabled = False
+            ElseIf GetTextBox40.Text <> String.Empty Or GetTextBox43.Text <> String.Empty Or GetTextBox38.Text <> String.Empty Or GetTextBox36.Text <> String.Empty Or GetTextBox31.Text <> String.Empty Or GetTextBox46.Text <> String.Empty Then
+                GetButton49.Enabled = True
+            End If
+            ' Button50 needs the server, recipients and sender all filled; the port and account
+            ' are not checked.
+            If GetTextBox40.Text = String.Empty Or GetTextBox31.Text = String.Empty Or GetTextBox46.Text = String.Empty Then
+                GetButton50.Enabled = False
+            ElseIf GetTextBox40.Text <> String.Empty And GetTextBox31.Text <> String.Empty And GetTextBox46.Text <> String.Empty Then
+                GetButton50.Enabled = True
+            End If
+        Else
+            ' With no mail chosen both buttons stay off whatever the fields contain.
+            GetButton49.Enabled = False
+            GetButton50.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Each caption handler only sets the text and alignment of TextBox03.
+    ''' </summary>
+    Private Sub CenterCaptionOne(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382304999)
+    End Sub
+
+    Private Sub CenterCaptionTwo(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382304816)
+    End Sub
+
+    Private Sub CenterCaptionThree(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382305066)
+    End Sub
+
+    Private Sub CenterCaptionFour(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382311449)
+    End Sub
+
+    Private Sub CenterCaptionFive(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382311733)
+    End Sub
+
+    Private Sub CenterCaptionSix(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382312167)
+    End Sub
+
+    Private Sub CenterCaptionSeven(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382311960)
+    End Sub
+
+    Private Sub CenterCaptionEight(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382312020)
+    End Sub
+
+    Private Sub CenterCaptionNine(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382312319)
+    End Sub
+
+    Private Sub CenterCaptionTen(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382310636)
+    End Sub
+
+    Private Sub CenterCaptionEleven(ByVal sender As Object, ByVal e As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382310477)
+    End Sub
+
+    Private Sub OnDeleteAutomaticChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If CheckBox02.Checked Then
+            Label02.Enabled = True
+            Numeric_up_down_opt_zile_backup_automat.Enabled = True
+            Label01.Enabled = True
+        Else
+            Label02.Enabled = False
+            Numeric_up_down_opt_zile_backup_automat.Enabled = False
+            Label01.Enabled = False
+        End If
+
+        ' Returning the checkbox to its starting state also clears the days flag, so days changed
+        ' while it was on no longer count as a change.
+        If setari_backup_parametrii_initiali.sterge_automat <> CheckBox02.Checked Then
+            _changedControls(CheckBox02.GetHashCode) = True
+        Else
+            _changedControls(CheckBox02.GetHashCode) = False
+            _changedControls(Numeric_up_down_opt_zile_backup_automat.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnDeleteDaysChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If setari_backup_parametrii_initiali.zile_stergere <> Numeric_up_down_opt_zile_backup_automat.Value Then
+            _changedControls(Numeric_up_down_opt_zile_backup_automat.GetHashCode) = True
+        Else
+            _changedControls(Numeric_up_down_opt_zile_backup_automat.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnBlankEventHandled(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub OnWriteLogChanged2(ByVal sender As Object, ByVal e As EventArgs)
+        If GetCheckBox19.Checked Then
+            CheckBoxFTP.Enabled = True
+            GetCheckBox22.Enabled = True
+            ' Turning logging on also ticks sending the log by mail; turning it off unticks FTP
+            ' upload and mail sending, while GetCheckBox22 keeps its tick but is disabled.
+            CheckBoxTrimite_log_jurnal_evenimente_mail.Checked = True
+            CheckBoxTrimite_log_jurnal_evenimente_mail.Enabled = True
+        Else
+            CheckBoxFTP.Checked = False
+            CheckBoxFTP.Enabled = False
+            GetCheckBox22.Enabled = False
+            CheckBoxTrimite_log_jurnal_evenimente_mail.Checked = False
+            CheckBoxTrimite_log_jurnal_evenimente_mail.Enabled = False
+        End If
+
+        If setari_backup_parametrii_initiali.scrie_log <> GetCheckBox19.Checked Then
+            _changedControls(GetCheckBox19.GetHashCode) = True
+        Else
+            _changedControls(GetCheckBox19.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnUploadLogFtpChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If setari_backup_parametrii_initiali.upload_fisier_log_ftp <> CheckBoxFTP.Checked Then
+            _changedControls(CheckBoxFTP.GetHashCode) = True
+        Else
+            _changedControls(CheckBoxFTP.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub ValidateFtpLogSettings(ByVal sender As Object, ByVal e As EventArgs)
+        If CheckBoxFTP.Checked Then
+            ' FTP upload is refused only when both the FTP server and the user are empty; either
+            ' one set is enough.
+            If Form1.setari_backup_general.parametrii_ftp.server_ftp = String.Empty And Form1.setari_backup_general.parametrii_ftp.utilizator = String.Empty Then
+                CheckBoxFTP.Checked = False
+                MessageBox.Show(StringTable.LookupString(382310734), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub OnSendLogMailChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If setari_backup_parametrii_initiali.trimite_fisier_log_mail <> CheckBoxTrimite_log_jurnal_evenimente_mail.Checked Then
+            _changedControls(CheckBoxTrimite_log_jurnal_evenimente_mail.GetHashCode) = True
+        Else
+            _changedControls(CheckBoxTrimite_log_jurnal_evenimente_mail.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnIncludeSystemInfoChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If setari_backup_parametrii_initiali.include_in_log_info_sistem <> GetCheckBox22.Checked Then
+            _changedControls(GetCheckBox22.GetHashCode) = True
+        Else
+            _changedControls(GetCheckBox22.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnShowWarningsChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If setari_backup_parametrii_initiali.afiseaza_fereastra_Atentionari <> GetCheckBox16.Checked Then
+            _changedControls(GetCheckBox16.GetHashCode) = True
+        Else
+            _changedControls(GetCheckBox16.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnShowErrorMessageChanged(ByVal sender As Object, ByVal e As EventArgs)
+        ' This option is compared with the application settings, not with the backup parameters
+        ' used by the neighbouring handlers.
+        If AppSettingsAccessor.GetSettings().aplicatie_afis_mesaj_eroare <> ShowErrorMessageCheckBox.Checked Then
+            _changedControls(ShowErrorMessageCheckBox.GetHashCode) = True
+        Else
+            _changedControls(ShowErrorMessageCheckBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnRunBeforeChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If RunBeforeCheckBox.Checked Then
+            BeforeActionTextBox.Enabled = True
+            ExternalActionButton.Enabled = True
+            RunBeforeWaitCheckBox.Enabled = True
+        Else
+            BeforeActionTextBox.Enabled = False
+            ExternalActionButton.Enabled = False
+            RunBeforeWaitCheckBox.Enabled = False
+            ' Unchecking clears the program path, but the path's change flag is not updated here.
+            BeforeActionTextBox.Text = String.Empty
+        End If
+
+        If setari_backup_parametrii_initiali.ruleaza_inainte <> RunBeforeCheckBox.Checked Then
+            _changedControls(RunBeforeCheckBox.GetHashCode) = True
+        Else
+            _changedControls(RunBeforeCheckBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub OnRunAtEndChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If RunAtEndCheckBox.Checked Then
+            AfterActionTextBox.Enabled = True
+            ButtonSelecteaza_Numele_Taskului_Care_Ruleaza_La_Final_Backup.Enabled = True
+            RunAtEndWaitCheckBox.Enabled = True
+        Else
+            AfterActionTextBox.Enabled = False
+            ButtonSelecteaza_Numele_Taskului_Care_Ruleaza_La_Final_Backup.Enabled = False
+            RunAtEndWaitCheckBox.Enabled = False
+            AfterActionTextBox.Text = String.Empty
+        End If
+
+        If setari_backup_parametrii_initiali.ruleaza_la_final <> RunAtEndCheckBox.Checked Then
+            _changedControls(RunAtEndCheckBox.GetHashCode) = True
+        Else
+            _changedControls(RunAtEndCheckBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub BrowseRunBeforeAction(ByVal sender As Object, ByVal e As EventArgs)
+        ' A cancelled dialog returns an empty string, which replaces any path already shown.
+        BeforeActionTextBox.Text = BrowseForFile()
+        If setari_backup_parametrii_initiali.actiunea_care_ruleaza_inainte <> BeforeActionTextBox.Text Then
+            _changedControls(BeforeActionTextBox.GetHashCode) = True
+        Else
+            _changedControls(BeforeActionTextBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub BrowseRunAtEndAction(ByVal sender As Object, ByVal e As EventArgs)
+        AfterActionTextBox.Text = BrowseForFile()
+        If setari_backup_parametrii_initiali.actiunea_care_ruleaza_la_final <> AfterActionTextBox.Text Then
+            _changedControls(AfterActionTextBox.GetHashCode) = True
+        Else
+            _changedControls(AfterActionTextBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    ''' <summary>
+    ''' Returns the chosen file path, or an empty string when the dialog is cancelled or throws; an
+    ''' error is shown to the user first.
+    ''' </summary>
+    Private Function BrowseForFile() As String
+        Try
+            Dim fd As OpenFileDialog = New OpenFileDialog()
+            Dim strFileName As String
+
+            fd.Multiselect = False
+            fd.Title = StringTable.LookupString(382298062)
+            fd.Filter = StringTable.LookupString(382310952)
+
+            If fd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                strFileName = fd.FileName
+                Return strFileName
+            Else
+                Return String.Empty
+            End If
+        Catch ex As Exception
+            MessageBox.Show(StringTable.LookupString(382311032) & ex.Message, StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return String.Empty
+        End Try
+    End Function
+End Class

@@ -1,0 +1,665 @@
+Imports System.ComponentModel
+Imports System.IO
+
+Partial Public Class Setari_Form
+    Inherits Form
+
+    Private Sub RunBeforeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        ' This flag tracks only the wait-for-exit option of the program run before the backup.
+        If setari_backup_parametrii_initiali.ruleaza_inainte_WaitForExit <> RunBeforeWaitCheckBox.Checked Then
+            _changedControls(RunBeforeWaitCheckBox.GetHashCode) = True
+        Else
+            _changedControls(RunBeforeWaitCheckBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub RunAfterCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.ruleza_la_final_WaitForExit <> RunAtEndWaitCheckBox.Checked Then
+            _changedControls(RunAtEndWaitCheckBox.GetHashCode) = True
+        Else
+            _changedControls(RunAtEndWaitCheckBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub VssCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If Me.UseVssCheckBox.Checked = True Then
+            VssOnlyCheckBox.Visible = True
+        Else
+            ' The box is cleared before it is hidden, so a hidden VSS-only box is never left
+            ' checked.
+            VssOnlyCheckBox.Checked = False
+            VssOnlyCheckBox.Visible = False
+        End If
+        If setari_backup_parametrii_initiali.foloseste_VSS <> UseVssCheckBox.Checked Then
+            _changedControls(UseVssCheckBox.GetHashCode) = True
+        Else
+            _changedControls(UseVssCheckBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    ''' <summary>
+    ''' Checking VSS-only disables the startup box and GroupBox05/GroupBox09 as a block, and
+    ''' unchecking re-enables all three, whatever the copy mode.
+    ''' </summary>
+    Private Sub VssOnlyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If Me.VssOnlyCheckBox.Checked = True Then
+            StartupGroupBox.Enabled = False
+            GroupBox05.Enabled = False
+            GroupBox09.Enabled = False
+        Else
+            StartupGroupBox.Enabled = True
+            GroupBox05.Enabled = True
+            GroupBox09.Enabled = True
+        End If
+        If setari_backup_parametrii_initiali.numai_prin_vss <> VssOnlyCheckBox.Checked Then
+            _changedControls(VssOnlyCheckBox.GetHashCode) = True
+        Else
+            _changedControls(VssOnlyCheckBox.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+    ''' <summary>
+    ''' Each ShowHelpHint handler puts one fixed string-table hint into the shared TextBox03,
+    ''' replacing the previous one. Some hints are centred and the rest are left aligned.
+    ''' </summary>
+    Private Sub ShowHelpHint01(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382311337)
+
+    End Sub
+    Private Sub ShowHelpHint02(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382309509)
+
+    End Sub
+    Private Sub ShowHelpHint03(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382309503)
+
+    End Sub
+    Private Sub ShowHelpHint04(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382310098)
+
+    End Sub
+    Private Sub ShowHelpHint05(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382310389)
+
+    End Sub
+    Private Sub ShowHelpHint06(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382308514)
+
+    End Sub
+    Private Sub ShowHelpHint07(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382308737)
+
+    End Sub
+    Private Sub ShowHelpHint08(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382308713)
+
+    End Sub
+    Private Sub ShowHelpHint09(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382308915)
+
+    End Sub
+    Private Sub ShowHelpHint10(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382309364)
+
+    End Sub
+    Private Sub ShowHelpHint11(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382309195)
+
+    End Sub
+    Private Sub ShowHelpHint12(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382315522)
+
+    End Sub
+    Private Sub ShowHelpHint13(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382315617)
+
+    End Sub
+    Private Sub ShowHelpHint14(ByVal e As Object, ByVal [as] As EventArgs)
+
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382315811)
+
+    End Sub
+
+    ''' <summary>
+    ''' RadioButton02 stands for TransferMode.Combinat, and anything else stands for Windows.
+    ''' Only RadioButton02's slot is ever set True and RadioButton01's is always False, so one
+    ''' mode switch is counted once, not twice.
+    ''' </summary>
+    Private Sub CopyModeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If RadioButton02.Checked = True Then
+            GroupBox05.Enabled = True
+            StartupGroupBox.Enabled = True
+            If setari_backup_parametrii_initiali.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Combinat Then
+                _changedControls(RadioButton02.GetHashCode) = False
+                _changedControls(RadioButton01.GetHashCode) = False
+            Else
+                _changedControls(RadioButton02.GetHashCode) = True
+                _changedControls(RadioButton01.GetHashCode) = False
+            End If
+        Else
+            ' These two boxes are also toggled by VssOnlyCheckChanged, so their state reflects
+            ' whichever of the two handlers ran last.
+            GroupBox05.Enabled = False
+            StartupGroupBox.Enabled = False
+            If setari_backup_parametrii_initiali.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows Then
+                _changedControls(RadioButton01.GetHashCode) = False
+                _changedControls(RadioButton02.GetHashCode) = False
+            Else
+                _changedControls(RadioButton01.GetHashCode) = False
+                _changedControls(RadioButton02.GetHashCode) = True
+            End If
+        End If
+        RefreshApplyButton()
+    End Sub
+    Private Sub RestrictToDigitsKeyPress(ByVal e As Object, ByVal [as] As KeyPressEventArgs)
+
+        ' Anything outside ASCII 48-57 ('0' to '9') is swallowed here. For example, '5' (53)
+        ' passes and 'a' (97) is blocked.
+        If Asc([as].KeyChar) < 48 Or Asc([as].KeyChar) > 57 Then
+            [as].Handled = True
+
+        End If
+
+        ' Backspace (8) is blocked by the test above, so it has to be let through again
+        ' afterwards. Swapping the two tests would block it.
+        If Asc([as].KeyChar) = 8 Then
+            [as].Handled = False
+        End If
+
+    End Sub
+    Private Sub CopyFreeSpaceKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+        ' The comparison is textual. A saved 100 against typed "0100" counts as changed, while
+        ' " 100 " does not, because of Trim.
+        If setari_backup_parametrii_initiali.parametrii_copiere.marja_spatiu_liber_pe_disc_MB.ToString <> TextBox05.Text.Trim Then
+            _changedControls(TextBox05.GetHashCode) = True
+        Else
+            _changedControls(TextBox05.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub CopyDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs)
+        ' Leaving the box empty puts back a fixed string-table text, so the field is never
+        ' left blank after losing focus.
+        If TextBox05.Text = String.Empty Then
+            TextBox05.Text = StringTable.LookupString(382298173)
+        End If
+    End Sub
+    Private Sub CrcCopyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.parametrii_copiere.verifica_crc32_copiere = CopyCrcCheckBox.Checked Then
+            _changedControls(CopyCrcCheckBox.GetHashCode) = False
+        Else
+            _changedControls(CopyCrcCheckBox.GetHashCode) = True
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub SourceAccessChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        ' Combo index order is 0 = Read, 1 = ReadWrite, 2 = Write. A saved AccessMode outside
+        ' these three matches no Case, and the slot keeps its earlier value.
+        Select Case setari_backup_parametrii_initiali.parametrii_copiere.parametrii_stream_sursa.AccessMode
+            Case Is = FileAccess.Read
+                If acces_fisire_sursa_ComboBox.SelectedIndex = 0 Then
+                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = False
+                Else
+                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = True
+                End If
+            Case Is = FileAccess.ReadWrite
+                If acces_fisire_sursa_ComboBox.SelectedIndex = 1 Then
+                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = False
+                Else
+                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = True
+                End If
+            Case Is = FileAccess.Write
+                If acces_fisire_sursa_ComboBox.SelectedIndex = 2 Then
+                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = False
+                Else
+                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = True
+                End If
+        End Select
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub SourceShareChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        ' Index order is 0 = Read, 1 = ReadWrite, 2 = Write. A saved ShareMode such as None or
+        ' Delete matches no Case, and the slot is left as it was.
+        Select Case setari_backup_parametrii_initiali.parametrii_copiere.parametrii_stream_sursa.ShareMode
+            Case Is = FileShare.Read
+                If ComboBox01.SelectedIndex = 0 Then
+                    _changedControls(ComboBox01.GetHashCode) = False
+                Else
+                    _changedControls(ComboBox01.GetHashCode) = True
+                End If
+            Case Is = FileShare.ReadWrite
+                If ComboBox01.SelectedIndex = 1 Then
+                    _changedControls(ComboBox01.GetHashCode) = False
+                Else
+                    _changedControls(ComboBox01.GetHashCode) = True
+                End If
+            Case Is = FileShare.Write
+                If ComboBox01.SelectedIndex = 2 Then
+                    _changedControls(ComboBox01.GetHashCode) = False
+                Else
+                    _changedControls(ComboBox01.GetHashCode) = True
+                End If
+        End Select
+        RefreshApplyButton()
+    End Sub
+    Private Sub ShowHelpHint15(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382316268)
+    End Sub
+    Private Sub ShowHelpHint16(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382316348)
+    End Sub
+    Private Sub ShowHelpHint17(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382314507)
+    End Sub
+    Private Sub ShowHelpHint18(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382314809)
+    End Sub
+    Private Sub ShowHelpHint19(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382315402)
+    End Sub
+    Private Sub ShowHelpHint20(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382315503)
+    End Sub
+    Private Sub CompressionLevelChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.parametrii_zip.nivel_compresie <> TrackBar01.Value Then
+            _changedControls(TrackBar01.GetHashCode) = True
+        Else
+            _changedControls(TrackBar01.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+    ''' <summary>
+    ''' RadioButton03 is the no-password choice, and Cu_Parola_Optiuni_Arhivare_CheckBox is the
+    ''' with-password one. Label17 always follows whether parola_zip_noua is empty.
+    ''' </summary>
+    Public Sub Fara_parola_RadioButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If My.Forms.Principal_Form.parola_zip_noua = String.Empty Then
+            status_parola(False)
+        Else
+            status_parola(True)
+        End If
+        If RadioButton03.Checked = True Then
+            Optiuni_arhivare_SchimbaParola_Button.Enabled = False
+            Label17.Visible = False
+
+            ' Choosing no password counts as a change only when a new archive password is
+            ' pending. The checkbox slot is always cleared, so the pair adds at most one flag.
+            If My.Forms.Principal_Form.parola_zip_noua = String.Empty Then
+                _changedControls(Me.RadioButton03.GetHashCode) = False
+                _changedControls(Me.Cu_Parola_Optiuni_Arhivare_CheckBox.GetHashCode) = False
+            Else
+                _changedControls(Me.RadioButton03.GetHashCode) = True
+                _changedControls(Me.Cu_Parola_Optiuni_Arhivare_CheckBox.GetHashCode) = False
+            End If
+        Else
+            Optiuni_arhivare_SchimbaParola_Button.Enabled = True
+        End If
+        RefreshApplyButton()
+    End Sub
+    Private Sub PasswordModeChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If My.Forms.Principal_Form.parola_zip_noua = String.Empty Then
+            status_parola(False)
+        Else
+            status_parola(True)
+        End If
+        If Cu_Parola_Optiuni_Arhivare_CheckBox.Checked = True Then 'with password
+            Optiuni_arhivare_SchimbaParola_Button.Enabled = True
+        Else
+            Optiuni_arhivare_SchimbaParola_Button.Enabled = False
+        End If
+
+        ' The with-password box checked with no pending password is treated as unchanged.
+        ' Every other case, including the box being unchecked, flags the checkbox and shows
+        ' Label17.
+        If Cu_Parola_Optiuni_Arhivare_CheckBox.Checked = True And My.Forms.Principal_Form.parola_zip_noua = String.Empty Then
+            _changedControls(Me.Cu_Parola_Optiuni_Arhivare_CheckBox.GetHashCode) = False
+            _changedControls(Me.RadioButton03.GetHashCode) = False
+        Else
+            Label17.Visible = True
+            _changedControls(Me.Cu_Parola_Optiuni_Arhivare_CheckBox.GetHashCode) = True
+            _changedControls(Me.RadioButton03.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+    ''' <summary>
+    ''' This sets the initial archive password option from parola_zip_noua. An empty string
+    ''' selects the no-password button and disables the change-password button.
+    ''' </summary>
+    Sub seteaza_optiuni_Arhivare()
+        If My.Forms.Principal_Form.parola_zip_noua = String.Empty Then 'without password
+            Me.RadioButton03.Checked = True
+            Optiuni_arhivare_SchimbaParola_Button.Enabled = False
+            status_parola(False)
+        Else
+            Me.Cu_Parola_Optiuni_Arhivare_CheckBox.Checked = True
+            Optiuni_arhivare_SchimbaParola_Button.Enabled = True
+            status_parola(True)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' This only picks the Label17 text. It does not change visibility or any flag.
+    ''' </summary>
+    Sub status_parola(ByVal cu_parola As Boolean)
+        If cu_parola = True Then
+            Label17.Text = StringTable.LookupString(382315334)
+        Else
+            Label17.Text = StringTable.LookupString(382315355)
+        End If
+    End Sub
+    Private Sub TempFolderChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        ' The flag is computed from the checkbox and path as they stand before the folder
+        ' dialog below runs. A folder picked in that dialog is not part of this comparison.
+        If setari_backup_parametrii_initiali.parametrii_zip.implicit_cale_fisier_temp = GetCheckBox56.Checked And setari_backup_parametrii_initiali.parametrii_zip.cale_fisier_temp = GetTextBox55.Text Then
+            _changedControls(Me.GetCheckBox56.GetHashCode) = False
+        Else
+            _changedControls(Me.GetCheckBox56.GetHashCode) = True
+        End If
+
+        ' Checked means the default temp folder is used, so the custom path is hidden and
+        ' emptied.
+        If GetCheckBox56.Checked = True Then
+            GetTextBox55.Visible = False
+            GetTextBox55.Text = String.Empty
+        Else
+            Dim folderBrowser As New FolderBrowserDialog
+            ' Show the FolderBrowserDialog.
+
+            folderBrowser.Description = StringTable.LookupString(382315385)
+            Dim DialogResult_folderBrowser As DialogResult = folderBrowser.ShowDialog()
+            If DialogResult_folderBrowser = Windows.Forms.DialogResult.OK Then
+                GetTextBox55.Text = folderBrowser.SelectedPath
+                GetTextBox55.Visible = True
+            Else
+                ' Cancelling the dialog falls back to the default folder and returns before
+                ' RefreshApplyButton.
+                GetCheckBox56.Checked = True
+                GetTextBox55.Text = String.Empty
+                Exit Sub
+            End If
+        End If
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub ZipFreeSpaceKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+        ' This is a textual comparison like the copy free-space box. Leading zeros count as a
+        ' change, and surrounding spaces do not.
+        If setari_backup_parametrii_initiali.parametrii_zip.marja_spatiu_liber_pe_disc_MB.ToString <> TextBox06.Text.Trim Then
+            _changedControls(TextBox06.GetHashCode) = True
+        Else
+            _changedControls(TextBox06.GetHashCode) = False
+        End If
+        RefreshApplyButton()
+    End Sub
+    Private Sub ZipDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs)
+        If TextBox06.Text = String.Empty Then
+            TextBox06.Text = StringTable.LookupString(382298173)
+        End If
+    End Sub
+    Private Sub ZipSourceAccessChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        ' This uses the same 0/1/2 index-to-FileAccess mapping as SourceAccessChanged, but for
+        ' the archive source stream.
+        Select Case setari_backup_parametrii_initiali.parametrii_zip.parametrii_stream_sursa.AccessMode
+            Case Is = FileAccess.Read
+                If acces_fisire_arhiva_ComboBox.SelectedIndex = 0 Then
+                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = False
+                Else
+                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = True
+                End If
+            Case Is = FileAccess.ReadWrite
+                If acces_fisire_arhiva_ComboBox.SelectedIndex = 1 Then
+                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = False
+                Else
+                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = True
+                End If
+            Case Is = FileAccess.Write
+                If acces_fisire_arhiva_ComboBox.SelectedIndex = 2 Then
+                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = False
+                Else
+                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = True
+                End If
+        End Select
+        RefreshApplyButton()
+    End Sub
+
+    Private Sub ZipSourceShareChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        ' This uses the same 0/1/2 index-to-FileShare mapping as SourceShareChanged, but for
+        ' the archive source stream.
+        Select Case setari_backup_parametrii_initiali.parametrii_zip.parametrii_stream_sursa.ShareMode
+            Case Is = FileShare.Read
+                If ComboBox03.SelectedIndex = 0 Then
+                    _changedControls(ComboBox03.GetHashCode) = False
+                Else
+                    _changedControls(ComboBox03.GetHashCode) = True
+                End If
+            Case Is = FileShare.ReadWrite
+                If ComboBox03.SelectedIndex = 1 Then
+                    _changedControls(ComboBox03.GetHashCode) = False
+                Else
+                    _changedControls(ComboBox03.GetHashCode) = True
+                End If
+            Case Is = FileShare.Write
+                If ComboBox03.SelectedIndex = 2 Then
+                    _changedControls(ComboBox03.GetHashCode) = False
+                Else
+                    _changedControls(ComboBox03.GetHashCode) = True
+                End If
+        End Select
+        RefreshApplyButton()
+    End Sub
+
+    ''' <summary>
+    ''' The password dialog is modal, so PasswordModeChanged runs only after it closes and sees
+    ''' the new parola_zip_noua.
+    ''' </summary>
+    Private Sub OpenArchiveOptions(ByVal e As Object, ByVal [as] As EventArgs)
+        My.Forms.Parola_Arhiva_Form.ShowDialog()
+        PasswordModeChanged(e, [as])
+    End Sub
+    Private Sub ShowHelpHint21(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382313661)
+    End Sub
+    Private Sub ShowHelpHint22(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382313704)
+    End Sub
+    Private Sub ShowHelpHint23(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382313911)
+    End Sub
+    Private Sub ShowHelpHint24(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382314175)
+    End Sub
+    Private Sub ShowHelpHint25(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Left
+        TextBox03.Text = StringTable.LookupString(382314272)
+    End Sub
+    Private Sub ShowHelpHint26(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382312518)
+    End Sub
+    Private Sub ShowHelpHint27(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382312858)
+    End Sub
+    Private Sub FtpServerKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+        ' Only the trimmed text is compared, so added leading or trailing spaces are not a
+        ' change.
+        If setari_backup_parametrii_initiali.parametrii_ftp.server_ftp <> TextBox04.Text.Trim Then
+            _changedControls(TextBox04.GetHashCode) = True
+        Else
+            _changedControls(TextBox04.GetHashCode) = False
+        End If
+        ' UpdateButtonStates runs before RefreshApplyButton in every FTP handler, and that
+        ' order is kept throughout.
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpUserKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+        If setari_backup_parametrii_initiali.parametrii_ftp.utilizator <> TextBox02.Text.Trim Then
+            _changedControls(TextBox02.GetHashCode) = True
+        Else
+            _changedControls(TextBox02.GetHashCode) = False
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpPasswordButtonClick(ByVal e As Object, ByVal [as] As EventArgs)
+        TextBox03.TextAlign = HorizontalAlignment.Center
+        TextBox03.Text = StringTable.LookupString(382312956)
+        My.Forms.Parola_Ftp_Form.ShowDialog()
+        ' The status is set only when a password was entered. Closing the dialog with none
+        ' leaves the current FTP password status untouched.
+        If My.Forms.Principal_Form.parola_ftp_noua <> String.Empty Then
+            status_parola_ftp(True)
+        End If
+    End Sub
+    Private Sub FtpIdentifierKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+        If setari_backup_parametrii_initiali.parametrii_ftp.eticheta_identificare <> TextBox01.Text.Trim Then
+            _changedControls(TextBox01.GetHashCode) = True
+        Else
+            _changedControls(TextBox01.GetHashCode) = False
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpAnlunaziChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.parametrii_ftp.eticheta_anlunazi = GetCheckBox8.Checked Then
+            _changedControls(GetCheckBox8.GetHashCode) = False
+        Else
+            _changedControls(GetCheckBox8.GetHashCode) = True
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpTimeFormatChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.parametrii_ftp.eticheta_oraminute = eticheta_oraminute_CheckBox.Checked Then
+            _changedControls(eticheta_oraminute_CheckBox.GetHashCode) = False
+        Else
+            _changedControls(eticheta_oraminute_CheckBox.GetHashCode) = True
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpCrc32Changed(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.parametrii_ftp.crc32 = GetCheckBox27.Checked Then
+            _changedControls(GetCheckBox27.GetHashCode) = False
+        Else
+            _changedControls(GetCheckBox27.GetHashCode) = True
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpPassiveChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.parametrii_ftp.pasiv = GetCheckBox44.Checked Then
+            _changedControls(GetCheckBox44.GetHashCode) = False
+        Else
+            _changedControls(GetCheckBox44.GetHashCode) = True
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpTimeoutChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        ' The saved timeout is compared with the NumericUpDown's Decimal Value, and equal
+        ' numbers clear the flag.
+        If setari_backup_parametrii_initiali.parametrii_ftp.timeout = FtpTimeoutNumeric.Value Then
+            _changedControls(FtpTimeoutNumeric.GetHashCode) = False
+        Else
+            _changedControls(FtpTimeoutNumeric.GetHashCode) = True
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+    ''' <summary>
+    ''' The retry count and interval inputs, along with the three FTP labels, are enabled only
+    ''' while upload retry is on.
+    ''' </summary>
+    Private Sub FtpRetryUploadChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If FtpRetryUploadCheckBox.Checked = True Then
+            FtpRetryCountNumeric.Enabled = True
+            FtpRetryIntervalNumeric.Enabled = True
+            FtpUserLabel.Enabled = True
+            FtpServerLabel.Enabled = True
+            FtpPathLabel.Enabled = True
+        Else
+            FtpRetryCountNumeric.Enabled = False
+            FtpRetryIntervalNumeric.Enabled = False
+            FtpUserLabel.Enabled = False
+            FtpServerLabel.Enabled = False
+            FtpPathLabel.Enabled = False
+        End If
+        ' When the retry box matches the saved value, the count and interval slots are cleared
+        ' too, so edits made to them meanwhile stop counting. Otherwise only the checkbox slot
+        ' is set, and those two keep their flags.
+        If setari_backup_parametrii_initiali.parametrii_ftp.reincerca_upload = FtpRetryUploadCheckBox.Checked Then
+            _changedControls(FtpRetryUploadCheckBox.GetHashCode) = False
+            _changedControls(FtpRetryCountNumeric.GetHashCode) = False
+            _changedControls(FtpRetryIntervalNumeric.GetHashCode) = False
+        Else
+            _changedControls(FtpRetryUploadCheckBox.GetHashCode) = True
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpRetryCountChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.parametrii_ftp.nr_reincercari_upload = FtpRetryCountNumeric.Value Then
+            _changedControls(FtpRetryCountNumeric.GetHashCode) = False
+        Else
+            _changedControls(FtpRetryCountNumeric.GetHashCode) = True
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+    Private Sub FtpRetryIntervalChanged(ByVal e As Object, ByVal [as] As EventArgs)
+        If setari_backup_parametrii_initiali.parametrii_ftp.interval_astepare_reincercare_upload = FtpRetryIntervalNumeric.Value Then
+            _changedControls(FtpRetryIntervalNumeric.GetHashCode) = False
+        Else
+            _changedControls(FtpRetryIntervalNumeric.GetHashCode) = True
+        End If
+        UpdateButtonStates()
+        RefreshApplyButton()
+    End Sub
+
+End Class
