@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Threading
-Imports streamuri
+Imports WindowsApplication1.streamuri
 Partial Public Class Form1
     Inherits Form
 

@@ -4,10 +4,6 @@ Imports WindowsApplication1.Backup
 Partial Public Class Setari_Form
     Inherits System.Windows.Forms.Form
 
-    Dim _closeWithoutPrompt As Boolean
-    Dim _passwordCipher As Decryptor
-    Dim _sourceGuid As String
-    Dim _destinationGuid As String
 
     Private Sub SaveSettings()
         ' This is set on every save, whether or not any value actually differs.
