@@ -10,13 +10,13 @@ Public Class Inregistreaza_Form
             Me.Text = "ProductBackup - Inregistrare produs " + My.Application.Info.Version.ToString
             ' The name is saved upper-cased, so this check builds the key from the stored
             ' upper-cased owner name and the computer code.
-            If AppSettingsAccessor.GetSettings().licenta = SystemReports.BuildKeyForName(My.Forms.all.inter, AppSettingsAccessor.GetSettings().detinator_licenta) Then
+            If My.Settings.licenta = SystemReports.BuildKeyForName(My.Forms.Form1.inter, My.Settings.detinator_licenta) Then
                 LinkLabel1.Visible = False
                 Label1.Text = "Licenta dumneavoastra este deja valida."
                 Label.Text = "(produsul nu trebuie reinregistrat)"
-                nume_TextBox.Text = AppSettingsAccessor.GetSettings().detinator_licenta
+                nume_TextBox.Text = My.Settings.detinator_licenta
                 nume_TextBox.TabStop = False
-                licenta_TextBox.Text = AppSettingsAccessor.GetSettings().licenta
+                licenta_TextBox.Text = My.Settings.licenta
                 licenta_TextBox.ReadOnly = True
                 licenta_TextBox.TabStop = False
                 nume_TextBox.ReadOnly = True
@@ -31,7 +31,7 @@ Public Class Inregistreaza_Form
 
             ' Runs in both branches; if anything above throws, the computer code box stays empty
             ' and only the warning shows.
-            cod_unic_calculator_TextBox.Text = My.Forms.all.inter
+            cod_unic_calculator_TextBox.Text = My.Forms.Form1.inter
         Catch ex As Exception
             MessageBox.Show("Nu am putut determina codurile de inregistrare pentru ProductBackup - " & ex.Message, "Avertisment", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
@@ -42,10 +42,10 @@ Public Class Inregistreaza_Form
         ' The key is rebuilt from the computer code shown in the box, and all three values are
         ' trimmed before comparing.
         If licenta_TextBox.Text.Trim = SystemReports.BuildKeyForName(cod_unic_calculator_TextBox.Text.Trim, nume_TextBox.Text.Trim) Then
-            AppSettingsAccessor.GetSettings().licenta = licenta_TextBox.Text.Trim
-            AppSettingsAccessor.GetSettings().detinator_licenta = nume_TextBox.Text.Trim.ToUpper()
+            My.Settings.licenta = licenta_TextBox.Text.Trim
+            My.Settings.detinator_licenta = nume_TextBox.Text.Trim.ToUpper()
             MessageBox.Show("Produsul a fost inregistrat cu succes !", "Avertisment", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            My.Forms.all.Text = "v2"
+            My.Forms.Form1.Text = "v2"
             Me.Close()
         Else
             MessageBox.Show("Licenta nu este valida !", "Avertisment", MessageBoxButtons.OK, MessageBoxIcon.Error)

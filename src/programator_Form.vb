@@ -140,21 +140,21 @@ Public Class programator_Form
             ' they keep their last automatic values.
             If ManualRadioButton.Checked Then
                 'setam valoarea in settings.xml
-                AppConfigs.GetSettings().backup_manual = True
-                AppConfigs.GetSettings().rulare_automata = Nothing
-                AppConfigs.GetSettings().este_lansat_la_fiecare = 1
-                AppConfigs.GetSettings().luni = False
-                AppConfigs.GetSettings().marti = False
-                AppConfigs.GetSettings().miercuri = False
-                AppConfigs.GetSettings().joi = False
-                AppConfigs.GetSettings().vineri = False
-                AppConfigs.GetSettings().sambata = False
-                AppConfigs.GetSettings().duminica = False
+                My.Settings.backup_manual = True
+                My.Settings.rulare_automata = Nothing
+                My.Settings.este_lansat_la_fiecare = 1
+                My.Settings.luni = False
+                My.Settings.marti = False
+                My.Settings.miercuri = False
+                My.Settings.joi = False
+                My.Settings.vineri = False
+                My.Settings.sambata = False
+                My.Settings.duminica = False
                 ' Manual mode stores today's date without the time.
-                AppConfigs.GetSettings().Data_start = Date.Now.Date ' luam doar data dar nu si ora prin Date.Now.Date
-                AppConfigs.GetSettings().Trezeste_calculatorul = False
-                AppConfigs.GetSettings().inchide_calculatorul = CloseComputerCheckBox.Checked
-                AppConfigs.GetSettings().interval_inchidere = CloseComputerNumericUpDown.Value
+                My.Settings.Data_start = Date.Now.Date ' luam doar data dar nu si ora prin Date.Now.Date
+                My.Settings.Trezeste_calculatorul = False
+                My.Settings.inchide_calculatorul = CloseComputerCheckBox.Checked
+                My.Settings.interval_inchidere = CloseComputerNumericUpDown.Value
 
                 ' apel sa sterg task-ul din scheduler
                 Task_Scheduler_AddTask(True)
@@ -174,22 +174,22 @@ Public Class programator_Form
 
                         ' Reached only after the task was registered. If registration failed,
                         ' Eroare is True and the stored settings keep their previous values.
-                        AppConfigs.GetSettings().aplicatie_porneste_Automat = True
-                        AppConfigs.GetSettings().backup_manual = False
-                        AppConfigs.GetSettings().rulare_automata = AutomaticRunComboBox.SelectedIndex
-                        AppConfigs.GetSettings().ora_start = StartTimePicker.Value
-                        AppConfigs.GetSettings().este_lansat_la_fiecare = RunEveryNumericUpDown.Value
-                        AppConfigs.GetSettings().luni = MondayCheckBox.Checked
-                        AppConfigs.GetSettings().marti = TuesdayCheckBox.Checked
-                        AppConfigs.GetSettings().miercuri = WednesdayCheckBox.Checked
-                        AppConfigs.GetSettings().joi = ThursdayCheckBox.Checked
-                        AppConfigs.GetSettings().vineri = FridayCheckBox.Checked
-                        AppConfigs.GetSettings().sambata = SaturdayCheckBox.Checked
-                        AppConfigs.GetSettings().duminica = SundayCheckBox.Checked
-                        AppConfigs.GetSettings().Data_start = StartDatePicker.Value.Date   ' luam doar data, fara ora
-                        AppConfigs.GetSettings().Trezeste_calculatorul = WakeComputerCheckBox.Checked
-                        AppConfigs.GetSettings().inchide_calculatorul = CloseComputerCheckBox.Checked
-                        AppConfigs.GetSettings().interval_inchidere = CloseComputerNumericUpDown.Value
+                        My.Settings.aplicatie_porneste_Automat = True
+                        My.Settings.backup_manual = False
+                        My.Settings.rulare_automata = AutomaticRunComboBox.SelectedIndex
+                        My.Settings.ora_start = StartTimePicker.Value
+                        My.Settings.este_lansat_la_fiecare = RunEveryNumericUpDown.Value
+                        My.Settings.luni = MondayCheckBox.Checked
+                        My.Settings.marti = TuesdayCheckBox.Checked
+                        My.Settings.miercuri = WednesdayCheckBox.Checked
+                        My.Settings.joi = ThursdayCheckBox.Checked
+                        My.Settings.vineri = FridayCheckBox.Checked
+                        My.Settings.sambata = SaturdayCheckBox.Checked
+                        My.Settings.duminica = SundayCheckBox.Checked
+                        My.Settings.Data_start = StartDatePicker.Value.Date   ' luam doar data, fara ora
+                        My.Settings.Trezeste_calculatorul = WakeComputerCheckBox.Checked
+                        My.Settings.inchide_calculatorul = CloseComputerCheckBox.Checked
+                        My.Settings.interval_inchidere = CloseComputerNumericUpDown.Value
 
                     End If
                 End If
@@ -362,7 +362,7 @@ Public Class programator_Form
         Me.Text = "Programator"
         'setam initial/curent valorile pentru tip backup
 
-        If AppConfigs.GetSettings().backup_manual = True Then
+        If My.Settings.backup_manual = True Then
             'daca e manual atunci selectam button-ul manual si
 
             ManualRadioButton.Checked = True
@@ -371,49 +371,49 @@ Public Class programator_Form
             StartDatePicker.Value = Date.Now
         Else
             AutomaticRadioButton.Checked = True
-            StartTimePicker.Value = AppConfigs.GetSettings().ora_start
-            StartDatePicker.Value = AppConfigs.GetSettings().Data_start
+            StartTimePicker.Value = My.Settings.ora_start
+            StartDatePicker.Value = My.Settings.Data_start
         End If
 
         ' A stored value other than 0, 1 or 2 leaves the combo box with no selection
         ' (SelectedIndex -1). Actualizeaza_Tip_Rulare then changes nothing.
-        If AppConfigs.GetSettings().rulare_automata = 0 Then
+        If My.Settings.rulare_automata = 0 Then
 
             ' Setam tipul de rulare - zilnic, saptamanal sau la logare
             AutomaticRunComboBox.SelectedIndex = 0
-        ElseIf AppConfigs.GetSettings().rulare_automata = 1 Then
+        ElseIf My.Settings.rulare_automata = 1 Then
             AutomaticRunComboBox.SelectedIndex = 1
-        ElseIf AppConfigs.GetSettings().rulare_automata = 2 Then
+        ElseIf My.Settings.rulare_automata = 2 Then
             AutomaticRunComboBox.SelectedIndex = 2
         End If
         ' NumericUpDown.Value throws ArgumentOutOfRangeException outside Minimum..Maximum. Here
         ' the range is 1..100, since Maximum is left at the control default.
-        RunEveryNumericUpDown.Value = AppConfigs.GetSettings().este_lansat_la_fiecare
+        RunEveryNumericUpDown.Value = My.Settings.este_lansat_la_fiecare
 
 
         ' setam valorile controalelor CheckBox
 
-        MondayCheckBox.Checked = AppConfigs.GetSettings().luni
+        MondayCheckBox.Checked = My.Settings.luni
 
-        TuesdayCheckBox.Checked = AppConfigs.GetSettings().marti
+        TuesdayCheckBox.Checked = My.Settings.marti
 
-        WednesdayCheckBox.Checked = AppConfigs.GetSettings().miercuri
+        WednesdayCheckBox.Checked = My.Settings.miercuri
 
-        ThursdayCheckBox.Checked = AppConfigs.GetSettings().joi
+        ThursdayCheckBox.Checked = My.Settings.joi
 
-        FridayCheckBox.Checked = AppConfigs.GetSettings().vineri
+        FridayCheckBox.Checked = My.Settings.vineri
 
-        SaturdayCheckBox.Checked = AppConfigs.GetSettings().sambata
+        SaturdayCheckBox.Checked = My.Settings.sambata
 
-        SundayCheckBox.Checked = AppConfigs.GetSettings().duminica
+        SundayCheckBox.Checked = My.Settings.duminica
 
-        WakeComputerCheckBox.Checked = AppConfigs.GetSettings().Trezeste_calculatorul
+        WakeComputerCheckBox.Checked = My.Settings.Trezeste_calculatorul
 
-        CloseComputerCheckBox.Checked = AppConfigs.GetSettings().inchide_calculatorul
+        CloseComputerCheckBox.Checked = My.Settings.inchide_calculatorul
 
         ' The designer limits this control to 30..300, so a stored value outside that range throws
         ' here.
-        CloseComputerNumericUpDown.Value = AppConfigs.GetSettings().interval_inchidere
+        CloseComputerNumericUpDown.Value = My.Settings.interval_inchidere
 
         Panel()
 
@@ -517,16 +517,16 @@ Public Class programator_Form
 
             ' aplicatie_porneste_Automat is set only by an automatic save; a manual save leaves it
             ' as it was.
-            If AppConfigs.GetSettings().inchide_calculatorul Then
-                My.Forms.MainForm.trezire_inchidere_calculator_ToolStripMenuItem.Visible = True
+            If My.Settings.inchide_calculatorul Then
+                My.Forms.Form1.GetInfoLabel.Visible = True
             Else
-                My.Forms.MainForm.trezire_inchidere_calculator_ToolStripMenuItem.Visible = False
+                My.Forms.Form1.GetInfoLabel.Visible = False
             End If
 
-            If AppConfigs.GetSettings().aplicatie_porneste_Automat Then
-                My.Forms.MainForm.porneste_rezidual_repornit_calculator_ToolStripMenuItem.Visible = True
+            If My.Settings.aplicatie_porneste_Automat Then
+                My.Forms.Form1.GetHintLabel.Visible = True
             Else
-                My.Forms.MainForm.porneste_rezidual_repornit_calculator_ToolStripMenuItem.Visible = False
+                My.Forms.Form1.GetHintLabel.Visible = False
             End If
 
             Me.Close()
@@ -556,7 +556,7 @@ Public Class programator_Form
         If SettingsGroupBox Is Nothing Then Exit Sub
         Panel()
         If ManualRadioButton.Checked Then
-            If AppConfigs.GetSettings().backup_manual Then
+            If My.Settings.backup_manual Then
                 schimbari_valori(ManualRadioButton.GetHashCode()) = False
                 schimbari_valori(AutomaticRadioButton.GetHashCode()) = False
             Else
@@ -565,7 +565,7 @@ Public Class programator_Form
             End If
 
         Else
-            If Not AppConfigs.GetSettings().backup_manual Then
+            If Not My.Settings.backup_manual Then
                 schimbari_valori(AutomaticRadioButton.GetHashCode()) = False
                 schimbari_valori(ManualRadioButton.GetHashCode()) = False
             Else
@@ -586,7 +586,7 @@ Public Class programator_Form
     Private Sub tip_rulare_automata_ComboBox_SelectionChangeCommitted(sender As System.Object, e As System.EventArgs) Handles AutomaticRunComboBox.SelectionChangeCommitted
         ' Modificarile fiecarui control sunt retinute intr-un hashtable, cu hashcode-ul controlului drept cheie.
         ' Intrarea este adaugata daca nu exista sau actualizata daca exista deja.
-        Select Case AppConfigs.GetSettings().rulare_automata
+        Select Case My.Settings.rulare_automata
             Case 0
 
                 If AutomaticRunComboBox.SelectedIndex = 0 Then
@@ -632,10 +632,10 @@ Public Class programator_Form
         ' Se retine in hashtable daca ora difera de cea salvata
         Dim date_picker_afisat_catre_utilizator As DateTime
         ' sunt doar orele si minutele dar la data actuala
-        date_picker_afisat_catre_utilizator = AppConfigs.GetSettings().ora_start
+        date_picker_afisat_catre_utilizator = My.Settings.ora_start
         If date_picker_afisat_catre_utilizator.Hour <> StartTimePicker.Value.Hour Or _
-            AppConfigs.GetSettings().ora_start.Minute <> StartTimePicker.Value.Minute Or _
-            AppConfigs.GetSettings().ora_start.Second <> StartTimePicker.Value.Second Then
+            My.Settings.ora_start.Minute <> StartTimePicker.Value.Minute Or _
+            My.Settings.ora_start.Second <> StartTimePicker.Value.Second Then
             schimbari_valori(StartTimePicker.GetHashCode()) = True
         Else
 
@@ -649,7 +649,7 @@ Public Class programator_Form
     Private Sub ruleaza_la_fiecare_NumericUpDown_ValueChanged(sender As System.Object, e As System.EventArgs) Handles RunEveryNumericUpDown.ValueChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().este_lansat_la_fiecare <> RunEveryNumericUpDown.Value Then
+        If My.Settings.este_lansat_la_fiecare <> RunEveryNumericUpDown.Value Then
             schimbari_valori(RunEveryNumericUpDown.GetHashCode()) = True
         Else
             schimbari_valori(RunEveryNumericUpDown.GetHashCode()) = False
@@ -665,7 +665,7 @@ Public Class programator_Form
     Private Sub Luni_CheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles MondayCheckBox.CheckedChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().luni <> MondayCheckBox.Checked Then
+        If My.Settings.luni <> MondayCheckBox.Checked Then
             schimbari_valori(MondayCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(MondayCheckBox.GetHashCode()) = False
@@ -677,7 +677,7 @@ Public Class programator_Form
     Private Sub Marti_CheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles TuesdayCheckBox.CheckedChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().marti <> TuesdayCheckBox.Checked Then
+        If My.Settings.marti <> TuesdayCheckBox.Checked Then
             schimbari_valori(TuesdayCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(TuesdayCheckBox.GetHashCode()) = False
@@ -689,7 +689,7 @@ Public Class programator_Form
     Private Sub Miercuri_CheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles WednesdayCheckBox.CheckedChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().miercuri <> WednesdayCheckBox.Checked Then
+        If My.Settings.miercuri <> WednesdayCheckBox.Checked Then
             schimbari_valori(WednesdayCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(WednesdayCheckBox.GetHashCode()) = False
@@ -701,7 +701,7 @@ Public Class programator_Form
     Private Sub Joi_CheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles ThursdayCheckBox.CheckedChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().joi <> ThursdayCheckBox.Checked Then
+        If My.Settings.joi <> ThursdayCheckBox.Checked Then
             schimbari_valori(ThursdayCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(ThursdayCheckBox.GetHashCode()) = False
@@ -713,7 +713,7 @@ Public Class programator_Form
     Private Sub Vineri_CheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles FridayCheckBox.CheckedChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().vineri <> FridayCheckBox.Checked Then
+        If My.Settings.vineri <> FridayCheckBox.Checked Then
             schimbari_valori(FridayCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(FridayCheckBox.GetHashCode()) = False
@@ -725,7 +725,7 @@ Public Class programator_Form
     Private Sub Sambata_CheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles SaturdayCheckBox.CheckedChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().sambata <> SaturdayCheckBox.Checked Then
+        If My.Settings.sambata <> SaturdayCheckBox.Checked Then
             schimbari_valori(SaturdayCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(SaturdayCheckBox.GetHashCode()) = False
@@ -738,7 +738,7 @@ Public Class programator_Form
     Private Sub Duminica_CheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles SundayCheckBox.CheckedChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().duminica <> SundayCheckBox.Checked Then
+        If My.Settings.duminica <> SundayCheckBox.Checked Then
             schimbari_valori(SundayCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(SundayCheckBox.GetHashCode()) = False
@@ -786,10 +786,10 @@ Public Class programator_Form
 
         Dim date_picker_afisat_catre_utilizator As DateTime
 
-        date_picker_afisat_catre_utilizator = AppConfigs.GetSettings().Data_start
+        date_picker_afisat_catre_utilizator = My.Settings.Data_start
         If date_picker_afisat_catre_utilizator.Day <> StartDatePicker.Value.Day Or _
-            AppConfigs.GetSettings().Data_start.Month <> StartDatePicker.Value.Month Or _
-            AppConfigs.GetSettings().Data_start.Year <> StartDatePicker.Value.Year Then
+            My.Settings.Data_start.Month <> StartDatePicker.Value.Month Or _
+            My.Settings.Data_start.Year <> StartDatePicker.Value.Year Then
             schimbari_valori(StartDatePicker.GetHashCode()) = True
         Else
 
@@ -802,7 +802,7 @@ Public Class programator_Form
     Private Sub Trezeste_calculatorul_CheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles WakeComputerCheckBox.CheckedChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().Trezeste_calculatorul <> WakeComputerCheckBox.Checked Then
+        If My.Settings.Trezeste_calculatorul <> WakeComputerCheckBox.Checked Then
             schimbari_valori(WakeComputerCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(WakeComputerCheckBox.GetHashCode()) = False
@@ -826,7 +826,7 @@ Public Class programator_Form
             CancelButton.Enabled = False
         End If
 
-        If AppConfigs.GetSettings().inchide_calculatorul <> CloseComputerCheckBox.Checked Then
+        If My.Settings.inchide_calculatorul <> CloseComputerCheckBox.Checked Then
             schimbari_valori(CloseComputerCheckBox.GetHashCode()) = True
         Else
             schimbari_valori(CloseComputerCheckBox.GetHashCode()) = False
@@ -856,7 +856,7 @@ Public Class programator_Form
     Private Sub inchide_calculatorul_NumericUpDown_ValueChanged(sender As System.Object, e As System.EventArgs) Handles CloseComputerNumericUpDown.ValueChanged
         ' Se retine in hashtable daca valoarea difera de cea salvata
 
-        If AppConfigs.GetSettings().interval_inchidere <> CloseComputerNumericUpDown.Value Then
+        If My.Settings.interval_inchidere <> CloseComputerNumericUpDown.Value Then
             schimbari_valori(CloseComputerNumericUpDown.GetHashCode()) = True
         Else
             schimbari_valori(CloseComputerNumericUpDown.GetHashCode()) = False

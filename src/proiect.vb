@@ -32,9 +32,9 @@ Public NotInheritable Class proiect
 
         ' The StartupConfig key wins; the AppDefaults key is read only when the first one is
         ' missing.
-        If KeyExists(StartupConfig.cy) Then
-            data1 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), StartupConfig.cy & LookupString(382281184)), StartupConfig.cz, LookupString(382298173)).ToString))
-            data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), StartupConfig.cy & LookupString(382281184)), StartupConfig.da, LookupString(382298173)).ToString))
+        If KeyExists(StartupConfig.Setting1) Then
+            data1 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), StartupConfig.Setting1 & LookupString(382281184)), StartupConfig.Setting2, LookupString(382298173)).ToString))
+            data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), StartupConfig.Setting1 & LookupString(382281184)), StartupConfig.Setting3, LookupString(382298173)).ToString))
             ' Days left counts from the first-run date. First run 10 days ago with a 30-day period
             ' gives 20; after day 30 it goes negative.
             zile = DateAndTime.DateDiff(DateInterval.Day, DateTime.Today, CDate(data1.AddDays(nr_zile_valabil)))
@@ -44,10 +44,10 @@ Public NotInheritable Class proiect
 
         Else
 
-            If (KeyExists(AppDefaults.di)) Then
+            If (KeyExists(AppDefaults.Default1)) Then
 
-                data1 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), AppDefaults.di & LookupString(382281184)), AppDefaults.dj, LookupString(382298173)).ToString))
-                data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), AppDefaults.di & LookupString(382281184)), AppDefaults.dk, LookupString(382298173)).ToString))
+                data1 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), AppDefaults.Default1 & LookupString(382281184)), AppDefaults.Default2, LookupString(382298173)).ToString))
+                data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), AppDefaults.Default1 & LookupString(382281184)), AppDefaults.Default3, LookupString(382298173)).ToString))
                 zile = DateAndTime.DateDiff(DateInterval.Day, DateTime.Today, CDate(data1.AddDays(nr_zile_valabil)))
 
                 gata = IsExpired()
@@ -76,22 +76,22 @@ Public NotInheritable Class proiect
 
         ' Both keys missing or both present rewrites both. When only one exists, only that one is
         ' updated and the missing one is not recreated.
-        If (Not KeyExists(StartupConfig.cy) And Not KeyExists(AppDefaults.di)) Or (KeyExists(StartupConfig.cy) And KeyExists(AppDefaults.di)) Then
+        If (Not KeyExists(StartupConfig.Setting1) And Not KeyExists(AppDefaults.Default1)) Or (KeyExists(StartupConfig.Setting1) And KeyExists(AppDefaults.Default1)) Then
 
-            WriteDateKey(StartupConfig.cy, StartupConfig.cz, StartupConfig.da, StartupConfig.dc, decript.cr(Date.Now.ToString(LookupString(382213239))))
-            WriteDateKey(AppDefaults.di, AppDefaults.dj, AppDefaults.dk, AppDefaults.dm, decript.cr(Date.Now.ToString(LookupString(382213239))))
-            data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), StartupConfig.cy & LookupString(382281184)), StartupConfig.da, LookupString(382298173)).ToString))
-
-
-        ElseIf Not KeyExists(StartupConfig.cy) And KeyExists(AppDefaults.di) Then
-
-            WriteDateKey(AppDefaults.di, AppDefaults.dj, AppDefaults.dk, AppDefaults.dm, decript.cr(Date.Now.ToString(LookupString(382213239))))
-            data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), AppDefaults.di & LookupString(382281184)), AppDefaults.dk, LookupString(382298173)).ToString))
+            WriteDateKey(StartupConfig.Setting1, StartupConfig.Setting2, StartupConfig.Setting3, StartupConfig.Setting5, decript.cr(Date.Now.ToString(LookupString(382213239))))
+            WriteDateKey(AppDefaults.Default1, AppDefaults.Default2, AppDefaults.Default3, AppDefaults.Default5, decript.cr(Date.Now.ToString(LookupString(382213239))))
+            data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), StartupConfig.Setting1 & LookupString(382281184)), StartupConfig.Setting3, LookupString(382298173)).ToString))
 
 
-        ElseIf KeyExists(StartupConfig.cy) And Not KeyExists(AppDefaults.di) Then
-            WriteDateKey(StartupConfig.cy, StartupConfig.cz, StartupConfig.da, StartupConfig.dc, decript.cr(Date.Now.ToString(LookupString(382213239))))
-            data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), StartupConfig.cy & LookupString(382281184)), StartupConfig.da, LookupString(382298173)).ToString))
+        ElseIf Not KeyExists(StartupConfig.Setting1) And KeyExists(AppDefaults.Default1) Then
+
+            WriteDateKey(AppDefaults.Default1, AppDefaults.Default2, AppDefaults.Default3, AppDefaults.Default5, decript.cr(Date.Now.ToString(LookupString(382213239))))
+            data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), AppDefaults.Default1 & LookupString(382281184)), AppDefaults.Default3, LookupString(382298173)).ToString))
+
+
+        ElseIf KeyExists(StartupConfig.Setting1) And Not KeyExists(AppDefaults.Default1) Then
+            WriteDateKey(StartupConfig.Setting1, StartupConfig.Setting2, StartupConfig.Setting3, StartupConfig.Setting5, decript.cr(Date.Now.ToString(LookupString(382213239))))
+            data2 = Convert.ToDateTime(decript.cs(My.Computer.Registry.GetValue(System.IO.Path.Combine(LookupString(382213215), StartupConfig.Setting1 & LookupString(382281184)), StartupConfig.Setting3, LookupString(382298173)).ToString))
 
         End If
 

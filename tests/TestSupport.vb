@@ -1,0 +1,172 @@
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' What the test files share: a main window behind the start-up check, temporary folders, calls
+''' to private members, and an answerer for the message boxes and dialogs the code opens.
+''' </summary>
+Public Module TestSupport
+
+    ''' <summary>A main window whose Shown event, and so the start-up integrity check, never runs.</summary>
+    Public Class TestForm1
+        Inherits WindowsApplication1.Form1
+
+        Protected Overrides Sub OnShown(ByVal e As EventArgs)
+        End Sub
+    End Class
+
+    Public ReadOnly Property Settings As WindowsApplication1.My.MySettings
+        Get
+            Return WindowsApplication1.My.MySettings.Default
+        End Get
+    End Property
+
+    Public Function NewTempFolder() As String
+        Dim cale As String = Path.Combine(Path.GetTempPath(), "wa1-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(cale)
+        Return cale
+    End Function
+
+    ''' <summary>
+    ''' Creates the main window with its program, settings and log folders under root, its handle
+    ''' made, and InitializeApplication not yet called.
+    ''' </summary>
+    Public Function CreateMainForm(ByVal root As String) As TestForm1
+        Settings.aplicatie_cale_Fisier_Log = String.Empty
+        Dim f As New TestForm1
+        Dim aplicatie As String = Path.Combine(root, "app")
+        Directory.CreateDirectory(aplicatie)
+        f.cale_aplicatie = aplicatie
+        f.cale_fisiere_Setari = Path.Combine(root, "settings")
+        Dim h As IntPtr = f.Handle
+        Return f
+    End Function
+
+    ''' <summary>CreateMainForm, then the start-up that runs behind the check.</summary>
+    Public Function StartMainForm(ByVal root As String) As TestForm1
+        Dim f As TestForm1 = CreateMainForm(root)
+        Using New DialogAnswerer()
+            CallPrivate(f, "InitializeApplication")
+        End Using
+        Return f
+    End Function
+
+    Private Function FindMethod(ByVal t As Type, ByVal name As String, ByVal args As Object()) As MethodInfo
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
+        While t IsNot Nothing
+            For Each m As MethodInfo In t.GetMethods(flags)
+                If String.Equals(m.Name, name, StringComparison.OrdinalIgnoreCase) AndAlso m.GetParameters().Length = args.Length Then Return m
+            Next
+            t = t.BaseType
+        End While
+        Throw New MissingMethodException(name)
+    End Function
+
+    ''' <summary>Calls a member of any visibility; target may be a Type for a Shared member.</summary>
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args As Object()) As Object
+        Dim t As Type = If(TypeOf target Is Type, DirectCast(target, Type), target.GetType())
+        Dim instanta As Object = If(TypeOf target Is Type, Nothing, target)
+        Try
+            Return FindMethod(t, name, args).Invoke(instanta, args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Private Function FindField(ByVal t As Type, ByVal name As String) As FieldInfo
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly Or BindingFlags.IgnoreCase
+        While t IsNot Nothing
+            Dim f As FieldInfo = t.GetField(name, flags)
+            If f IsNot Nothing Then Return f
+            t = t.BaseType
+        End While
+        Throw New MissingFieldException(name)
+    End Function
+
+    Public Function GetField(ByVal target As Object, ByVal name As String) As Object
+        Dim t As Type = If(TypeOf target Is Type, DirectCast(target, Type), target.GetType())
+        Return FindField(t, name).GetValue(If(TypeOf target Is Type, Nothing, target))
+    End Function
+
+    Public Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        Dim t As Type = If(TypeOf target Is Type, DirectCast(target, Type), target.GetType())
+        FindField(t, name).SetValue(If(TypeOf target Is Type, Nothing, target), value)
+    End Sub
+
+    ''' <summary>Runs the message loop until the condition holds or the time runs out.</summary>
+    Public Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 30000) As Boolean
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < timeoutMs
+            Application.DoEvents()
+            If condition() Then Return True
+            Thread.Sleep(20)
+        End While
+        Return condition()
+    End Function
+
+    ''' <summary>
+    ''' A DialogAnswerer handler that answers a folder dialog (FolderBrowserDialog) with the folder and
+    ''' a file dialog (OpenFileDialog) with the file, and leaves other windows to the default answer.
+    ''' </summary>
+    Public Function Choose(ByVal cale As String) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   Dim fl As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+                   Dim camp As FieldInfo = f.GetType().GetField("owner", fl)
+                   If camp Is Nothing Then Return False
+                   Dim dialog As Object = camp.GetValue(f)
+                   If TypeOf dialog Is FolderBrowserDialog Then
+                       DirectCast(dialog, FolderBrowserDialog).SelectedPath = cale
+                       Return False
+                   End If
+                   If TypeOf dialog Is FileDialog Then
+                       DirectCast(GetType(FileDialog).GetField("fileNameComboBox", fl).GetValue(dialog), ComboBox).Text = cale
+                       DirectCast(GetType(FileDialog).GetField("openSaveButton", fl).GetValue(dialog), Button).PerformClick()
+                       Return True
+                   End If
+                   Return False
+               End Function
+    End Function
+
+    ''' <summary>
+    ''' While it lives, every modal window (message box or dialog) that opens on this thread is
+    ''' handed to the handler, if any, and, unless the handler returns True, closed with the answer.
+    ''' The title and text of each one are kept in Seen.
+    ''' </summary>
+    Public NotInheritable Class DialogAnswerer
+        Implements IDisposable
+
+        Public ReadOnly Seen As New List(Of Form)
+        Private ReadOnly _answer As DialogResult
+        Private ReadOnly _handler As Func(Of Form, Boolean)
+        Private ReadOnly _timer As New System.Windows.Forms.Timer
+        Private ReadOnly _handled As New HashSet(Of Form)
+
+        Public Sub New(Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal handler As Func(Of Form, Boolean) = Nothing)
+            _answer = answer
+            _handler = handler
+            _timer.Interval = 50
+            AddHandler _timer.Tick, AddressOf Tick
+            _timer.Start()
+        End Sub
+
+        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If f.Modal AndAlso f.Visible AndAlso Not _handled.Contains(f) Then
+                    _handled.Add(f)
+                    Seen.Add(f)
+                    If _handler Is Nothing OrElse Not _handler(f) Then
+                        f.DialogResult = _answer
+                    End If
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Stop()
+            _timer.Dispose()
+        End Sub
+    End Class
+
+End Module
