@@ -1,14 +1,11 @@
 ''' <summary>
-''' What Form1.StartBackup is asked to add: one folder (Folder), a folder chosen in the loop that
-''' adds several (Ftp), a file (Fisier), a known folder (Reinnoire_setari_Backup), or the other
-''' requests its callers make.
+''' What Form1.StartBackup is asked to add: one folder chosen in a dialog (Folder), a folder chosen
+''' in the loop that adds several (Ftp), a file (Fisier), or a known folder whose path the caller
+''' passes (Reinnoire_setari_Backup, used by the special-folder menu items).
 ''' </summary>
 Public Enum ActionKind
     Ftp
-    Local
-    Network
     Folder
     Fisier
     Reinnoire_setari_Backup
-    Vector_goleste
 End Enum

@@ -75,9 +75,9 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
     ''' <summary>
     ''' The writer is open only while RunBackup writes the log; after it is closed, the field still
-    ''' holds the closed writer.
+    ''' holds the closed writer, which is not saved with the list.
     ''' </summary>
-    Private log As StreamWriter
+    <NonSerialized()> Private log As StreamWriter
     ''' <summary>
     ''' Collects simulation messages between the start of SimulateBackup and raport_final_simulare;
     ''' it is emptied after each report.
@@ -151,7 +151,8 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
     <Serializable()> _
     Public NotInheritable Class unitatate_retea
-        Private _unitate As DriveInfo
+        <NonSerialized()> Private _unitate As DriveInfo
+        Private _nume_unitate As String
         Private _utilizator As String
         Private _parola As String
         Private _persistent As Boolean
@@ -162,11 +163,13 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
         End Sub
 
         Public Function GetDrive() As DriveInfo
+            If _unitate Is Nothing And _nume_unitate IsNot Nothing Then _unitate = New DriveInfo(_nume_unitate)
             Return _unitate
         End Function
 
         Public Sub SetDrive(ByVal value As DriveInfo)
             _unitate = value
+            If value IsNot Nothing Then _nume_unitate = value.Name
         End Sub
 
         Public Function GetUser() As String
@@ -245,7 +248,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
         Me.SetCurrentItem(0)
         Me.SetGroupIndex(0)
 
-        Me.SourceDirectory = director
+        Me.SourceDirectory(director)
         Me.SetIsDirectory(True)
         Me.param_backup = param
 
@@ -290,7 +293,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
         Me.SetCurrentItem(0)
         Me.SetGroupIndex(0)
 
-        Me.SourceFile = fisier
+        Me.SourceFile(fisier)
         Me.SetIsDirectory(False)
         Me.param_backup = param
 
@@ -521,8 +524,8 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                 log.WriteLine("INFORMATII DESPRE BACKUP MANAGER")
 
                 ' An empty location setting is logged as "Locatie: Nespecificat".
-                If AppSettingsAccessor.GetSettings().aplicatie_descriere_locatie <> String.Empty Then
-                    log.WriteLine(AppSettingsAccessor.GetSettings().aplicatie_descriere_locatie)
+                If My.Settings.aplicatie_descriere_locatie <> String.Empty Then
+                    log.WriteLine(My.Settings.aplicatie_descriere_locatie)
                 Else
                     log.WriteLine("Locatie: Nespecificat")
                 End If
@@ -533,7 +536,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                 log.WriteLine("-------------------------------------------")
                 log.WriteLine("INFORMATII PARAMETRII")
 
-                If AppSettingsAccessor.GetSettings().inchide_calculatorul Then
+                If My.Settings.inchide_calculatorul Then
                     log.WriteLine("Inchide calculatorul dupa terminarea backup-ului")
                 End If
 
@@ -548,24 +551,24 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
                 ' The mail options are tested in this order, and only the first one that is true
                 ' is logged.
-                If AppSettingsAccessor.GetSettings().mail_trimite Then
+                If My.Settings.mail_trimite Then
                     log.WriteLine("Trimite mesaj prin e-mail daca backup-ul este reusit")
 
-                ElseIf AppSettingsAccessor.GetSettings().mail_nu_trimite Then
+                ElseIf My.Settings.mail_nu_trimite Then
                     log.WriteLine("Nu trimite mesaj prin e-mail")
 
-                ElseIf AppSettingsAccessor.GetSettings().mail_eroare Then
+                ElseIf My.Settings.mail_eroare Then
                     log.WriteLine("Trimite mesaj prin e-mail doar pentru backup-urile care au terminat cu eroare")
 
-                ElseIf AppSettingsAccessor.GetSettings().mail_eroare_atentionari Then
+                ElseIf My.Settings.mail_eroare_atentionari Then
                     log.WriteLine("Trimite mesaj prin e-mail pentru backup-urile care au terminat cu erori sau cu atentionari")
 
                 End If
 
                 ' The log-attachment line is left out entirely when mail sending is switched off.
-                If Me.param_backup.trimite_fisier_log_mail And Not AppSettingsAccessor.GetSettings().mail_nu_trimite Then
+                If Me.param_backup.trimite_fisier_log_mail And Not My.Settings.mail_nu_trimite Then
                     log.WriteLine("Trimite fisier log prin e-mail cand trimite mesaj")
-                ElseIf AppSettingsAccessor.GetSettings().mail_nu_trimite Then
+                ElseIf My.Settings.mail_nu_trimite Then
                 Else
                     log.WriteLine("Nu trimite fisier log prin e-mail cand trimite mesaj")
                 End If
@@ -582,7 +585,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                     log.WriteLine("Nu se afiseaza fereastra Atentionari")
                 End If
 
-                If AppSettingsAccessor.GetSettings().aplicatie_afis_mesaj_eroare Then
+                If My.Settings.aplicatie_afis_mesaj_eroare Then
                     log.WriteLine("Se afiseaza automat mesajul de eroare cu detalii despre eroarea aparuta in backup")
                 Else
                     log.WriteLine("Nu se afiseaza automat mesajul de eroare cu detalii despre eroarea aparuta in backup")
@@ -644,15 +647,15 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                                 log.WriteLine("Verifica numai biti care se presupune ca au fost modificati")
                             End If
 
-                            If Me.param_backup.parametrii_copiere.parametrii_stream_sursa.access = FileAccess.Read Then
+                            If Me.param_backup.parametrii_copiere.parametrii_stream_sursa.GetFileAccess() = FileAccess.Read Then
                                 log.WriteLine("Deschide fisierele in modul FileAccess.Read")
-                            ElseIf Me.param_backup.parametrii_copiere.parametrii_stream_sursa.access = FileAccess.ReadWrite Then
+                            ElseIf Me.param_backup.parametrii_copiere.parametrii_stream_sursa.GetFileAccess() = FileAccess.ReadWrite Then
                                 log.WriteLine("Deschide fisierele in modul FileAccess.ReadWrite")
                             End If
 
-                            If Me.param_backup.parametrii_copiere.parametrii_stream_sursa.share = FileShare.Read Then
+                            If Me.param_backup.parametrii_copiere.parametrii_stream_sursa.GetFileShare() = FileShare.Read Then
                                 log.WriteLine("Deschide fisierele permitand accesul fisierlui in modul FileShare.Read")
-                            ElseIf Me.param_backup.parametrii_copiere.parametrii_stream_sursa.share = FileShare.ReadWrite Then
+                            ElseIf Me.param_backup.parametrii_copiere.parametrii_stream_sursa.GetFileShare() = FileShare.ReadWrite Then
                                 log.WriteLine("Deschide fisierele permitand accesul fisierului in modul FileShare.ReadWrite")
                             End If
                         Else
@@ -685,15 +688,15 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                     ' the stream settings.
                     If Not Me.param_backup.numai_prin_vss Then
 
-                        If Me.param_backup.parametrii_zip.parametrii_stream_sursa.access = FileAccess.Read Then
+                        If Me.param_backup.parametrii_zip.parametrii_stream_sursa.GetFileAccess() = FileAccess.Read Then
                             log.WriteLine("Deschide fisierele in modul FileAccess.Read")
-                        ElseIf Me.param_backup.parametrii_zip.parametrii_stream_sursa.access = FileAccess.ReadWrite Then
+                        ElseIf Me.param_backup.parametrii_zip.parametrii_stream_sursa.GetFileAccess() = FileAccess.ReadWrite Then
                             log.WriteLine("Deschide fisierele in modul FileAccess.ReadWrite")
                         End If
 
-                        If Me.param_backup.parametrii_zip.parametrii_stream_sursa.share = FileShare.Read Then
+                        If Me.param_backup.parametrii_zip.parametrii_stream_sursa.GetFileShare() = FileShare.Read Then
                             log.WriteLine("Deschide fisierele permitand accesul fisierlui in modul FileShare.Read")
-                        ElseIf Me.param_backup.parametrii_zip.parametrii_stream_sursa.share = FileShare.ReadWrite Then
+                        ElseIf Me.param_backup.parametrii_zip.parametrii_stream_sursa.GetFileShare() = FileShare.ReadWrite Then
                             log.WriteLine("Deschide fisierele permitand accesul fisierului in modul FileShare.ReadWrite")
                         End If
 
@@ -723,7 +726,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                         End If
 
                         log.WriteLine("Protocol: -")
-                        log.WriteLine("Timeout: " & Me.param_backup.parametrii_ftp.timeout.ToString & " milisecunde")
+                        log.WriteLine("Timeout: " & Me.param_backup.parametrii_ftp.timeout.ToString & " secunde")
 
                         If Me.param_backup.parametrii_ftp.pasiv Then
                             log.WriteLine("Modul ftp pasiv")
@@ -903,7 +906,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
                     ' A single file is copied into the local destination under its own name; that
                     ' path is then checked for existence.
-                    Me.DestinationFile = New FileInfo(Path.Combine(Me._destinatie_local_improvizatie.FullName, Me._fisier_sursa.Name))
+                    Me.DestinationFile(New FileInfo(Path.Combine(Me._destinatie_local_improvizatie.FullName, Me._fisier_sursa.Name)))
 
                     Me.info_sursa_inceput_fisier = directoare.GetFileSummary(Me._fisier_sursa.FullName)
 
@@ -972,7 +975,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                     ' The archive takes the source folder's name with .zip appended and is written
                     ' in the local destination, so a source folder named Data gives Data.zip
                     ' there.
-                    Me.DestinationFile = New FileInfo(Path.Combine(Me._destinatie_local_improvizatie.FullName, Me.SourceDirectory.Name + ".zip"))
+                    Me.DestinationFile(New FileInfo(Path.Combine(Me._destinatie_local_improvizatie.FullName, Me.SourceDirectory.Name + ".zip")))
 
                     Me.info_sursa_inceput = directoare.GetDirectorySummary(Me._sursa.FullName)
                     Me.param_backup.parametrii_zip.info_sursa = Me.info_sursa_inceput
@@ -1062,8 +1065,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                 ElseIf Not Me.IsDirectory Then
                     If New DriveInfo(Me._fisier_sursa.Directory.Root.Name).IsReady And New DriveInfo(Me._destinatie.Root.Root.ToString).IsReady Then
 
-                        Me.info_sursa_inceput_fisier.dimensiune = Me._fisier_sursa.Length
-                        Me.DestinationFile = New FileInfo(Path.Combine(Me._destinatie_local_improvizatie.FullName, Me._fisier_sursa.Name + ".zip"))
+                        Me.DestinationFile(New FileInfo(Path.Combine(Me._destinatie_local_improvizatie.FullName, Me._fisier_sursa.Name + ".zip")))
                         Me.info_sursa_inceput_fisier = directoare.GetFileSummary(Me._fisier_sursa.FullName)
                         Me.param_backup.parametrii_zip.info_sursa.dimensiune = Me.info_sursa_inceput_fisier.dimensiune
 
@@ -1230,7 +1232,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
                                     ' These counters come only from the real sync; the preview
                                     ' counts are not included.
-                                    operatii_executate = "Noi: " & Me.sincronizare_noua.numarator_operatii.noi.ToString & vbCrLf &
+                                    operatii_executate = "Noi: " & Me.sincronizare_noua.numarator_operatii.NewFiles.ToString & vbCrLf &
                                         "Stergeri: " & Me.sincronizare_noua.numarator_operatii.stergeri.ToString & vbCrLf &
                                         "Redenumiri: " & Me.sincronizare_noua.numarator_operatii.redenumiri.ToString & vbCrLf &
                                         "Suprascrieri: " & Me.sincronizare_noua.numarator_operatii.suprascrieri.ToString & vbCrLf &
@@ -1460,7 +1462,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
         Try
             Simulare.AddWarningHandler(New Simulare.WarningHandler(AddressOf Me.AfiseazaMesajeSimulare))
             Simulare.AddErrorHandler(New Simulare.ErrorHandler(AddressOf Me.AfiseazaMesajeSimulare))
-            Simulare.AddInfoHandler(New Simulare.InfoHandler(AddressOf Me.AfiseazaMesajeSimulare))
+            Simulare.AddInfoHandler(New Simulare.InfoHandler(AddressOf Me.transmite_atentionare_simulare))
 
             ' This first scan supplies the start time and start size shown in the simulation
             ' report. It is taken before the Simulare object is created.
@@ -1532,7 +1534,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
             ' removed.
             Simulare.RemoveWarningHandler(New Simulare.WarningHandler(AddressOf Me.AfiseazaMesajeSimulare))
             Simulare.RemoveErrorHandler(New Simulare.ErrorHandler(AddressOf Me.AfiseazaMesajeSimulare))
-            Simulare.RemoveInfoHandler(New Simulare.InfoHandler(AddressOf Me.AfiseazaMesajeSimulare))
+            Simulare.RemoveInfoHandler(New Simulare.InfoHandler(AddressOf Me.transmite_atentionare_simulare))
 
         End Try
     End Sub
@@ -1734,8 +1736,9 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                             lista_fisiere_incercate_ftp.Add(Me.ftp_nou.adresa_fisier_ftp)
                         End If
 
-                        ' ProbeAddresses is called only when at least one attempt began uploading.
-                        ' An empty list means no remote file was ever started.
+                        ' ProbeAddresses is called only when a failed attempt began uploading. The upload
+                        ' that ended Ok is taken off first, as retries often reuse its remote name.
+                        If Me.GetFtpUploadStatus <> Backup.tip_status.Eroare Then lista_fisiere_incercate_ftp.RemoveAll(Function(adresa) adresa = Me.ftp_nou.adresa_fisier_ftp)
                         If lista_fisiere_incercate_ftp.Count <> 0 Then
                             Me.ftp_nou.ProbeAddresses(lista_fisiere_incercate_ftp)
                         End If
@@ -2226,7 +2229,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                                 If Me.GetFtpUploadStatus = Backup.tip_status.Eroare And Me.GetStatus = Backup.tip_status.Eroare Then
 
                                     info_upload = "iar timpul efectuarii uploadului: " & "0_ore_0_minute_0_secunde   " &
-                                                  "Terminat cu status sursa backup:" & Backup.tip_status.Ok.ToString & "  Terminat cu status upload:" & Backup.tip_status.Eroare.ToString & " " & vbCrLf
+                                                  "Terminat cu status sursa backup:" & Backup.tip_status.Eroare.ToString & "  Terminat cu status upload:" & Backup.tip_status.Eroare.ToString & " " & vbCrLf
 
                                 ElseIf Me.GetFtpUploadStatus = Backup.tip_status.Ok Then
 
@@ -2241,7 +2244,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                                 ElseIf Me.GetFtpUploadStatus = Backup.tip_status.Eroare And (Me.GetStatus = Backup.tip_status.Ok Or Me.GetStatus = Backup.tip_status.Atentionari) Then
 
                                     info_upload = "iar timpul efectuării uploadului: " & "0_ore_0_minute_0_secunde   " &
-                                                  "Terminat cu status sursa backup:" & Backup.tip_status.Eroare.ToString & "  Terminat cu status upload:" & Me.GetStatus.ToString & " " & vbCrLf
+                                                  "Terminat cu status sursa backup:" & Me.GetStatus.ToString & "  Terminat cu status upload:" & Backup.tip_status.Eroare.ToString & " " & vbCrLf
 
                                 End If
 
@@ -2323,7 +2326,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                                 If Me.GetFtpUploadStatus = Backup.tip_status.Eroare And Me.GetStatus = Backup.tip_status.Eroare Then
 
                                     info_upload = "iar timpul efectuarii uploadului: " & "0_ore_0_minute_0_secunde   " &
-                                                  "Terminat cu status sursa backup:" & Backup.tip_status.Ok.ToString & "  Terminat cu status upload:" & Backup.tip_status.Eroare.ToString & " " & vbCrLf
+                                                  "Terminat cu status sursa backup:" & Backup.tip_status.Eroare.ToString & "  Terminat cu status upload:" & Backup.tip_status.Eroare.ToString & " " & vbCrLf
 
                                 ElseIf Me.GetFtpUploadStatus = Backup.tip_status.Ok Then
 
@@ -2333,7 +2336,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                                 ElseIf Me.GetFtpUploadStatus = Backup.tip_status.Eroare And Me.GetStatus = Backup.tip_status.Ok Then
 
                                     info_upload = "iar timpul efectuării uploadului: " & "0_ore_0_minute_0_secunde   " &
-                                                  "Terminat cu status sursa backup:" & Backup.tip_status.Eroare.ToString & "  Terminat cu status upload:" & Me.GetStatus.ToString & " " & vbCrLf
+                                                  "Terminat cu status sursa backup:" & Me.GetStatus.ToString & "  Terminat cu status upload:" & Backup.tip_status.Eroare.ToString & " " & vbCrLf
 
                                 End If
                             Else

@@ -47,6 +47,31 @@ Public NotInheritable Class FTP
     Public Shared Event info As InfoHandler
     Public Shared Event dimensiune_arhiva_pe_server_ftp As SizeHandler
 
+    Public Shared Sub AddInfoHandler(ByVal value As InfoHandler)
+        AddHandler info, value
+    End Sub
+    Public Shared Sub RemoveInfoHandler(ByVal value As InfoHandler)
+        RemoveHandler info, value
+    End Sub
+    Public Shared Sub AddErrorHandler(ByVal value As ErrorHandler)
+        AddHandler erori, value
+    End Sub
+    Public Shared Sub RemoveErrorHandler(ByVal value As ErrorHandler)
+        RemoveHandler erori, value
+    End Sub
+    Public Shared Sub AddWarningHandler(ByVal value As WarningHandler)
+        AddHandler atentionari, value
+    End Sub
+    Public Shared Sub RemoveWarningHandler(ByVal value As WarningHandler)
+        RemoveHandler atentionari, value
+    End Sub
+    Public Shared Sub AddSizeHandler(ByVal value As SizeHandler)
+        AddHandler dimensiune_arhiva_pe_server_ftp, value
+    End Sub
+    Public Shared Sub RemoveSizeHandler(ByVal value As SizeHandler)
+        RemoveHandler dimensiune_arhiva_pe_server_ftp, value
+    End Sub
+
 #Region "Declarare variabile"
     Public adresa_fisier_ftp As String
     Public a_inceput_uploadul As Boolean = False
@@ -58,7 +83,7 @@ Public NotInheritable Class FTP
 #End Region
 #Region "Constructor"
     Public Sub New(ByVal info_arhiva_sursa As System.IO.FileInfo, ByVal p_drv_ftp As Parametrii)
-        Me.SourceFile = info_arhiva_sursa
+        Me.SourceFile(info_arhiva_sursa)
         param_ftp = p_drv_ftp
         'daca nu am dimensiune inseamna ca upload-ul de s-a iterat arhiva tn a fost creat in reincercare
         '(adica valeireadimensiune sunt egale cu 0) ->> sa punem dimensiunea arhivei ca aceste valori (tot nu stim valoarea reala a dimensiunii arhivei tn pana in acest moment)

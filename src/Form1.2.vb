@@ -9,59 +9,26 @@ Imports AlphaVSS.Common
 Partial Public Class Form1
     Inherits Form
 
-    Friend WithEvents infoTextBox As TextBox
-    Friend WithEvents separator1 As ToolStripSeparator
-    Friend WithEvents simulateBackupMenuItem As ToolStripMenuItem
-    Friend WithEvents menuItem2 As ToolStripMenuItem
-    Friend WithEvents volumeColumn As ColumnHeader
-    Friend WithEvents typeColumn As ColumnHeader
-    Friend WithEvents fileSystemColumn As ColumnHeader
-    Friend WithEvents capacityColumn As ColumnHeader
-    Friend WithEvents freeSpaceColumn As ColumnHeader
-    Friend WithEvents freePercentColumn As ColumnHeader
-    Friend WithEvents descriptionColumn As ColumnHeader
-    Friend WithEvents unitsContextMenu As ContextMenuStrip
-    Friend WithEvents menuItem3 As ToolStripMenuItem
-    Friend WithEvents logFileMenuItem As ToolStripMenuItem
-    Friend WithEvents savesContextMenu As ContextMenuStrip
-    Friend WithEvents deleteSaveMenuItem As ToolStripMenuItem
-    Friend WithEvents elapsedStatusLabel As ToolStripStatusLabel
-    Friend WithEvents saveDurationTimer As System.Windows.Forms.Timer
-    Friend WithEvents statusColumn As ColumnHeader
-    Friend WithEvents countdownTimer As System.Windows.Forms.Timer
-    Friend WithEvents stopButton As ToolStripButton
-    Friend WithEvents backupTypeComboBox As ToolStripComboBox
-    Friend WithEvents helpTextBox As TextBox
-    Friend WithEvents performReprintMenuItem As ToolStripMenuItem
-    Friend WithEvents recordMenuItem As ToolStripMenuItem
-    Friend WithEvents schedulerMenuItem As ToolStripMenuItem
-    Friend WithEvents closeComputerLabel As Label
-    Friend WithEvents mapNetworkUnitMenuItem As ToolStripMenuItem
-    Friend WithEvents computerCodMenuItem As ToolStripMenuItem
-    Friend WithEvents autoStartLabel As Label
-    Friend WithEvents visitWebsiteMenuItem As ToolStripMenuItem
-    Friend WithEvents separator2 As ToolStripSeparator
-    Friend WithEvents zalrerelExpertLinkLabel As LinkLabel
 
     ''' <summary>
     ''' Epxune un eveniment care trebuie indeplinit scrie in log aplicatie
     ''' </summary>
     Public Shared Event scrie_log_aplicatie As LogMessageHandler
 
-    Private Sub OnWebsiteLinkClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnWebsiteLinkClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem15.Click, MenuItem12.Click
         StartBackup(ActionKind.Ftp, String.Empty)
     End Sub
 
-    Private Sub OnLocalBackupClicked(ByVal sender As Object, ByVal e As EventArgs)
-        StartBackup(ActionKind.Local, String.Empty)
+    Private Sub OnLocalBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem11.Click, SplitButton1.ButtonClick, MenuItem20.Click
+        StartBackup(ActionKind.Folder, String.Empty)
     End Sub
 
-    Private Sub OnRunNowClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRunNowClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem13.Click, ToolButton1.Click, MenuItem18.Click
         RemoveSelectedBackups()
     End Sub
 
-    Private Sub OnClearListClicked(ByVal sender As Object, ByVal e As EventArgs)
-        helpTextBox.Text = StringTable.LookupString(382276445)
+    Private Sub OnClearListClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem14.Click
+        GetStatusTextBox.Text = StringTable.LookupString(382276445)
         If MessageBox.Show(StringTable.LookupString(382282938), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             ' Any background thread is aborted before the list is cleared and the emptied list
             ' is saved.
@@ -70,39 +37,39 @@ Partial Public Class Form1
             End If
             ' The upper bound is evaluated once, and item 0 is removed Count times, which
             ' empties the list. Removing at i would skip items and run past the end.
-            For i As Integer = 0 To BackupListView.Items.Count - 1
-                BackupListView.Items.RemoveAt(0)
+            For i As Integer = 0 To ListView1.Items.Count - 1
+                ListView1.Items.RemoveAt(0)
             Next
             TextBox1.Clear()
             Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), New Object() {StringTable.LookupString(382282756), 3})
-            RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382282805) & _timeStamper.GetTime() & StringTable.LookupString(382282868))
+            RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382282805) & _timeStamper.LongTime() & StringTable.LookupString(382282868))
             controale_activare_dezactivare()
             salveaza_lista_si_parametrii()
         End If
     End Sub
 
-    Private Sub OnStopClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnStopClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem29.Click
         InitializeListItems()
     End Sub
 
-    Private Sub OnPauseClicked(ByVal sender As Object, ByVal e As EventArgs)
-        helpTextBox.Text = StringTable.LookupString(382282876)
+    Private Sub OnPauseClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem7.Click, SplitButton2.ButtonClick
+        GetStatusTextBox.Text = StringTable.LookupString(382282876)
         ' RunBackup runs with this flag set. OnResumeClicked makes the same call with it
         ' cleared.
         _autoStartTriggered = True
         RunBackup()
     End Sub
 
-    Private Sub OnDocumentsBackupClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnDocumentsBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem21.Click
         Me.Invoke(New UiActionHandler(AddressOf ExitApplication))
     End Sub
 
-    Private Sub OnShowHelpClicked(ByVal sender As Object, ByVal e As EventArgs)
-        My.Forms.HelpForm.Show()
+    Private Sub OnShowHelpClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem3.Click
+        My.Forms.Despre_Form.Show()
     End Sub
 
-    Private Sub OnSettingsClicked(ByVal sender As Object, ByVal e As EventArgs)
-        helpTextBox.Text = StringTable.LookupString(382283134)
+    Private Sub OnSettingsClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem6.Click
+        GetStatusTextBox.Text = StringTable.LookupString(382283134)
         Dim settingsForm As Setari_Form
         Dim parameters As New Backup.Parametrii()
         parameters.lista_unitati_mapate = setari_backup_general.lista_unitati_mapate
@@ -122,7 +89,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnRunBackupClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRunBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem9.Click
         SetStatusBusy()
         Dim dialogThread As New Thread(New ThreadStart(AddressOf ShowBackupDialog))
         ' As a background thread, an open dialog here does not keep the process alive after
@@ -132,54 +99,58 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ShowBackupDialog()
-        My.Forms.BackupForm.ShowDialog()
+        My.Forms.info_sistem_form.ShowDialog()
     End Sub
 
-    Private Sub OnHistoryClicked(ByVal sender As Object, ByVal e As EventArgs)
-        My.Forms.HistoryForm.ShowDialog()
+    Private Sub OnHistoryClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetAboutMenuItem.Click
+        My.Forms.Inregistreaza_Form.ShowDialog()
     End Sub
 
-    Private Sub OnOpenAppFolderClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnComputerCodeClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetLogMenuItem.Click
+        My.Forms.Cod_calculator_Form.ShowDialog()
+    End Sub
+
+    Private Sub OnOpenAppFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem2.Click
         ' Application.StartupPath has no trailing separator, so the looked-up string must
         ' begin with one.
         Process.Start(Application.StartupPath & StringTable.LookupString(382283717))
     End Sub
 
     Private Sub SetStatusBusy()
-        helpTextBox.Text = StringTable.LookupString(382283757)
+        GetStatusTextBox.Text = StringTable.LookupString(382283757)
     End Sub
 
-    Private Sub OnBackupNetworkClicked(ByVal sender As Object, ByVal e As EventArgs)
-        StartBackup(ActionKind.Network, String.Empty)
+    Private Sub OnBackupNetworkClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem17.Click
+        StartBackup(ActionKind.Fisier, String.Empty)
     End Sub
 
-    Private Sub OnDocumentsFolderClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnDocumentsFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem19.Click
         ' Folder backups take a special-folder path. The other backup kinds pass an empty
         ' string.
-        StartBackup(ActionKind.Folder, My.Computer.FileSystem.SpecialDirectories.MyDocuments)
+        StartBackup(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyDocuments)
     End Sub
 
-    Private Sub OnDesktopFolderClicked(ByVal sender As Object, ByVal e As EventArgs)
-        StartBackup(ActionKind.Folder, My.Computer.FileSystem.SpecialDirectories.Desktop)
+    Private Sub OnDesktopFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem22.Click
+        StartBackup(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.Desktop)
     End Sub
 
-    Private Sub OnMusicFolderClicked(ByVal sender As Object, ByVal e As EventArgs)
-        StartBackup(ActionKind.Folder, My.Computer.FileSystem.SpecialDirectories.MyMusic)
+    Private Sub OnMusicFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem25.Click
+        StartBackup(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyMusic)
     End Sub
 
-    Private Sub OnPicturesFolderClicked(ByVal sender As Object, ByVal e As EventArgs)
-        StartBackup(ActionKind.Folder, My.Computer.FileSystem.SpecialDirectories.MyPictures)
+    Private Sub OnPicturesFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem23.Click
+        StartBackup(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyPictures)
     End Sub
 
-    Private Sub OnFavoritesFolderClicked(ByVal sender As Object, ByVal e As EventArgs)
-        StartBackup(ActionKind.Folder, Environment.GetFolderPath(Environment.SpecialFolder.Favorites))
+    Private Sub OnFavoritesFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem27.Click
+        StartBackup(ActionKind.Reinnoire_setari_Backup, Environment.GetFolderPath(Environment.SpecialFolder.Favorites))
     End Sub
 
-    Private Sub OnInternetCacheFolderClicked(ByVal sender As Object, ByVal e As EventArgs)
-        StartBackup(ActionKind.Folder, Environment.GetFolderPath(Environment.SpecialFolder.InternetCache))
+    Private Sub OnInternetCacheFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem24.Click
+        StartBackup(ActionKind.Reinnoire_setari_Backup, Environment.GetFolderPath(Environment.SpecialFolder.InternetCache))
     End Sub
 
-    Private Sub OnResumeClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnResumeClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem26.Click
         _autoStartTriggered = False
         RunBackup()
     End Sub
@@ -189,7 +160,7 @@ Partial Public Class Form1
     ''' acted on: a running backup, a running worker, or a pending auto-start. With none set, a
     ''' click does nothing.
     ''' </summary>
-    Private Sub OnStartBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles stopButton.Click
+    Private Sub OnStartBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetStartButton.Click
         Dim reportThread As Thread
         Try
             reportThread = New Thread(New ThreadStart(AddressOf SendLogEmail))
@@ -214,8 +185,8 @@ Partial Public Class Form1
                         ' delay below falls past this branch instead of aborting again.
                         _isRunning = False
                         BackupThread.Abort()
-                        stopButton.Enabled = False
-                        elapsedStatusLabel.Image = ImageList1.Images(15)
+                        GetStartButton.Enabled = False
+                        GetStatusLabel.Image = ImageList1.Images(15)
                         _statusText = StringTable.LookupString(382281991)
                         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), New Object() {_statusText, 3})
                         ' This holds the stopped message on the status bar before the controls
@@ -224,7 +195,7 @@ Partial Public Class Form1
                         Me.Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
                         _statusText = StringTable.LookupString(382274649)
                         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), New Object() {_statusText, 3})
-                        RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382282018) & _timeStamper.GetTime() & StringTable.LookupString(382282868))
+                        RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382282018) & _timeStamper.LongTime() & StringTable.LookupString(382282868))
                         ' The error report goes out only from this branch and the auto-start
                         ' branch. The worker branch below creates the thread but never starts
                         ' it.
@@ -233,23 +204,23 @@ Partial Public Class Form1
                     End If
                 Else
                     MessageBox.Show(StringTable.LookupString(382282086), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    RaiseEvent scrie_log_aplicatie(_timeStamper.GetTime() & StringTable.LookupString(382282445))
+                    RaiseEvent scrie_log_aplicatie(_timeStamper.LongTime() & StringTable.LookupString(382282445))
                 End If
                 Return
             End If
             If _isBackupRunning Then
                 _isBackupRunning = False
-                _backupWorkerThread.Abort()
+                thread_statistica_listview.Abort()
                 Me.UseWaitCursor = False
-                stopButton.Enabled = False
-                elapsedStatusLabel.Image = ImageList1.Images(15)
+                GetStartButton.Enabled = False
+                GetStatusLabel.Image = ImageList1.Images(15)
                 _statusText = StringTable.LookupString(382282258)
                 mesaj_status_bar(_statusText, 3)
                 Delay(4)
                 Me.Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
                 _statusText = StringTable.LookupString(382274649)
                 Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), New Object() {_statusText, 3})
-                RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382282293) & _timeStamper.GetTime() & StringTable.LookupString(382282868))
+                RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382282293) & _timeStamper.LongTime() & StringTable.LookupString(382282868))
             ElseIf _isAutoStarting Then
                 _autoStartPending = True
                 _autoStartAborted = True
@@ -258,7 +229,7 @@ Partial Public Class Form1
                 RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382282341))
                 ' This must be set before the report thread starts, because SendLogEmail puts
                 ' this start time into the mail body.
-                data_si_ora_cand_a_inceput_salvarea = _timeStamper.GetDateTime()
+                data_si_ora_cand_a_inceput_salvarea = _timeStamper.GetTimeSummary()
                 reportThread.Start()
             End If
         Catch ex As Exception
@@ -269,22 +240,22 @@ Partial Public Class Form1
     Private Sub SendLogEmail()
         Dim evenimente As New List(Of Backup)()
         ' When mail is turned off, the event is only logged and no report is built.
-        If Not AppSettingsAccessor.GetSettings().mail_nu_trimite Then
+        If Not My.Settings.mail_nu_trimite Then
             _hasPendingWork = True
             Dim mesaj As New StringBuilder()
             Dim subiect_email As String = String.Empty
             Dim mod_pornire As String = String.Empty
-            If AppSettingsAccessor.GetSettings().aplicatie_porneste_Automat Then
+            If My.Settings.aplicatie_porneste_Automat Then
                 mod_pornire = StringTable.LookupString(382282662)
             Else
                 mod_pornire = StringTable.LookupString(382282676)
             End If
             ' The subject always carries the error status, whichever branch of the stop
             ' handler started this thread.
-            subiect_email = StringTable.LookupString(382282683) & _timeStamper.GetDateTime() & StringTable.LookupString(382282708) & Backup.tip_status.Eroare.ToString() & StringTable.LookupString(382282718)
+            subiect_email = StringTable.LookupString(382282683) & _timeStamper.GetTimeSummary() & StringTable.LookupString(382282708) & Backup.tip_status.Eroare.ToString() & StringTable.LookupString(382282718)
             mesaj.AppendLine(StringTable.LookupString(382282732))
             mesaj.AppendLine(StringTable.LookupString(382282497))
-            mesaj.AppendLine(AppSettingsAccessor.GetSettings().aplicatie_descriere_locatie)
+            mesaj.AppendLine(My.Settings.aplicatie_descriere_locatie)
             mesaj.AppendLine(StringTable.LookupString(382282497))
             mesaj.AppendLine()
             mesaj.AppendLine(StringTable.LookupString(382282554) & mod_pornire & StringTable.LookupString(382282708) & data_si_ora_cand_a_inceput_salvarea)
@@ -293,7 +264,7 @@ Partial Public Class Form1
             mesaj.AppendLine()
             ' The application log is appended only when the setting asks for it, followed by
             ' two separator lines.
-            If AppSettingsAccessor.GetSettings().trimite_pe_mail_log_aplicatie Then
+            If My.Settings.trimite_pe_mail_log_aplicatie Then
                 mesaj.Append(log_aplicatie_pt_email.ToString())
                 mesaj.AppendLine(StringTable.LookupString(382282497))
                 mesaj.AppendLine(StringTable.LookupString(382282497))

@@ -4,58 +4,48 @@ Imports System.Threading
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private thread_copiaza As Thread
     Private thread_statistica_listview As Thread
-    Private thread_status As Thread
 
     Public Shared Event actiune_sistem As LogMessageHandler
 
     Private aplicatie_start As Boolean
 
-    Private data_timp As DataTimp
-    Private backup_curent As Backup
-    Private formClosing_se_declanseaza_programatic As Boolean
     Private data_ora_pornire_backup As Date
     Private info_interval As DataTimp.info_interval
-    Private pornire_service_cu_intarziere As Integer
     Private verificare_actualizari_indreptata_de_utiliz As Boolean
     Private operatie_in_curs As Boolean
     Private serviciu_pornit_actualizare_sistem As Boolean
-    Private backupuri_sunt_active As Boolean
-    Private exista_backupuri_active As Boolean
-    Private thread_status_activ As Boolean
     Private service_se_inchide As Boolean
-    Private status_strip_status_Text As String
 
-    Private Sub ExecutaBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub ExecutaBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles MenuItem33.Click
 
         ' Count - 1 picks the last selected item. With nothing selected the index is -1 and the
         ' lookup throws, so the menu needs a selection. The same holds in the other handlers that
         ' read SelectedItems.
         Dim index As Integer = ListView1.SelectedItems.Count() - 1
-        backup_curent = DirectCast(ListView1.SelectedItems(index).Tag, Backup)
+        _backupJob = DirectCast(ListView1.SelectedItems(index).Tag, Backup)
 
-        If backup_curent.IsDirectory() = True Then
-            If backup_curent.Sursa_sa_copiaza().Exists = True Then
+        If _backupJob.IsDirectory() = True Then
+            If _backupJob.SourceDirectory().Exists = True Then
 
-                exista_backupuri_active = True
+                _isBackupRunning = True
                 TextBox1.Clear()
                 Me.UseWaitCursor = True
-                status_strip_status_Text = StringTable.LookupString(382281148)
-                Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), status_strip_status_Text, 3)
+                _statusText = StringTable.LookupString(382281148)
+                Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), _statusText, 3)
                 controale_activare_dezactivare()
 
                 ' LastIndexOf returns -1 when the separator is absent, and + 1 turns that into 0,
                 ' so the whole path is kept. Substring(0, 2) takes the first two characters, such
                 ' as "C:" for a local path, and throws on a shorter name.
-                StatusLabel6.Text = backup_curent.Sursa_sa_copiaza().FullName.Substring(backup_curent.Sursa_sa_copiaza().FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1) & StringTable.LookupString(382281192) & backup_curent.Sursa_sa_copiaza().FullName.Substring(0, 2) & StringTable.LookupString(382282868)
+                StatusLabel6.Text = _backupJob.SourceDirectory().FullName.Substring(_backupJob.SourceDirectory().FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1) & StringTable.LookupString(382281192) & _backupJob.SourceDirectory().FullName.Substring(0, 2) & StringTable.LookupString(382282868)
 
                 ' The worker receives the backup as its start parameter rather than reading
                 ' backup_curent, which the next manual start overwrites. IsBackground lets the
                 ' process end without waiting for it.
                 thread_statistica_listview = New Thread(AddressOf RunBackupWorker)
                 thread_statistica_listview.IsBackground = True
-                thread_statistica_listview.Start(backup_curent)
+                thread_statistica_listview.Start(_backupJob)
 
                 ' This thread only marshals back to the UI thread. The start time and the duration
                 ' timer are therefore set on the UI thread after the worker has been started.
@@ -65,10 +55,10 @@ Partial Public Class Form1
 
                 ' Shared event: the handlers attached to it are called for any Form1 instance.
                 ' With no handler attached, RaiseEvent does nothing.
-                RaiseEvent actiune_sistem(StringTable.LookupString(382281200) & backup_curent.Sursa_sa_copiaza().FullName & StringTable.LookupString(382281192) & backup_curent.GetBackupType().ToString & StringTable.LookupString(382281006) & data_timp.LongTime() & StringTable.LookupString(382281008))
+                RaiseEvent actiune_sistem(StringTable.LookupString(382281200) & _backupJob.SourceDirectory().FullName & StringTable.LookupString(382281192) & _backupJob.GetBackupType().ToString & StringTable.LookupString(382281006) & _timeStamper.LongTime() & StringTable.LookupString(382281008))
 
             Else
-                MessageBox.Show(StringTable.LookupString(382281019) & backup_curent.Sursa_sa_copiaza().FullName & StringTable.LookupString(382281061), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(StringTable.LookupString(382281019) & _backupJob.SourceDirectory().FullName & StringTable.LookupString(382281061), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Else
             MessageBox.Show(StringTable.LookupString(382281356), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -77,16 +67,16 @@ Partial Public Class Form1
         GetStatusTextBox.Text = StringTable.LookupString(382281417)
     End Sub
 
-    Private Sub DeschideFoderToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Private Sub DeschideFoderToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles MenuItem31.Click
         ' Uses the first selected item, while the backup handlers use the last.
         salt_la_Folder_sau_Fisier(ListView1.SelectedItems(0).Text)
         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382281634), 3)
     End Sub
-    Private Sub DeschideFoderFtpToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub DeschideFoderFtpToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles MenuItem32.Click
         salt_la_Folder_sau_Fisier(ListView1.SelectedItems(0).SubItems(1).Text)
         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382281659), 3)
     End Sub
-    Private Sub DeschideFisierBackupToolStripMenuItem3_Click(sender As Object, e As EventArgs)
+    Private Sub DeschideFisierBackupToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles MenuItem28.Click
         Dim backup_selectat As Backup
         Try
             Dim index As Integer = ListView1.SelectedItems.Count() - 1
@@ -116,7 +106,7 @@ Partial Public Class Form1
       MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub SetariBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub SetariBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles GetMainMenuItem.Click
         GetStatusTextBox.Text = StringTable.LookupString(382281573)
         Dim backup_selectat As Backup
         Dim index As Integer = ListView1.SelectedItems.Count() - 1
@@ -129,37 +119,37 @@ Partial Public Class Form1
             Dim formular_setari As New Setari_Form
 
             If param_backup.IsDirectory() = True Then
-                formular_setari.Text = StringTable.LookupString(382280145) & param_backup.Sursa_sa_copiaza().FullName & StringTable.LookupString(382280167) & param_backup.GetBackupType().ToString & StringTable.LookupString(382282868)
+                formular_setari.Text = StringTable.LookupString(382280145) & param_backup.SourceDirectory().FullName & StringTable.LookupString(382280167) & param_backup.GetBackupType().ToString & StringTable.LookupString(382282868)
             Else
-                formular_setari.Text = StringTable.LookupString(382280145) & param_backup.Sursa_sa_copiaza_ftp().FullName & StringTable.LookupString(382280167) & param_backup.GetBackupType().ToString & StringTable.LookupString(382282868)
+                formular_setari.Text = StringTable.LookupString(382280145) & param_backup.SourceFile().FullName & StringTable.LookupString(382280167) & param_backup.GetBackupType().ToString & StringTable.LookupString(382282868)
             End If
 
             formular_setari.ShowErrorMessageCheckBox.Visible = False
             ' Pages are removed rather than hidden, so they are absent from the dialog. TabPage01
             ' and GetTabPage28 are removed for every group; the Select below removes more per
             ' group index. Any other index keeps the rest.
-            formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage01)
+            formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage01)
 
-            formular_setari.TabControl2.Controls.Remove(formular_setari.GetTabPage28)
+            formular_setari.TabControl01.Controls.Remove(formular_setari.GetTabPage28)
 
             Select Case param_backup.GetGroupIndex()
                 Case 0
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage6)
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage4)
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.GeneralTabPage)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage04)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage05)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.GeneralTabPage)
                 Case 1
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage03)
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage4)
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.GeneralTabPage)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage03)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage05)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.GeneralTabPage)
                 Case 2
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage03)
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.GeneralTabPage)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage03)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.GeneralTabPage)
                 Case 3
                     formular_setari.CheckBox02.Enabled = False
-                    formular_setari.ToolStripStatusLabel6.Enabled = False
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage03)
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage6)
-                    formular_setari.TabControl2.Controls.Remove(formular_setari.TabPage4)
+                    formular_setari.NumericUpDown01.Enabled = False
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage03)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage04)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage05)
 
             End Select
 
@@ -178,7 +168,7 @@ Partial Public Class Form1
 
                 ' Retention is updated with the new number of days, the folder from vs_sa_copiaza
                 ' and the auto-delete flag just stored.
-                UpdateRetention(formular_setari.setari_backup_buffer.zile_stergere, param_backup.vs_sa_copiaza().FullName, param_backup.param_backup.sterge_automat)
+                UpdateRetention(formular_setari.setari_backup_buffer.zile_stergere, param_backup.DestinationDirectory().FullName, param_backup.param_backup.sterge_automat)
 
             End If
             If Not formular_setari Is Nothing Then
@@ -198,22 +188,22 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub pornire_Backup_task(sender As Object, e As EventArgs)
+    Private Sub pornire_Backup_task(sender As Object, e As EventArgs) Handles GetOpenMenuItem.Click
         StartLoadingThread()
         GetStatusTextBox.Text = StringTable.LookupString(382280358)
     End Sub
-    Private Sub ButtonSelectAll_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonSelectAll_Click(sender As Object, e As EventArgs) Handles GetStartMenuItem.Click
         TextBox1.Clear()
     End Sub
 
-    Private Sub DeschideSursaToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Private Sub DeschideSursaToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ListView2.DoubleClick
         GetStatusTextBox.Text = StringTable.LookupString(382280198)
         salt_la_Folder_sau_Fisier(ListView2.SelectedItems(0).Text)
         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382280292) & ListView2.SelectedItems(0).Text, 3)
 
     End Sub
 
-    Private Sub CheckBox2_Click(sender As Object, e As EventArgs)
+    Private Sub CheckBox2_Click(sender As Object, e As EventArgs) Handles CheckBox2.Click
         Try
             GetStatusTextBox.Text = StringTable.LookupString(382280588)
             If CheckBox2.Checked = True Then
@@ -227,12 +217,12 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs) Handles CheckBox1.Click
 
         Try
             GetStatusTextBox.Text = StringTable.LookupString(382287287)
             If ListView1.Items.Count() <> 0 Then
-                If CheckBoxAllCheck.Checked = True Then
+                If CheckBox1.Checked = True Then
                     Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382287396), 3)
                 Else
                     Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382287588), 3)
@@ -241,7 +231,7 @@ Partial Public Class Form1
             ' Every row follows the CheckBoxAllCheck state. For an empty list the loop does
             ' nothing and no status message is shown.
             For Each Items As ListViewItem In ListView1.Items
-                If CheckBoxAllCheck.Checked = False Then
+                If CheckBox1.Checked = False Then
                     Items.Checked = False
 
                 Else
@@ -256,7 +246,7 @@ Partial Public Class Form1
         End Try
 
     End Sub
-    Private Sub ListView1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub ListView1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
             Select Case e.KeyValue
                 ' With Ctrl held, e.Control is True, which is -1 with all bits set, so the case
@@ -288,7 +278,7 @@ Partial Public Class Form1
                     End If
                 Case Keys.Insert
                     If SplitButton1.Enabled = True Then
-                        StartBackup(ActionKind.Vector_goleste, String.Empty)
+                        StartBackup(ActionKind.Folder, String.Empty)
                     End If
                 Case Keys.Delete
                     If ToolButton1.Enabled = True Then
@@ -311,16 +301,16 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub aplicatie_start_ca_aplicatie_shown(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub aplicatie_start_ca_aplicatie_shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         Me.Text = StringTable.LookupString(382276384)
 
-        If AppSettingsAccessor.GetSettings().inchide_calculatorul = True Then
+        If My.Settings.inchide_calculatorul = True Then
             GetInfoLabel.Visible = True
         Else
             GetInfoLabel.Visible = False
         End If
 
-        If AppSettingsAccessor.GetSettings().aplicatie_porneste_Automat = True Then
+        If My.Settings.aplicatie_porneste_Automat = True Then
             GetHintLabel.Visible = True
         Else
             GetHintLabel.Visible = False
@@ -357,19 +347,19 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub aplicatie_start_ca_aplicatie_formClosing(ByVal sender As Object, e As FormClosingEventArgs)
+    Private Sub aplicatie_start_ca_aplicatie_formClosing(ByVal sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' And binds tighter than Or, so this whole condition is true whenever
             ' formClosing_se_declanseaza_programatic is set, whatever the other flags hold.
             ' Otherwise the list is saved only when no backup is active, start-up finished, no
             ' shutdown is in progress, no operation is running and no system update is running.
-            If Not backupuri_sunt_active = True And aplicatie_start = True And Not service_se_inchide = True And Not operatie_in_curs = True And Not serviciu_pornit_actualizare_sistem = True Or formClosing_se_declanseaza_programatic = True Then
+            If Not _isRunning = True And aplicatie_start = True And Not service_se_inchide = True And Not operatie_in_curs = True And Not serviciu_pornit_actualizare_sistem = True Or _closeRequested = True Then
 
 
                 Me.UseWaitCursor = True
                 salveaza_lista_si_parametrii()
 
-            ElseIf Not backupuri_sunt_active = True And Not aplicatie_start = True And Not service_se_inchide = True Then
+            ElseIf Not _isRunning = True And Not aplicatie_start = True And Not service_se_inchide = True Then
 
                 MessageBox.Show(StringTable.LookupString(382287714) _
                      , StringTable.LookupString(382274759),
@@ -377,7 +367,7 @@ Partial Public Class Form1
                 e.Cancel = True
                 Exit Sub
 
-            ElseIf backupuri_sunt_active = True Or service_se_inchide = True Then
+            ElseIf _isRunning = True Or service_se_inchide = True Then
                 If e.CloseReason = CloseReason.UserClosing Then
 
 
@@ -392,7 +382,7 @@ Partial Public Class Form1
                     ' shutdown or Task Manager. These closes are not cancelled; the copy thread is
                     ' aborted instead. thread_copiaza must already have been created when this
                     ' branch runs.
-                    thread_copiaza.Abort()
+                    BackupThread.Abort()
                 End If
 
 
@@ -415,20 +405,20 @@ Partial Public Class Form1
             If Not e.Cancel Then
                 RaiseEvent actiune_sistem(StringTable.LookupString(382286233))
                 If e.CloseReason = CloseReason.TaskManagerClosing Then
-                    RaiseEvent actiune_sistem(StringTable.LookupString(382286289) & data_timp.LongTime() & StringTable.LookupString(382282868))
+                    RaiseEvent actiune_sistem(StringTable.LookupString(382286289) & _timeStamper.LongTime() & StringTable.LookupString(382282868))
 
                 ElseIf e.CloseReason = CloseReason.WindowsShutDown Then
-                    RaiseEvent actiune_sistem(StringTable.LookupString(382286093) & data_timp.LongTime() & StringTable.LookupString(382282868))
+                    RaiseEvent actiune_sistem(StringTable.LookupString(382286093) & _timeStamper.LongTime() & StringTable.LookupString(382282868))
 
                 ElseIf e.CloseReason = CloseReason.UserClosing Then
-                    RaiseEvent actiune_sistem(StringTable.LookupString(382286182) & data_timp.LongTime() & StringTable.LookupString(382282868))
+                    RaiseEvent actiune_sistem(StringTable.LookupString(382286182) & _timeStamper.LongTime() & StringTable.LookupString(382282868))
 
                 End If
             End If
         End Try
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles GetProfileComboBox.SelectedIndexChanged
 
         Select Case GetProfileComboBox.SelectedIndex
             Case 0
@@ -464,59 +454,59 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ListView1VERIFICA_BUTOANELE_INT_SCHIMBARE_LISTVIEW1(sender As Object, e As EventArgs)
+    Private Sub ListView1VERIFICA_BUTOANELE_INT_SCHIMBARE_LISTVIEW1(sender As Object, e As EventArgs) Handles ListView1.SelectedIndexChanged
 
         ' Without a selection, the item actions are off. MenuItem20 follows only the activity
         ' flags.
         If ListView1.SelectedItems.Count() = 0 Then
             MenuItem18.Enabled = False
             MenuItem30.Enabled = False
-            ToolStripMenuItem5.Enabled = False
+            MenuItem33.Enabled = False
             GetMainMenuItem.Enabled = False
 
 
-            If backupuri_sunt_active = True Or exista_backupuri_active = True Or service_se_inchide = True Then
+            If _isRunning = True Or _isBackupRunning = True Or service_se_inchide = True Then
                 MenuItem20.Enabled = False
 
             Else
                 MenuItem20.Enabled = True
             End If
 
-        ElseIf backupuri_sunt_active = True And exista_backupuri_active = False Then
+        ElseIf _isRunning = True And _isBackupRunning = False Then
             MenuItem20.Enabled = False
             MenuItem18.Enabled = False
             GetMainMenuItem.Enabled = False
             MenuItem30.Enabled = True
-            ToolStripMenuItem5.Enabled = False
-        ElseIf backupuri_sunt_active = False And exista_backupuri_active = True Then
+            MenuItem33.Enabled = False
+        ElseIf _isRunning = False And _isBackupRunning = True Then
             MenuItem20.Enabled = False
             MenuItem18.Enabled = False
             GetMainMenuItem.Enabled = False
             MenuItem30.Enabled = True
-            ToolStripMenuItem5.Enabled = False
-        ElseIf backupuri_sunt_active = False And exista_backupuri_active = False Then
+            MenuItem33.Enabled = False
+        ElseIf _isRunning = False And _isBackupRunning = False Then
             If service_se_inchide = True Then
                 MenuItem18.Enabled = False
-                ToolStripMenuItem5.Enabled = False
+                MenuItem33.Enabled = False
                 GetMainMenuItem.Enabled = False
                 MenuItem20.Enabled = False
                 MenuItem30.Enabled = True
-                ToolStripMenuItem5.Enabled = True
+                MenuItem33.Enabled = True
             Else
                 MenuItem18.Enabled = True
                 MenuItem20.Enabled = False
                 GetMainMenuItem.Enabled = True
                 MenuItem30.Enabled = True
-                ToolStripMenuItem5.Enabled = True
+                MenuItem33.Enabled = True
             End If
         End If
     End Sub
 
-    Private Sub Timer_interval_de_timp_pornire_backup_trece_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer_interval_de_timp_pornire_backup_trece_Tick(sender As Object, e As EventArgs) Handles GetUpdateTimer.Tick
 
         Dim data_timp_noua As New DataTimp
 
-        If backupuri_sunt_active = True Or exista_backupuri_active = True Then
+        If _isRunning = True Or _isBackupRunning = True Then
             ' Elapsed time from the backup start to now. Hours, minutes and seconds are each
             ' passed through CInt and the same format string. The timer stops itself once no
             ' backup is active.
@@ -540,17 +530,17 @@ Partial Public Class Form1
         GetUpdateTimer.Start()
 
     End Sub
-    Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs)
+    Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs) Handles GetBackupTimer.Tick
         If verificare_actualizari_indreptata_de_utiliz = False Then
             ' The countdown text is shown only when the check was not started by the user. It
             ' counts seconds since data_ora_pornire_backup, which actualizarea_programata resets
             ' just before starting the timer.
-            StatusLabel1.Text = StringTable.LookupString(382285308) & pornire_service_cu_intarziere - DateDiff(DateInterval.Second, data_ora_pornire_backup, Now) & StringTable.LookupString(382285095)
+            StatusLabel1.Text = StringTable.LookupString(382285308) & _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_backup, Now) & StringTable.LookupString(382285095)
         End If
         ' Stops when exactly one second remains. For example, with a delay of 30 and a start at
         ' 10:00:00, a tick at 10:00:29 gives 30 - 29 = 1 and stops the timer. A check started by
         ' the user stops it on the first tick.
-        If pornire_service_cu_intarziere - DateDiff(DateInterval.Second, data_ora_pornire_backup, Now) = 1 Or verificare_actualizari_indreptata_de_utiliz = True Then
+        If _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_backup, Now) = 1 Or verificare_actualizari_indreptata_de_utiliz = True Then
             GetBackupTimer.Stop()
         End If
 
@@ -564,23 +554,23 @@ Partial Public Class Form1
         GetBackupTimer.Start()
     End Sub
 
-    Private Sub MeniuStatus_Opening(sender As Object, e As EventArgs)
+    Private Sub MeniuStatus_Opening(sender As Object, e As EventArgs) Handles MenuItem10.DropDownOpening
         ' The menu item is usable only while the status thread runs; CheckActualizaManual_Click
         ' needs that thread to abort it.
-        If thread_status_activ = True Then
+        If _isCalculatingInfo = True Then
             GetProfileMenuItem.Enabled = True
         Else
             GetProfileMenuItem.Enabled = False
         End If
     End Sub
 
-    Private Sub CheckActualizaManual_Click(sender As Object, e As EventArgs)
-        If thread_status_activ = True Then
+    Private Sub CheckActualizaManual_Click(sender As Object, e As EventArgs) Handles GetProfileMenuItem.Click
+        If _isCalculatingInfo = True Then
 
             ' After aborting the status thread, rows whose third column still holds the
             ' in-progress text are reset. Other rows keep their text.
-            thread_status.Abort()
-            thread_status_activ = False
+            _backgroundThread.Abort()
+            _isCalculatingInfo = False
 
             For Each Items As ListViewItem In ListView1.Items
                 If Items.SubItems(2).Text = StringTable.LookupString(382285127) Then

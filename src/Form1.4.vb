@@ -18,10 +18,10 @@ Partial Public Class Form1
 
 
         _logSink?.Invoke("Scriu c:\Setari.dat")
-        AppSettingsAccessor.GetSettings.destinatie_fixa = CheckBox2.Checked
+        My.Settings.destinatie_fixa = CheckBox2.Checked
         Dim bf_setari As BinaryFormatter = New BinaryFormatter()
         Dim lista_backupuri As List(Of Backup) = New List(Of Backup)
-        For Each item_lv As ListViewItem In ListViewListaBackupuri.Items
+        For Each item_lv As ListViewItem In ListView1.Items
             lista_backupuri.Add(item_lv.Tag)
         Next
         'scriere setari generale
@@ -73,7 +73,7 @@ Partial Public Class Form1
                 Catch ex As Exception
                     MessageBox.Show("Eroare Form Loader: " & System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat") & " - probabil Backup invalid." & vbNewLine & vbNewLine & "Se va reseta aplicatia!", "Eroare initializare lista", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     _logSink?.Invoke("Eroare Form Loader ... Reset Backup." & _timeStamper.LongTime & " Nu se mai scriu Setarile Backupului")
-                    ListViewListaBackupuri.Items.Clear()
+                    ListView1.Items.Clear()
 
                     If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat")) Then
                         Try
@@ -85,7 +85,7 @@ Partial Public Class Form1
                 End Try
             Catch ex As Exception
                 _logSink?.Invoke("Eroare Form Loader." & _timeStamper.LongTime & " Nu se mai scriu Setarile Backupului")
-                MessageBox.Show(Global.StringTable.LookupString(382284763) & ex.Message, Global.StringTable.LookupString(382284567), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(StringTable.LookupString(382284763) & ex.Message, StringTable.LookupString(382284567), MessageBoxButtons.OK, MessageBoxIcon.Error)
                 If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat")) Then
                     Try
                         System.IO.File.Delete(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"))
@@ -136,30 +136,30 @@ Partial Public Class Form1
     Private Sub PopulateBackupList(ByVal e As Object)
         For Each backup_in_lista As Backup In e
             If backup_in_lista.IsDirectory Then
-                ListViewListaBackupuri.Items.Add(backup_in_lista.SourceDirectory.FullName).Group = ListViewListaBackupuri.Groups(backup_in_lista.GetGroupIndex)
+                ListView1.Items.Add(backup_in_lista.SourceDirectory.FullName).Group = ListView1.Groups(backup_in_lista.GetGroupIndex)
             Else
-                ListViewListaBackupuri.Items.Add(backup_in_lista.SourceFile.FullName).Group = ListViewListaBackupuri.Groups(backup_in_lista.GetGroupIndex)
+                ListView1.Items.Add(backup_in_lista.SourceFile.FullName).Group = ListView1.Groups(backup_in_lista.GetGroupIndex)
             End If
-            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).Checked = True
-            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).Tag = backup_in_lista
-            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.DestinationDirectory.FullName)
-            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add("În curs de calcul...")
-            ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.GetPerformedDate)
+            ListView1.Items(ListView1.Items.Count - 1).Checked = True
+            ListView1.Items(ListView1.Items.Count - 1).Tag = backup_in_lista
+            ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(backup_in_lista.DestinationDirectory.FullName)
+            ListView1.Items(ListView1.Items.Count - 1).SubItems.Add("În curs de calcul...")
+            ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(backup_in_lista.GetPerformedDate)
             If backup_in_lista.GetBackupType <> Backup.BackupType.FTP Then
-                ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.GetStatus.ToString)
+                ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(backup_in_lista.GetStatus.ToString)
             ElseIf backup_in_lista.GetBackupType = Backup.BackupType.FTP Then
-                ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.GetFtpUploadStatus.ToString)
+                ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(backup_in_lista.GetFtpUploadStatus.ToString)
             End If
             If backup_in_lista.param_backup.sterge_automat Then
-                ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add(backup_in_lista.param_backup.zile_stergere.ToString & " zile vechime")
+                ListView1.Items(ListView1.Items.Count - 1).SubItems.Add(backup_in_lista.param_backup.zile_stergere.ToString & " zile vechime")
             Else
-                ListViewListaBackupuri.Items(ListViewListaBackupuri.Items.Count - 1).SubItems.Add("Nu")
+                ListView1.Items(ListView1.Items.Count - 1).SubItems.Add("Nu")
             End If
-            backup_in_lista.SetCurrentItem(ListViewListaBackupuri.Items.Count - 1)
+            backup_in_lista.SetCurrentItem(ListView1.Items.Count - 1)
 
         Next
 
-        If Not AppSettingsAccessor.GetSettings.aplicatie_porneste_Automat Then
+        If Not My.Settings.aplicatie_porneste_Automat Then
             InitializeListItems()
         Else
             StartLoadingThread()
@@ -174,7 +174,7 @@ Partial Public Class Form1
         _backgroundThread = New System.Threading.Thread(AddressOf reimprospateaza_info_sursa)
         _backgroundThread.IsBackground = True
         StartLoadingThread()
-        For Each ListViewITEM As ListViewItem In ListViewListaBackupuri.Items
+        For Each ListViewITEM As ListViewItem In ListView1.Items
             ListViewITEM.SubItems(2).Text = ("În curs de calcul...")
             Dim elementul_curent As Backup = ListViewITEM.Tag
 
@@ -237,10 +237,10 @@ Partial Public Class Form1
 
         If elementul_curent.IsDirectory = True Then
             elementul_curent.info_sursa_inceput = directoare.GetDirectorySummary(elementul_curent.SourceDirectory.FullName)
-            If ListViewListaBackupuri.Items.Count > elementul_curent.GetCurrentItem Then Me.Invoke(New DirectoryProgressHandler(AddressOf SetDirectoryInfoText), elementul_curent.GetCurrentItem, elementul_curent.info_sursa_inceput)
+            If ListView1.Items.Count > elementul_curent.GetCurrentItem Then Me.Invoke(New DirectoryProgressHandler(AddressOf SetDirectoryInfoText), elementul_curent.GetCurrentItem, elementul_curent.info_sursa_inceput)
         Else
             elementul_curent.info_sursa_inceput_fisier = directoare.GetFileSummary(elementul_curent.SourceFile.FullName)
-            If ListViewListaBackupuri.Items.Count > elementul_curent.GetCurrentItem Then Me.Invoke(New FileProgressHandler(AddressOf SetFileInfoText), elementul_curent.GetCurrentItem, elementul_curent.info_sursa_inceput_fisier)
+            If ListView1.Items.Count > elementul_curent.GetCurrentItem Then Me.Invoke(New FileProgressHandler(AddressOf SetFileInfoText), elementul_curent.GetCurrentItem, elementul_curent.info_sursa_inceput_fisier)
         End If
 
         If elementul_curent IsNot Nothing Then elementul_curent = Nothing
@@ -248,10 +248,10 @@ Partial Public Class Form1
         _isCalculatingInfo = False
     End Sub
     Private Sub SetDirectoryInfoText(ByVal e As Integer, ByVal info As directoare.info_director)
-        ListViewListaBackupuri.Items(e).SubItems(2).Text = info.ToSummaryString
+        ListView1.Items(e).SubItems(2).Text = info.ToSummaryString
     End Sub
     Private Sub SetFileInfoText(ByVal e As Integer, ByVal info As directoare.info_fisier)
-        ListViewListaBackupuri.Items(e).SubItems(2).Text = info.ToSummaryString
+        ListView1.Items(e).SubItems(2).Text = info.ToSummaryString
     End Sub
 
 
@@ -271,13 +271,13 @@ Partial Public Class Form1
 
         ListView2.Items.Clear()
         For Each par As DriveInventory.DriveEntry In harti
-            ListView2.Items.Add(par.Disc, par.cod_partitie)
-            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.NumePartitie)
-            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.Capacitate)
-            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.EspatiuLiber)
-            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.FileSystem)
-            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.MediaType)
-            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.Label)
+            ListView2.Items.Add(par.Name, par.IconIndex)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.PercentFree)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.TotalSize)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.FreeSpace)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.DriveFormat)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.DriveTypeName)
+            ListView2.Items(ListView2.Items.Count - 1).SubItems.Add(par.VolumeLabel)
         Next
 
     End Sub

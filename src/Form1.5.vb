@@ -90,7 +90,7 @@ Partial Public Class Form1
 
             If backup_nou.IsDirectory() Then
 
-                Me.lstBackupuri.Items.Add(backup_nou.SourceDirectory().FullName).Group = Me.lstBackupuri.Groups(Me.GetProfileComboBox().SelectedIndex)
+                Me.ListView1.Items.Add(backup_nou.SourceDirectory().FullName).Group = Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex)
 
                 Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382291857), 3)
                 If _logSink IsNot Nothing Then
@@ -98,7 +98,7 @@ Partial Public Class Form1
                 End If
 
             Else
-                Me.lstBackupuri.Items.Add(backup_nou.SourceFile().FullName).Group = Me.lstBackupuri.Groups(Me.GetProfileComboBox().SelectedIndex)
+                Me.ListView1.Items.Add(backup_nou.SourceFile().FullName).Group = Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex)
                 Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382291935), 3)
                 If _logSink IsNot Nothing Then
                     _logSink.Invoke(StringTable.LookupString(382291965) & backup_nou.SourceFile().FullName & StringTable.LookupString(382281192) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
@@ -109,25 +109,25 @@ Partial Public Class Form1
 
             ' The new item is always the last one in Items; Tag holds the Backup that
             ' UpdateRetention and other code read back.
-            Me.lstBackupuri.Items(Me.lstBackupuri.Items.Count - 1).Tag = backup_nou
+            Me.ListView1.Items(Me.ListView1.Items.Count - 1).Tag = backup_nou
             backup_nou.SetGroupIndex(Me.GetProfileComboBox().SelectedIndex)
 
-            backup_nou.SetCurrentItem(Me.lstBackupuri.Items.Count - 1)
+            backup_nou.SetCurrentItem(Me.ListView1.Items.Count - 1)
             ' The loop runs Columns.Count + 1 times. For example, 5 columns add 6 empty subitems,
             ' which is enough for SubItems(1) through (5) used below.
-            For counter As Integer = 0 To Me.lstBackupuri.Columns.Count
-                Me.lstBackupuri.Items(backup_nou.GetCurrentItem()).SubItems.Add(String.Empty)
+            For counter As Integer = 0 To Me.ListView1.Columns.Count
+                Me.ListView1.Items(backup_nou.GetCurrentItem()).SubItems.Add(String.Empty)
             Next
 
-            Me.lstBackupuri.Items(backup_nou.GetCurrentItem()).Checked = True
-            Me.lstBackupuri.Items(backup_nou.GetCurrentItem()).SubItems(2).Text = StringTable.LookupString(382285127)
-            Me.lstBackupuri.Items(backup_nou.GetCurrentItem()).SubItems(3).Text = backup_nou.GetPerformedDate()
+            Me.ListView1.Items(backup_nou.GetCurrentItem()).Checked = True
+            Me.ListView1.Items(backup_nou.GetCurrentItem()).SubItems(2).Text = StringTable.LookupString(382285127)
+            Me.ListView1.Items(backup_nou.GetCurrentItem()).SubItems(3).Text = backup_nou.GetPerformedDate()
             If backup_nou.GetBackupType() <> Backup.BackupType.FTP Then
 
-                Me.lstBackupuri.Items(backup_nou.GetCurrentItem()).SubItems(4).Text = backup_nou.GetStatus().ToString
+                Me.ListView1.Items(backup_nou.GetCurrentItem()).SubItems(4).Text = backup_nou.GetStatus().ToString
 
             Else
-                Me.lstBackupuri.Items(backup_nou.GetCurrentItem()).SubItems(4).Text = backup_nou.GetFtpUploadStatus().ToString
+                Me.ListView1.Items(backup_nou.GetCurrentItem()).SubItems(4).Text = backup_nou.GetFtpUploadStatus().ToString
             End If
 
 
@@ -148,7 +148,7 @@ Partial Public Class Form1
             ' Sync (index 3) always asks for a destination. Other types ask only when CheckBox2 is
             ' unchecked or this is the first list item; otherwise they inherit the destination.
             If Me.GetProfileComboBox().SelectedIndex <> 3 Then
-                If Not Me.CheckBox2.Checked Or Me.lstBackupuri.Items.Count = 1 Then
+                If Not Me.CheckBox2.Checked Or Me.ListView1.Items.Count = 1 Then
 
                     If Me.CheckBox2.Checked Then
                         Me._folderDialog.Description = StringTable.LookupString(382291744)
@@ -160,11 +160,11 @@ Partial Public Class Form1
 
                     If Me._folderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                         backup_nou.DestinationDirectory(New DirectoryInfo(Me._folderDialog.SelectedPath))
-                        My.Forms.frmOptiuniGenerale.Close()
+                        My.Forms.Adaugare_Sursa_Info_Form.Close()
                     Else
                         ' Cancelling the destination removes the item. The calculation thread may
                         ' already have been started with this backup.
-                        Me.lstBackupuri.Items.RemoveAt(backup_nou.GetCurrentItem())
+                        Me.ListView1.Items.RemoveAt(backup_nou.GetCurrentItem())
                         If _logSink IsNot Nothing Then
                             _logSink.Invoke(StringTable.LookupString(382290162) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
                         End If
@@ -178,14 +178,14 @@ Partial Public Class Form1
                 Else
                     ' Inherits the destination of the item just before the new one in the same
                     ' group, which is Items.Count - 2 of that group.
-                    If Me.lstBackupuri.Groups(Me.GetProfileComboBox().SelectedIndex).Items.Count > 1 Then
-                        backup_nou.DestinationDirectory(New DirectoryInfo(Me.lstBackupuri.Groups(Me.GetProfileComboBox().SelectedIndex).Items(Me.lstBackupuri.Groups(Me.GetProfileComboBox().SelectedIndex).Items.Count - 2).SubItems(1).Text))
+                    If Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items.Count > 1 Then
+                        backup_nou.DestinationDirectory(New DirectoryInfo(Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items(Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items.Count - 2).SubItems(1).Text))
 
                     Else
                         ' The group holds only the new item, so the destination comes from the
                         ' previous item in the whole list, which may belong to another group.
                         ' Count is at least 2 here, because a count of 1 takes the dialog branch.
-                        backup_nou.DestinationDirectory(New DirectoryInfo(Me.lstBackupuri.Items(Me.lstBackupuri.Items.Count - 2).SubItems(1).Text))
+                        backup_nou.DestinationDirectory(New DirectoryInfo(Me.ListView1.Items(Me.ListView1.Items.Count - 2).SubItems(1).Text))
 
 
                     End If
@@ -198,9 +198,9 @@ Partial Public Class Form1
 
                 If Me._folderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                     backup_nou.DestinationDirectory(New DirectoryInfo(Me._folderDialog.SelectedPath))
-                    My.Forms.frmOptiuniGenerale.Close()
+                    My.Forms.Adaugare_Sursa_Info_Form.Close()
                 Else
-                    Me.lstBackupuri.Items.RemoveAt(backup_nou.GetCurrentItem())
+                    Me.ListView1.Items.RemoveAt(backup_nou.GetCurrentItem())
 
                     If _logSink IsNot Nothing Then
                         _logSink.Invoke(StringTable.LookupString(382290162) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
@@ -213,7 +213,7 @@ Partial Public Class Form1
             End If
 
             ' Must come before UpdateRetention, which finds items by this destination text.
-            Me.lstBackupuri.Items(backup_nou.GetCurrentItem()).SubItems(1).Text = backup_nou.DestinationDirectory().FullName
+            Me.ListView1.Items(backup_nou.GetCurrentItem()).SubItems(1).Text = backup_nou.DestinationDirectory().FullName
 
             ' A network drive on either the source or the destination marks the backup as mapped;
             ' nothing here resets the flag to False.
@@ -261,7 +261,7 @@ Partial Public Class Form1
             If Not Me._isLoaded AndAlso (backup_nou.GetBackupType() = Backup.BackupType.FTP And backup_nou.param_backup.parametrii_ftp.server_ftp = String.Empty And backup_nou.param_backup.parametrii_ftp.utilizator = String.Empty) Then
                 If MessageBox.Show(StringTable.LookupString(382290027), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     Me.vine_de_pe_adaugare_in_lista = True
-                    Me.ShowBackupSettings(backup_nou)
+                    Me.setari_backup(backup_nou)
                     Me.vine_de_pe_adaugare_in_lista = False
 
                 Else
@@ -277,7 +277,7 @@ Partial Public Class Form1
                 Me.StartBackup(ActionKind.FTP, String.Empty)
             End If
 
-            If Me.lstBackupuri.Items.Count = 1 Then
+            If Me.ListView1.Items.Count = 1 Then
                 Me.GetStatusTextBox().Text = StringTable.LookupString(382290240)
             End If
 
@@ -331,17 +331,17 @@ Partial Public Class Form1
         Catch ex As Exception
             ' The extra text is added only when the last item's source or destination starts with
             ' the 382291737 prefix.
-            MessageBox.Show(StringTable.LookupString(382290933) & ex.Message & StringTable.LookupString(382290697) & IIf(Me.lstBackupuri.Items(Me.lstBackupuri.Items.Count - 1).SubItems(1).Text.StartsWith(StringTable.LookupString(382291737)) Or _
-                                                                                                                        Me.lstBackupuri.Items(Me.lstBackupuri.Items.Count - 1).Text.StartsWith(StringTable.LookupString(382291737)), _
+            MessageBox.Show(StringTable.LookupString(382290933) & ex.Message & StringTable.LookupString(382290697) & IIf(Me.ListView1.Items(Me.ListView1.Items.Count - 1).SubItems(1).Text.StartsWith(StringTable.LookupString(382291737)) Or _
+                                                                                                                        Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text.StartsWith(StringTable.LookupString(382291737)), _
                                                                                                                         StringTable.LookupString(382290706), String.Empty), _
                             StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' Removes the last item only if its source or destination is empty or has that prefix,
             ' so a complete entry survives a later exception.
-            If Me.lstBackupuri.Items(Me.lstBackupuri.Items.Count - 1).Text = String.Empty Or Me.lstBackupuri.Items(Me.lstBackupuri.Items.Count - 1).SubItems(1).Text = String.Empty Or _
-              Me.lstBackupuri.Items(Me.lstBackupuri.Items.Count - 1).SubItems(1).Text.StartsWith(StringTable.LookupString(382291737)) Or _
-              Me.lstBackupuri.Items(Me.lstBackupuri.Items.Count - 1).Text.StartsWith(StringTable.LookupString(382291737)) Then
+            If Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text = String.Empty Or Me.ListView1.Items(Me.ListView1.Items.Count - 1).SubItems(1).Text = String.Empty Or _
+              Me.ListView1.Items(Me.ListView1.Items.Count - 1).SubItems(1).Text.StartsWith(StringTable.LookupString(382291737)) Or _
+              Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text.StartsWith(StringTable.LookupString(382291737)) Then
 
-                Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.Items.Count - 1)
+                Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
 
 
             End If
@@ -354,7 +354,7 @@ Partial Public Class Form1
     ''' 382291363 suffix.
     ''' </summary>
     Private Sub UpdateRetention(ByVal nr_zile_stergere As Decimal, ByVal path_folder_backup As String, ByVal sterge_auto As Boolean)
-        For Each lsty As ListViewItem In Me.lstBackupuri.Items
+        For Each lsty As ListViewItem In Me.ListView1.Items
             Dim o_bkp As Backup
             o_bkp = CType(lsty.Tag, Backup)
 
@@ -383,20 +383,20 @@ Partial Public Class Form1
     ''' and leaves _isLoaded True; only passing every check clears it.
     ''' </summary>
     Private Sub ValidateBackupPath(ByVal item_path As String, ByVal path_folder_backup As String, ByVal index_comboTipBkp As Integer)
-        If Me.lstBackupuri.Items.Count <> 0 Then
+        If Me.ListView1.Items.Count <> 0 Then
 
             Dim i As Integer
             ' The upper bound Count - 2 skips the group's last item, which is the new one. An
             ' empty group gives 0 To -2, so the loop does not run.
-            For i = 0 To Me.lstBackupuri.Groups(index_comboTipBkp).Items.Count - 2
-                If Me.lstBackupuri.Groups(index_comboTipBkp).Items(i).Text.Trim = item_path.Trim And Me.lstBackupuri.Groups(index_comboTipBkp).Items(i).SubItems(1).Text.Trim = path_folder_backup.Trim Then
+            For i = 0 To Me.ListView1.Groups(index_comboTipBkp).Items.Count - 2
+                If Me.ListView1.Groups(index_comboTipBkp).Items(i).Text.Trim = item_path.Trim And Me.ListView1.Groups(index_comboTipBkp).Items(i).SubItems(1).Text.Trim = path_folder_backup.Trim Then
 
                     If _logSink IsNot Nothing Then
-                        _logSink.Invoke(StringTable.LookupString(382289034) & item_path & StringTable.LookupString(382289060) & path_folder_backup & StringTable.LookupString(382289074) & Me.lstBackupuri.Groups(index_comboTipBkp).Header & StringTable.LookupString(382289123) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
+                        _logSink.Invoke(StringTable.LookupString(382289034) & item_path & StringTable.LookupString(382289060) & path_folder_backup & StringTable.LookupString(382289074) & Me.ListView1.Groups(index_comboTipBkp).Header & StringTable.LookupString(382289123) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
                     End If
-                    MessageBox.Show(StringTable.LookupString(382288898) & item_path & StringTable.LookupString(382289060) & path_folder_backup & StringTable.LookupString(382289074) & Me.lstBackupuri.Groups(index_comboTipBkp).Header & StringTable.LookupString(382288915), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    MessageBox.Show(StringTable.LookupString(382288898) & item_path & StringTable.LookupString(382289060) & path_folder_backup & StringTable.LookupString(382289074) & Me.ListView1.Groups(index_comboTipBkp).Header & StringTable.LookupString(382288915), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
-                    Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.Items.Count - 1)
+                    Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
 
 
                     Exit Sub
@@ -411,7 +411,7 @@ Partial Public Class Form1
                 _logSink.Invoke(StringTable.LookupString(382288947) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
             End If
             MessageBox.Show(StringTable.LookupString(382289019), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.Items.Count - 1)
+            Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
 
             Exit Sub
         End If
@@ -424,7 +424,7 @@ Partial Public Class Form1
                 _logSink.Invoke(StringTable.LookupString(382289345) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
             End If
             MessageBox.Show(StringTable.LookupString(382289172), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.Items.Count - 1)
+            Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
 
             Exit Sub
 
@@ -437,7 +437,7 @@ Partial Public Class Form1
                 _logSink.Invoke(StringTable.LookupString(382289202) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
             End If
             MessageBox.Show(StringTable.LookupString(382289551), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.Items.Count - 1)
+            Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
 
             Exit Sub
         End If
@@ -450,20 +450,20 @@ Partial Public Class Form1
                 _logSink.Invoke(StringTable.LookupString(382289631) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
             End If
             MessageBox.Show(StringTable.LookupString(382289456), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.Items.Count - 1)
+            Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
 
             Exit Sub
         End If
 
         ' Sync: a source that is already the destination of another sync item is rejected.
-        If index_comboTipBkp = 3 And Not Me.lstBackupuri.Items.Count = 0 Then
-            For i As Integer = 0 To Me.lstBackupuri.Groups(index_comboTipBkp).Items.Count - 2
-                If Me.lstBackupuri.Groups(index_comboTipBkp).Items(i).SubItems(1).Text.Trim = item_path.Trim Then
+        If index_comboTipBkp = 3 And Not Me.ListView1.Items.Count = 0 Then
+            For i As Integer = 0 To Me.ListView1.Groups(index_comboTipBkp).Items.Count - 2
+                If Me.ListView1.Groups(index_comboTipBkp).Items(i).SubItems(1).Text.Trim = item_path.Trim Then
                     If _logSink IsNot Nothing Then
                         _logSink.Invoke(StringTable.LookupString(382289845) & item_path & StringTable.LookupString(382289848) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
                     End If
                     MessageBox.Show(StringTable.LookupString(382289845) & item_path & StringTable.LookupString(382289753), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                    Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.Items.Count - 1)
+                    Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
                     Exit Sub
                 End If
             Next
@@ -481,7 +481,7 @@ Partial Public Class Form1
 
             End If
             MessageBox.Show(StringTable.LookupString(382287958), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.Items.Count - 1)
+            Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
 
             Exit Sub
         End If
@@ -494,19 +494,19 @@ Partial Public Class Form1
     Private Sub RemoveSelectedBackups()
         Dim bkp As New Backup
 
-        If Me.lstBackupuri.SelectedItems.Count <> 0 Then
+        If Me.ListView1.SelectedItems.Count <> 0 Then
 
 
             ' Removal is refused while source information is being calculated.
             If Not Me._isCalculatingInfo Then
                 ' The count is read once. Removing index 0 each pass shifts the next selected item
                 ' to index 0, so each pass removes one selected item.
-                For I As Integer = 0 To Me.lstBackupuri.SelectedIndices.Count - 1
-                    bkp = CType(Me.lstBackupuri.Items(Me.lstBackupuri.SelectedIndices(0)).Tag, Backup)
-                    Me.lstBackupuri.Items.RemoveAt(Me.lstBackupuri.SelectedIndices(0))
+                For I As Integer = 0 To Me.ListView1.SelectedIndices.Count - 1
+                    bkp = CType(Me.ListView1.Items(Me.ListView1.SelectedIndices(0)).Tag, Backup)
+                    Me.ListView1.Items.RemoveAt(Me.ListView1.SelectedIndices(0))
                 Next
 
-                If Me.lstBackupuri.Items.Count = 0 Then
+                If Me.ListView1.Items.Count = 0 Then
                     Me.TextBox1.Clear()
                 End If
 
@@ -552,7 +552,7 @@ Partial Public Class Form1
         Dim aduc_arrow_mouse As Thread
 
         If Me._isAutoStarting Then
-            aduc_arrow_mouse = New Thread(AddressOf Me.BeginCountdown)
+            aduc_arrow_mouse = New Thread(AddressOf Me.start_verificare_actualizari_de_utilizator)
             aduc_arrow_mouse.IsBackground = True
             aduc_arrow_mouse.Start()
         End If

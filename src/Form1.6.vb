@@ -15,7 +15,7 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub controale_activare_dezactivare()
         Try
-            If lst_joburi.Items.Count = 0 Then
+            If ListView1.Items.Count = 0 Then
                 SplitButton2.Enabled = False
                 MenuItem7.Enabled = False
                 SplitButton1.Enabled = True
@@ -25,7 +25,7 @@ Partial Public Class Form1
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
                 GetStartButton.Enabled = False
-                menu_planificator.Enabled = False
+                GetExitMenuItem.Enabled = False
                 GetProfileComboBox.Enabled = True
                 Label1.Enabled = True
                 MenuItem29.Enabled = False
@@ -39,7 +39,7 @@ Partial Public Class Form1
                 StatusLabel6.Visible = False
                 StatusLabel3.Visible = False
 
-            ElseIf lst_joburi.Items.Count <> 0 And (_isBackupRunning = True Or _isRunning = True) Then
+            ElseIf ListView1.Items.Count <> 0 And (_isBackupRunning = True Or _isRunning = True) Then
 
                 ' Jobs exist and a job is running, so everything that edits or starts jobs is
                 ' locked. GetStartButton stays enabled.
@@ -54,7 +54,7 @@ Partial Public Class Form1
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
                 GetStartButton.Enabled = True
-                menu_planificator.Enabled = False
+                GetExitMenuItem.Enabled = False
                 GetProfileComboBox.Enabled = False
                 Label1.Enabled = False
                 MenuItem29.Enabled = False
@@ -80,7 +80,7 @@ Partial Public Class Form1
                 StatusLabel6.Visible = True
                 StatusLabel3.Visible = True
 
-            ElseIf lst_joburi.Items.Count <> 0 And (_isBackupRunning = False Or _isRunning = False) Then
+            ElseIf ListView1.Items.Count <> 0 And (_isBackupRunning = False Or _isRunning = False) Then
 
                 ' Reached only when neither flag is set.
                 If _backupFinished = True Then
@@ -96,7 +96,7 @@ Partial Public Class Form1
                     MenuItem13.Enabled = True
                     MenuItem14.Enabled = True
                     GetStartButton.Enabled = False
-                    menu_planificator.Enabled = True
+                    GetExitMenuItem.Enabled = True
                     MenuItem29.Enabled = True
 
                     ' Value is reset before the bar is hidden, so the next run starts from zero.
@@ -129,7 +129,7 @@ Partial Public Class Form1
                     MenuItem13.Enabled = False
                     MenuItem14.Enabled = False
                     GetStartButton.Enabled = False
-                    menu_planificator.Enabled = True
+                    GetExitMenuItem.Enabled = True
                     MenuItem29.Enabled = False
 
                     ProgressBar1.Style = ProgressBarStyle.Marquee
@@ -159,7 +159,7 @@ Partial Public Class Form1
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
                 GetStartButton.Enabled = True
-                menu_planificator.Enabled = False
+                GetExitMenuItem.Enabled = False
                 MenuItem29.Enabled = True
                 GetProfileComboBox.Enabled = False
                 Label1.Enabled = False

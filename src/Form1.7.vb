@@ -202,7 +202,7 @@ Partial Public Class Form1
                     ' Background threads do not keep the process alive after the form closes.
                     BackupThread.IsBackground = True
                     BackupThread.Start(ArrayListExchnageData)
-                    Dim th_backup As Threading.Thread = New Threading.Thread(AddressOf BeginElapsedTimer)
+                    Dim th_backup As Threading.Thread = New Threading.Thread(AddressOf DPornesteBackup)
                     th_backup.IsBackground = True
                     th_backup.Start()
                 Else
@@ -221,17 +221,17 @@ Partial Public Class Form1
                     ' False selects the shorter reason text and leaves the abort tag out of the
                     ' subject.
                     SendReport(False)
-                    If _hasErrors = True And AppSettingsAccessor.GetSettings().aplicatie_afis_mesaj_eroare = True Then
+                    If _hasErrors = True And My.Settings.aplicatie_afis_mesaj_eroare = True Then
                         Dim thread_aplicatie_cu_eroari As Thread = New Thread(AddressOf ShowStatusReport)
                         ' A foreground thread, so the status window can keep the process running
                         ' while it is open.
                         thread_aplicatie_cu_eroari.IsBackground = False
                         thread_aplicatie_cu_eroari.Start()
                         ' Shutdown takes precedence over exiting an auto-started application.
-                        If AppSettingsAccessor.GetSettings().inchide_calculatorul = True Then
-                            Me.Invoke(New BackupItemHandler(AddressOf ScheduleShutdown), New Object() {AppSettingsAccessor.GetSettings().interval_inchidere})
+                        If My.Settings.inchide_calculatorul = True Then
+                            Me.Invoke(New BackupItemHandler(AddressOf ScheduleShutdown), New Object() {My.Settings.interval_inchidere})
                             Exit Sub
-                        ElseIf AppSettingsAccessor.GetSettings().aplicatie_porneste_Automat = True Then
+                        ElseIf My.Settings.aplicatie_porneste_Automat = True Then
                             Me.Invoke(New UiActionHandler(AddressOf ExitApplication))
                         End If
                     End If
@@ -268,14 +268,14 @@ Partial Public Class Form1
     Private Sub SendReport(ByVal eroare As Boolean)
         ' Stays empty, so the mail carries no per-task status lines.
         Dim lista_log_email_cod_pentru_afisarea_statusului_fiecarui_task_executat As List(Of Backup) = New List(Of Backup)
-        If AppSettingsAccessor.GetSettings().mail_nu_trimite = False Then
+        If My.Settings.mail_nu_trimite = False Then
 
             Dim constructor_log_mail As StringBuilder = New StringBuilder()
             Dim aux_tip_backup As String = String.Empty
             Dim status_aplicatie As String = String.Empty
 
 
-            If AppSettingsAccessor.GetSettings().aplicatie_porneste_Automat = True Then
+            If My.Settings.aplicatie_porneste_Automat = True Then
                 status_aplicatie = "Automat"
             Else
                 status_aplicatie = "Manual"
@@ -287,7 +287,7 @@ Partial Public Class Form1
 
             constructor_log_mail.AppendLine("------ Zalrerel Backup a lansat o comanda de backup ------")
             constructor_log_mail.AppendLine("-------------------------------------------------------------------")
-            constructor_log_mail.AppendLine(AppSettingsAccessor.GetSettings().aplicatie_descriere_locatie)
+            constructor_log_mail.AppendLine(My.Settings.aplicatie_descriere_locatie)
             constructor_log_mail.AppendLine("-------------------------------------------------------------------")
             constructor_log_mail.AppendLine()
             constructor_log_mail.AppendLine("Zalrerel Backup n-a executat cu succes comanda " & status_aplicatie & " | " & _timeStamper.ShortTime)
@@ -298,7 +298,7 @@ Partial Public Class Form1
                 constructor_log_mail.AppendLine("(Acest aspect se poate datora anularii procesului de salvare de catre administratorul de backup-uri.)")
             End If
             constructor_log_mail.AppendLine()
-            If AppSettingsAccessor.GetSettings().trimite_pe_mail_log_aplicatie = True Then
+            If My.Settings.trimite_pe_mail_log_aplicatie = True Then
                 ' log_aplicatie_pt_email must be set when this setting is on, or ToString throws
                 ' NullReferenceException.
                 constructor_log_mail.Append(log_aplicatie_pt_email.ToString())

@@ -44,9 +44,9 @@ Partial Public Class Form1
                 Sincronizare.AddProgressListener(AddressOf DispatchProgress)
                 Copiere.AlphaVSS.AddVssProgressHandler(AddressOf DispatchProgress)
                 Backup.SubscribeFinalBackupReport(AddressOf SetIsBusy)
-                Backup.SubscribeFtpProgress(AddressOf DispatchProgress)
+                Backup.SubscribeFtpProgress(AddressOf InvokeBackupStage)
                 Copiere.AlphaVSS.AddVssMountHandler(AddressOf SetIsBusy)
-                ZIP.AddTempArchiveHandler(AddressOf LogMessage)
+                ZIP.AddTempArchiveHandler(AddressOf SetIsBusy)
                 Backup.SubscribeFtpInfo(AddressOf BeginMarqueeProgress)
 
                 'daca directorul de salvari nu exista, il creez
@@ -139,13 +139,13 @@ Partial Public Class Form1
                     thrd.IsBackground = False
                     thrd.Start(serializare)
                 End If
-                Backup.UnsubscribeFtpProgress(AddressOf DispatchProgress)
+                Backup.UnsubscribeFtpProgress(AddressOf InvokeBackupStage)
                 streamuri.RemoveProgressListener(AddressOf DispatchProgress)
                 Sincronizare.RemoveProgressListener(AddressOf DispatchProgress)
                 Copiere.AlphaVSS.RemoveVssProgressHandler(AddressOf DispatchProgress)
                 Backup.UnsubscribeFinalBackupReport(AddressOf SetIsBusy)
                 Copiere.AlphaVSS.RemoveVssMountHandler(AddressOf SetIsBusy)
-                ZIP.RemoveTempArchiveHandler(AddressOf LogMessage)
+                ZIP.RemoveTempArchiveHandler(AddressOf SetIsBusy)
                 Backup.UnsubscribeFtpInfo(AddressOf BeginMarqueeProgress)
 
             End Try
@@ -156,7 +156,7 @@ Partial Public Class Form1
 
         'Inainte de a trece la stergerea automata,verific daca trebuie sa sterg Backupurile automate
         Try
-            directoare.AddWarningHandler(AddressOf WriteLog)
+            directoare.AddWarningHandler(AddressOf scrie_in_log_aplicatie_citeste_log_aplicatie)
             ' At most one candidate is kept per destination folder. The first job with
             ' sterge_automat set for that folder wins, and its zile_stergere is used. A job
             ' without the flag does not block a later job on the same folder.
@@ -213,12 +213,12 @@ Partial Public Class Form1
             End If
         Catch ex As Exception
             ' An exception here ends cleanup for all the remaining folders.
-            WriteLog(_timeStamper.LongTime & StringTable.LookupString(382293105) & ex.Message)
+            scrie_in_log_aplicatie_citeste_log_aplicatie(_timeStamper.LongTime & StringTable.LookupString(382293105) & ex.Message)
         Finally
-            directoare.RemoveWarningHandler(AddressOf WriteLog)
+            directoare.RemoveWarningHandler(AddressOf scrie_in_log_aplicatie_citeste_log_aplicatie)
             ' _hasErrors is set by UpdateBackupRow whenever a row ends in Eroare, and nothing here
             ' clears it.
-            If _hasErrors And AppSettingsAccessor.GetSettings().aplicatie_afis_mesaj_eroare Then
+            If _hasErrors And My.Settings.aplicatie_afis_mesaj_eroare Then
                 Dim thrd As New Thread(AddressOf ShowStatusReport)
                 thrd.IsBackground = False
                 thrd.Start()
@@ -232,7 +232,7 @@ Partial Public Class Form1
 
             ' The report is only built for automatically started runs and only when mail is not
             ' turned off.
-            If _autoStartTriggered And Not AppSettingsAccessor.GetSettings().mail_nu_trimite Then
+            If _autoStartTriggered And Not My.Settings.mail_nu_trimite Then
 
                 Dim scrie_mail As New StringBuilder
 
@@ -245,7 +245,7 @@ Partial Public Class Form1
                 Dim data_backup As String = String.Empty
 
 
-                If AppSettingsAccessor.GetSettings().aplicatie_porneste_Automat Then
+                If My.Settings.aplicatie_porneste_Automat Then
                     data_backup = StringTable.LookupString(382282662)
                 Else
                     data_backup = StringTable.LookupString(382282676)
@@ -253,7 +253,7 @@ Partial Public Class Form1
 
                 scrie_mail.AppendLine("Informatii privind salvarile efectuate astazi.")
                 scrie_mail.AppendLine(StringTable.LookupString(382282497))
-                scrie_mail.AppendLine(AppSettingsAccessor.GetSettings().aplicatie_descriere_locatie)
+                scrie_mail.AppendLine(My.Settings.aplicatie_descriere_locatie)
                 scrie_mail.AppendLine(StringTable.LookupString(382282497))
                 scrie_mail.AppendLine()
                 scrie_mail.AppendLine(StringTable.LookupString(382282554) & data_backup & StringTable.LookupString(382282708) & data_si_ora_cand_a_inceput_salvarea)
@@ -302,7 +302,7 @@ Partial Public Class Form1
                 ' Mail goes out always with mail_trimite, on errors with mail_eroare, and on
                 ' errors or warnings with mail_eroare_atentionari. Otherwise no body is built and
                 ' nothing is sent.
-                If AppSettingsAccessor.GetSettings().mail_trimite Or (AppSettingsAccessor.GetSettings().mail_eroare And au_aparut_erori = True) Or (AppSettingsAccessor.GetSettings().mail_eroare_atentionari And (au_aparut_erori = True Or au_aparut_atentionari = True)) Or (AppSettingsAccessor.GetSettings().mail_eroare_atentionari And (au_aparut_erori = True And au_aparut_atentionari = True)) Then
+                If My.Settings.mail_trimite Or (My.Settings.mail_eroare And au_aparut_erori = True) Or (My.Settings.mail_eroare_atentionari And (au_aparut_erori = True Or au_aparut_atentionari = True)) Or (My.Settings.mail_eroare_atentionari And (au_aparut_erori = True And au_aparut_atentionari = True)) Then
                     For Each serializare_automat As Backup In DirectCast(lista_primita(1), List(Of Backup))
                         If serializare_automat.IsDirectory() Then
                             scrie_mail.AppendLine(StringTable.LookupString(382288898) & serializare_automat.SourceDirectory.FullName)
@@ -357,7 +357,7 @@ Partial Public Class Form1
                     Next
                     scrie_mail.AppendLine()
                     ' log_aplicatie_pt_email must already exist when this option is on.
-                    If AppSettingsAccessor.GetSettings().trimite_pe_mail_log_aplicatie Then
+                    If My.Settings.trimite_pe_mail_log_aplicatie Then
                         scrie_mail.Append(log_aplicatie_pt_email.ToString)
                         scrie_mail.AppendLine(StringTable.LookupString(382282497))
                         scrie_mail.AppendLine(StringTable.LookupString(382282497))
@@ -385,10 +385,10 @@ Partial Public Class Form1
 
         ' Shutdown takes priority. Otherwise an auto-started run exits, and a manual run
         ' re-enables the controls and reloads.
-        If AppSettingsAccessor.GetSettings().inchide_calculatorul Then
-            Invoke(New BackupItemHandler(AddressOf ScheduleShutdown), AppSettingsAccessor.GetSettings().interval_inchidere)
+        If My.Settings.inchide_calculatorul Then
+            Invoke(New BackupItemHandler(AddressOf ScheduleShutdown), My.Settings.interval_inchidere)
         Else
-            If AppSettingsAccessor.GetSettings().aplicatie_porneste_Automat Then
+            If My.Settings.aplicatie_porneste_Automat Then
                 Invoke(New UiActionHandler(AddressOf ExitApplication))
             Else
                 Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
@@ -408,15 +408,15 @@ Partial Public Class Form1
         Try
             ' Empty entries, such as the one after a trailing semicolon, are skipped. Each
             ' recipient gets its own message, and the logs are attached again each time.
-            destinatari = AppSettingsAccessor.GetSettings().adresa_mail_destinatar.Split(New Char() {";"c})
+            destinatari = My.Settings.adresa_mail_destinatar.Split(New Char() {";"c})
             _currentRecipient = String.Empty
             ' The field is the loop variable so the Catch blocks can name the recipient that
             ' failed. Any exception ends the loop, so later recipients get no mail.
             For Each _currentRecipient In destinatari
                 If _currentRecipient <> String.Empty Then
                     decriptor = New Decryptor()
-                    mesaj = New MailMessage(StringTable.LookupString(382293800) & AppSettingsAccessor.GetSettings().nume_locatie_mail & StringTable.LookupString(382293808) & AppSettingsAccessor.GetSettings().adresa_mail_expeditor, _currentRecipient.Trim(), subiect_mail, scrie_mail.ToString())
-                    client_smtp = New SmtpClient(AppSettingsAccessor.GetSettings().server_mail, AppSettingsAccessor.GetSettings().port_server_mail)
+                    mesaj = New MailMessage(StringTable.LookupString(382293800) & My.Settings.nume_locatie_mail & StringTable.LookupString(382293808) & My.Settings.adresa_mail_expeditor, _currentRecipient.Trim(), subiect_mail, scrie_mail.ToString())
+                    client_smtp = New SmtpClient(My.Settings.server_mail, My.Settings.port_server_mail)
                     For Each backup_log As Backup In lista_backupuri
                         ' A log is attached only when the job asks for it, the file exists and its
                         ' drive is ready. AndAlso stops before the drive check when there is no
@@ -429,8 +429,8 @@ Partial Public Class Form1
                     mesaj.Priority = MailPriority.High
                     ' Credentials are set only when both user and password are filled in. The
                     ' stored password is decrypted just before use.
-                    If Not AppSettingsAccessor.GetSettings().utilizator_mail = String.Empty And Not AppSettingsAccessor.GetSettings().parola_mail = String.Empty Then
-                        client_smtp.Credentials = New NetworkCredential(AppSettingsAccessor.GetSettings().utilizator_mail, decriptor.Decrypt(AppSettingsAccessor.GetSettings().parola_mail))
+                    If Not My.Settings.utilizator_mail = String.Empty And Not My.Settings.parola_mail = String.Empty Then
+                        client_smtp.Credentials = New NetworkCredential(My.Settings.utilizator_mail, decriptor.Decrypt(My.Settings.parola_mail))
                     End If
                     client_smtp.Send(mesaj)
                     If Not _logSink Is Nothing Then _logSink(StringTable.LookupString(382293819) & _currentRecipient.Trim())
@@ -439,7 +439,7 @@ Partial Public Class Form1
             Next
         Catch eT As Threading.ThreadAbortException
         Catch ex As SmtpFailedRecipientException
-            If Not _logSink Is Nothing Then _logSink(StringTable.LookupString(382292134) & _currentRecipient.Trim() & StringTable.LookupString(382292192) & AppSettingsAccessor.GetSettings().adresa_mail_destinatar)
+            If Not _logSink Is Nothing Then _logSink(StringTable.LookupString(382292134) & _currentRecipient.Trim() & StringTable.LookupString(382292192) & My.Settings.adresa_mail_destinatar)
             _statusText = StringTable.LookupString(382292007)
         Catch ex As SmtpException
             Dim eroare_baza As Exception = ex.GetBaseException()

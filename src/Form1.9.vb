@@ -20,7 +20,7 @@ Partial Public Class Form1
         Try
             ' The handler is attached before the simulation starts so the final report can reach
             ' UpdateBackupStage.
-            Backup.SubscribeFinalSimulationReport(New Backup.SimulationReportHandler(AddressOf UpdateBackupStage))
+            Backup.SubscribeFinalSimulationReport(New Backup.SimulationReportHandler(AddressOf mesaj_actiune_in_log))
             CType(p0, Backup).SimulateBackup(CType(p0, Backup).GetBackupType())
             _isBackupRunning = False
             Me.UseWaitCursor = False
@@ -34,7 +34,7 @@ Partial Public Class Form1
         Catch ex As Exception
         Finally
             ' Unsubscribing in Finally removes the handler even when the simulation throws.
-            Backup.UnsubscribeFinalSimulationReport(New Backup.SimulationReportHandler(AddressOf UpdateBackupStage))
+            Backup.UnsubscribeFinalSimulationReport(New Backup.SimulationReportHandler(AddressOf mesaj_actiune_in_log))
         End Try
 
     End Sub
@@ -121,7 +121,9 @@ Partial Public Class Form1
             If My.Settings.aplicatie_scrie_log = True Then
                 ' The handler is attached only when logging is enabled. Without it, every
                 ' RaiseEvent in this class does nothing.
-                AddHandler scrie_log_aplicatie, AddressOf WriteLog
+                AddHandler scrie_log_aplicatie, AddressOf scrie_in_log_aplicatie_citeste_log_aplicatie
+                AddHandler actiune_sistem, AddressOf scrie_in_log_aplicatie_citeste_log_aplicatie
+                _logSink = AddressOf scrie_in_log_aplicatie_citeste_log_aplicatie
 
                 Me._logFileInfo = New System.IO.FileInfo(System.IO.Path.Combine(My.Settings.aplicatie_cale_Fisier_Log, nume_fisier_log_aplicatie))
                 ' Logs over 11,000,000 bytes are emptied before appending resumes. A
@@ -211,13 +213,13 @@ Partial Public Class Form1
 
             ' Image indices refer to the list view's image list. The list view must have at least
             ' six columns.
-            ListView_PanouRezumatBackup.Columns(0).ImageIndex = 8
-            ListView_PanouRezumatBackup.Columns(1).ImageIndex = 3
-            ListView_PanouRezumatBackup.Columns(2).ImageIndex = 5
-            ListView_PanouRezumatBackup.Columns(3).ImageIndex = 6
-            ListView_PanouRezumatBackup.Columns(4).ImageIndex = 13
+            ListView1.Columns(0).ImageIndex = 8
+            ListView1.Columns(1).ImageIndex = 3
+            ListView1.Columns(2).ImageIndex = 5
+            ListView1.Columns(3).ImageIndex = 6
+            ListView1.Columns(4).ImageIndex = 13
 
-            ListView_PanouRezumatBackup.Columns(5).ImageIndex = 7
+            ListView1.Columns(5).ImageIndex = 7
 
             For Each tipuri_arhiva In System.Enum.GetNames(GetType(Backup.BackupType))
 
@@ -282,7 +284,7 @@ Partial Public Class Form1
 
             ' Each item's Tag must hold a Backup. An exception on one item is caught outside the
             ' loop, which ends the check for all remaining items.
-            For Each elementul_listei As ListViewItem In ListView_PanouRezumatBackup.Items
+            For Each elementul_listei As ListViewItem In ListView1.Items
                 elem_list_bc = CType(elementul_listei.Tag, Backup)
 
                 If elem_list_bc.IsUnitMapped() Then
@@ -431,7 +433,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OpenProgrammer(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenProgrammer(ByVal sender As Object, ByVal e As EventArgs) Handles GetExitMenuItem.Click
         Dim Unit As programator_Form
 
         Unit = New programator_Form()
@@ -440,7 +442,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OpenMapUnitDialog(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenMapUnitDialog(ByVal sender As Object, ByVal e As EventArgs) Handles GetHelpMenuItem.Click
         Dim asociere_unitati_Form As mapeaza_unitate_Form
 
         asociere_unitati_Form = New mapeaza_unitate_Form()
@@ -460,7 +462,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OpenHelpSite(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenHelpSite(ByVal sender As Object, ByVal e As EventArgs) Handles GetOptionsMenuItem.Click
         Process.Start(StringTable.LookupString(382298315))
 
     End Sub
@@ -477,7 +479,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OpenLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    Private Sub OpenLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles GetWebsiteLinkLabel.LinkClicked
         Try
             Process.Start(StringTable.LookupString(382298181))
         Catch exc_deschidere_fisier As Exception

@@ -129,6 +129,8 @@ Partial Class Form1
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject(StringTable.LookupString(382275051)), System.Windows.Forms.ImageListStreamer)
+        ' Blank placeholders when the stream (read under a hidden key) is absent: the code indexes images 0-16.
+        If Me.ImageList1.Images.Count = 0 Then Me.ImageList1.Images.AddStrip(New System.Drawing.Bitmap(16 * 17, 16))
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, StringTable.LookupString(382274830))
         Me.ImageList1.Images.SetKeyName(1, StringTable.LookupString(382274852))
@@ -870,6 +872,8 @@ Partial Class Form1
         'GetIconImageList
         '
         Me.GetIconImageList.ImageStream = CType(resources.GetObject(StringTable.LookupString(382276093)), System.Windows.Forms.ImageListStreamer)
+        ' Blank placeholders when the stream (read under a hidden key) is absent: the code indexes icons 0-3.
+        If Me.GetIconImageList.Images.Count = 0 Then Me.GetIconImageList.Images.AddStrip(New System.Drawing.Bitmap(16 * 4, 16))
         Me.GetIconImageList.TransparentColor = System.Drawing.Color.Transparent
         Me.GetIconImageList.Images.SetKeyName(0, StringTable.LookupString(382275856))
         Me.GetIconImageList.Images.SetKeyName(1, StringTable.LookupString(382275882))

@@ -37,115 +37,115 @@ Partial Public Class Form1
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
-    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DocumentatieToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DespreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FisierToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UnelteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Setari_generale_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents StartToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents chk_Selecteaza_toate As System.Windows.Forms.CheckBox
-    Friend WithEvents chk_Dest_fixa As System.Windows.Forms.CheckBox
+    Friend WithEvents MainMenu As System.Windows.Forms.MenuStrip
+    Friend WithEvents MenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents InfoSistemToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents InregistrariToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AdaugaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents adaugare_multipla_meniu_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents StergeInregistrareToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents StergeToateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Adauga_ToolStripSplitButton As System.Windows.Forms.ToolStripSplitButton
-    Friend WithEvents AdaugareMultipla_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AdaugaDirectoareSpeciale_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Sterge_ToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents Adauga_FisierToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tipbackup_ToolStripLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents inregistrare_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents StergeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ProprietatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitButton1 As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents MenuItem15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuItem17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MenuItem18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetMainMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
-    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents AdaugaSursaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MyDocumentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DesktopToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MyMusicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MyPicturesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents MenuItem20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem21 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem19 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem22 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem25 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem23 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FavoritesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents LocalApplicationDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReimprospateazaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem27 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem24 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem29 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
-    Friend WithEvents MergiLaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SursaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DestinatieToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Start_ToolStripSplitButton As System.Windows.Forms.ToolStripSplitButton
-    Friend WithEvents CopiazaNormalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Sursa_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Destinatie_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents InfoSursa_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents UltimaSalv_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Sterge_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents lista As System.Windows.Forms.ListView
-    Friend WithEvents eticheta_ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents fisier_curent_ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents ToolStripStatusLabel7 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents ProgressBar_ToolStripProgressBar As System.Windows.Forms.ToolStripProgressBar
-    Friend WithEvents Procent_PB_ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents StatusStrip2 As System.Windows.Forms.StatusStrip
-    Friend WithEvents Tip_backup_ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents inregistrare_curenta_ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents info_unitati_ListView As System.Windows.Forms.ListView
-    Friend WithEvents info_TextBox As System.Windows.Forms.TextBox
-    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SimulareBackupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem30 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem31 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem32 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitButton2 As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents MenuItem26 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents StatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents StatusLabel4 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusLabel5 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel6 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents GetTopSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem33 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Volum_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Tip_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Sist_fisiere_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Capacitate_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Spatiu_liber_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Liber_Procent_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Descriere_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
-    Friend WithEvents Info_unitati_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FisierLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents info_salvari_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents StergeToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TimpScurs_ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents GetColumnNameHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GetColumnSourceHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents SetColumnPathHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GetColumnSizeHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GetColumnTypeHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GetColumnDateHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GetColumnStatusHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GetIconImageList As System.Windows.Forms.ImageList
+    Friend WithEvents GetListContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents GetOpenMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem28 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetTrayContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents GetStartMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetStatusLabel As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
     ''' A Windows Forms Timer raises Tick on the UI thread, so its handler can update the status
     ''' labels directly.
     ''' </summary>
-    Friend WithEvents Durata_salvarii_Timer As System.Windows.Forms.Timer
-    Friend WithEvents Status_ColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents GetUpdateTimer As System.Windows.Forms.Timer
+    Friend WithEvents GetColumnProgressHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GetToolbarLabel As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents SetToolbarInfoLabel As System.Windows.Forms.ToolStripLabel
     ''' <summary>
     ''' This one also ticks on the UI thread, so a long-running Tick handler blocks the form.
     ''' </summary>
-    Friend WithEvents countdown_Timer As System.Windows.Forms.Timer
-    Friend WithEvents Stop_ToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents TipBackup_ToolStripComboBox As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents help_TextBox As System.Windows.Forms.TextBox
-    Friend WithEvents OpresteReimprospatareToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
-    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
-    Friend WithEvents Panel3 As System.Windows.Forms.Panel
-    Friend WithEvents InregistreazaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents ProgramatorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents inchide_calculatorul_Label As System.Windows.Forms.Label
-    Friend WithEvents MapeazaUnitateReteaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CodCalculatorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents porneste_automat_Label As System.Windows.Forms.Label
-    Friend WithEvents VizitatiSitulWebToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ZalrerelExpert_LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents GetBackupTimer As System.Windows.Forms.Timer
+    Friend WithEvents GetStartButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GetProfileComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents GetStatusTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents GetProfileMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetMainTabControl As System.Windows.Forms.TabControl
+    Friend WithEvents SetSettingsTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents GetContentPanel As System.Windows.Forms.Panel
+    Friend WithEvents GetAboutMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetVersionLabel As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents GetExitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetInfoLabel As System.Windows.Forms.Label
+    Friend WithEvents GetHelpMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetLogMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetHintLabel As System.Windows.Forms.Label
+    Friend WithEvents GetOptionsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetMenuSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GetWebsiteLinkLabel As System.Windows.Forms.LinkLabel
 
 #Region " Config general, verificari & alte proceduri & functii "
 
@@ -167,7 +167,6 @@ Partial Public Class Form1
 
     'threaduri
     Private BackupThread As Threading.Thread
-    Private _backupWorkerThread As Threading.Thread
     Private _backgroundThread As Threading.Thread
     Private _delayThread As Threading.Thread
     Private _isActive As Boolean
@@ -231,6 +230,32 @@ Partial Public Class Form1
     Public cale_fisier_log_backup As String
 
     Private _helperForm As Decryptor
+
+    ''' <summary>
+    ''' Sets the start-up values that the Shown handler, InitializeApplication and the log read: the
+    ''' program folder, the per-user settings folder, the application log's file name, the e-mail
+    ''' copy of the log, the time stamper and the decryptor. The form counts as started as an
+    ''' application, so closing it saves the list.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        aplicatie_start = True
+        cale_aplicatie = My.Application.Info.DirectoryPath
+        cale_fisiere_Setari = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), nume_aplicatie)
+        nume_fisier_log_aplicatie = "Log aplicatie.txt"
+        log_aplicatie_pt_email = New System.Text.StringBuilder()
+        _timeStamper = New DataTimp()
+        _helperForm = New Decryptor()
+    End Sub
+
+    ''' <summary>
+    ''' The computer code is built on load, not in the constructor: BuildLicenseKey closes
+    ''' My.Forms.Form1 when no hardware identifier can be read, which must not run while that default
+    ''' instance is still being created.
+    ''' </summary>
+    Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        inter = SystemReports.BuildLicenseKey()
+    End Sub
 
 #End Region
 

@@ -20,7 +20,7 @@ Partial Public Class Setari_Form
         If My.Settings.aplicatie_ecran_complet = True Then
             GetRadioButton2.Checked = True
         ElseIf My.Settings.aplicatie_ecran_normal = True Then
-            aplicatie_ecran_normal_RadioButton.Checked = True
+            RadioButton04.Checked = True
         ElseIf My.Settings.aplicatie_ecran_minimizat = True Then
             RadioButton05.Checked = True
         ElseIf My.Settings.aplicatie_mod_bara = True Then
@@ -39,7 +39,7 @@ Partial Public Class Setari_Form
         ElseIf My.Settings.mail_trimite = True Then
             GetRadioButton53.Checked = True
         ElseIf My.Settings.mail_eroare = True Then
-            mail_eroare_RadioButton.Checked = True
+            RadioButton06.Checked = True
         ElseIf My.Settings.mail_eroare_atentionari = True Then
             GetRadioButton48.Checked = True
         End If
@@ -56,11 +56,11 @@ Partial Public Class Setari_Form
 
         ' This is the job's own log flag. GetCheckBox12 above holds the application log flag.
         GetCheckBox19.Checked = e.scrie_log
-        upload_fisier_log_ftp_CheckBox.Checked = e.upload_fisier_log_ftp
+        CheckBox03.Checked = e.upload_fisier_log_ftp
         LogMailCheckBox.Checked = e.trimite_fisier_log_mail
         GetCheckBox16.Checked = e.afiseaza_fereastra_Atentionari
         CheckBox02.Checked = e.sterge_automat
-        sterge_fisiere_NumericUpDown.Value = e.zile_stergere
+        NumericUpDown01.Value = e.zile_stergere
         GetCheckBox22.Checked = e.include_in_log_info_sistem
         ' An application setting placed among the job options. It is the same for every job.
         ShowErrorMessageCheckBox.Checked = My.Settings.aplicatie_afis_mesaj_eroare
@@ -89,27 +89,27 @@ Partial Public Class Setari_Form
         ' Item order must be Read, ReadWrite, Write. Items(n) throws if the combo holds fewer
         ' entries. The value is compared exactly, so any other value leaves the previous
         ' selection.
-        If e.parametrii_copiere.parametrii_stream_sursa.tip_acces = FileAccess.Read Then
-            Tip_acces_la_fisier_sursa_comboBox1.SelectedItem = Tip_acces_la_fisier_sursa_comboBox1.Items(0)
-        ElseIf e.parametrii_copiere.parametrii_stream_sursa.tip_acces = FileAccess.ReadWrite Then
-            Tip_acces_la_fisier_sursa_comboBox1.SelectedItem = Tip_acces_la_fisier_sursa_comboBox1.Items(1)
-        ElseIf e.parametrii_copiere.parametrii_stream_sursa.tip_acces = FileAccess.Write Then
-            Tip_acces_la_fisier_sursa_comboBox1.SelectedItem = Tip_acces_la_fisier_sursa_comboBox1.Items(2)
+        If e.parametrii_copiere.parametrii_stream_sursa.GetFileAccess = FileAccess.Read Then
+            ComboBox02.SelectedItem = ComboBox02.Items(0)
+        ElseIf e.parametrii_copiere.parametrii_stream_sursa.GetFileAccess = FileAccess.ReadWrite Then
+            ComboBox02.SelectedItem = ComboBox02.Items(1)
+        ElseIf e.parametrii_copiere.parametrii_stream_sursa.GetFileAccess = FileAccess.Write Then
+            ComboBox02.SelectedItem = ComboBox02.Items(2)
         End If
 
         ' Exact match only. FileShare.None or a combined value such as ReadWrite Or Delete selects
         ' nothing.
-        If e.parametrii_copiere.parametrii_stream_sursa.tip_partajare = FileShare.Read Then
+        If e.parametrii_copiere.parametrii_stream_sursa.GetFileShare = FileShare.Read Then
             ComboBox01.SelectedItem = ComboBox01.Items(0)
-        ElseIf e.parametrii_copiere.parametrii_stream_sursa.tip_partajare = FileShare.ReadWrite Then
+        ElseIf e.parametrii_copiere.parametrii_stream_sursa.GetFileShare = FileShare.ReadWrite Then
             ComboBox01.SelectedItem = ComboBox01.Items(1)
-        ElseIf e.parametrii_copiere.parametrii_stream_sursa.tip_partajare = FileShare.Write Then
+        ElseIf e.parametrii_copiere.parametrii_stream_sursa.GetFileShare = FileShare.Write Then
             ComboBox01.SelectedItem = ComboBox01.Items(2)
         End If
 
         TrackBar01.Value = e.parametrii_zip.nivel_compresie
         ' The zip password is kept on Main_Form, not in a control on this form.
-        Main_Form.parola_zip_noua = e.parametrii_zip.parola_zip
+        Form1.parola_zip_noua = e.parametrii_zip.parola_zip
 
         ' Runs after the compression level and zip password are loaded and before the temp-path
         ' and margin fields. Moving it changes which values are already in place when it runs.
@@ -120,19 +120,19 @@ Partial Public Class Setari_Form
         TextBox06.Text = e.parametrii_zip.marja_spatiu_liber_pe_disc_MB.ToString
 
         ' Uses the same index order as the source-file combos: 0 Read, 1 ReadWrite, 2 Write.
-        If e.parametrii_zip.parametrii_stream_sursa.tip_acces = FileAccess.Read Then
-            M3tip_acces_la_fisier_destinatie_comboBox.SelectedItem = M3tip_acces_la_fisier_destinatie_comboBox.Items(0)
-        ElseIf e.parametrii_zip.parametrii_stream_sursa.tip_acces = FileAccess.ReadWrite Then
-            M3tip_acces_la_fisier_destinatie_comboBox.SelectedItem = M3tip_acces_la_fisier_destinatie_comboBox.Items(1)
-        ElseIf e.parametrii_zip.parametrii_stream_sursa.tip_acces = FileAccess.Write Then
-            M3tip_acces_la_fisier_destinatie_comboBox.SelectedItem = M3tip_acces_la_fisier_destinatie_comboBox.Items(2)
+        If e.parametrii_zip.parametrii_stream_sursa.GetFileAccess = FileAccess.Read Then
+            ComboBox04.SelectedItem = ComboBox04.Items(0)
+        ElseIf e.parametrii_zip.parametrii_stream_sursa.GetFileAccess = FileAccess.ReadWrite Then
+            ComboBox04.SelectedItem = ComboBox04.Items(1)
+        ElseIf e.parametrii_zip.parametrii_stream_sursa.GetFileAccess = FileAccess.Write Then
+            ComboBox04.SelectedItem = ComboBox04.Items(2)
         End If
 
-        If e.parametrii_zip.parametrii_stream_sursa.tip_partajare = FileShare.Read Then
+        If e.parametrii_zip.parametrii_stream_sursa.GetFileShare = FileShare.Read Then
             ComboBox03.SelectedItem = ComboBox03.Items(0)
-        ElseIf e.parametrii_zip.parametrii_stream_sursa.tip_partajare = FileShare.ReadWrite Then
+        ElseIf e.parametrii_zip.parametrii_stream_sursa.GetFileShare = FileShare.ReadWrite Then
             ComboBox03.SelectedItem = ComboBox03.Items(1)
-        ElseIf e.parametrii_zip.parametrii_stream_sursa.tip_partajare = FileShare.Write Then
+        ElseIf e.parametrii_zip.parametrii_stream_sursa.GetFileShare = FileShare.Write Then
             ComboBox03.SelectedItem = ComboBox03.Items(2)
         End If
 
@@ -140,21 +140,21 @@ Partial Public Class Setari_Form
         TextBox02.Text = e.parametrii_ftp.utilizator
         ' The FTP password is held in a Main_Form field after passing through _passwordCipher.cs.
         ' It is not shown in a text box.
-        Main_Form.parola_ftp_noua = _passwordCipher.cs(e.parametrii_ftp.parola)
+        Form1.parola_ftp_noua = _passwordCipher.cs(e.parametrii_ftp.parola)
 
         ' VB string equality treats Nothing as equal to String.Empty, so a Nothing result also
         ' reports no password.
-        If Main_Form.parola_ftp_noua = String.Empty Then
+        If Form1.parola_ftp_noua = String.Empty Then
             status_parola_ftp(False)
         Else
             status_parola_ftp(True)
         End If
 
         GetCheckBox8.Checked = e.parametrii_ftp.eticheta_anlunazi
-        generare_automata_nume_fisiere_oraminute_checkBox.Checked = e.parametrii_ftp.eticheta_oraminute
+        CheckBox04.Checked = e.parametrii_ftp.eticheta_oraminute
         TextBox01.Text = e.parametrii_ftp.eticheta_identificare
 
-        GetCheckBox27.Checked = e.parametrii_ftp.crc32
+        GetCheckBox27.Checked = e.parametrii_ftp.VerifyCrc32
         FtpTimeoutNumeric.Value = e.parametrii_ftp.timeout
         GetCheckBox44.Checked = e.parametrii_ftp.pasiv
         FtpRetryUploadCheckBox.Checked = e.parametrii_ftp.reincerca_upload

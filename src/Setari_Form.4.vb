@@ -8,44 +8,44 @@ Partial Public Class Setari_Form
     Private Sub SaveSettings()
         ' This is set on every save, whether or not any value actually differs.
         au_fost_modificari = True
-        AppConfigs.GetSettings.aplicatie_porneste_Automat = Me.CheckBox01.Checked
-        AppConfigs.GetSettings.aplicatie_nr_Sec_porneste_automat = Me.NumericUpDown02.Value
-        AppConfigs.GetSettings.aplicatie_ecran_complet = Me.GetRadioButton2.Checked
-        AppConfigs.GetSettings.aplicatie_ecran_normal = Me.rb_normal_dimesiune_fereastra_normal.Checked
-        AppConfigs.GetSettings.aplicatie_ecran_minimizat = Me.RadioButton05.Checked
-        AppConfigs.GetSettings.aplicatie_mod_bara = Me.GetRadioButton3.Checked
-        AppConfigs.GetSettings.aplicatie_scrie_log = Me.GetCheckBox12.Checked
-        AppConfigs.GetSettings.trimite_pe_mail_log_aplicatie = Me.LogSendMailCheckBox.Checked
-        AppConfigs.GetSettings.aplicatie_cale_Fisier_Log = Me.GetTextBox11.Text.Trim
-        AppConfigs.GetSettings.aplicatie_descriere_locatie = Me.GetTextBox24.Text.Trim
-        AppConfigs.GetSettings.mail_nu_trimite = Me.GetRadioButton51.Checked
-        AppConfigs.GetSettings.mail_trimite = Me.GetRadioButton53.Checked
-        AppConfigs.GetSettings.mail_eroare = Me.rb_email_mail_eroare.Checked
-        AppConfigs.GetSettings.mail_eroare_atentionari = Me.GetRadioButton48.Checked
-        AppConfigs.GetSettings.nume_locatie_mail = Me.GetTextBox43.Text.Trim
-        AppConfigs.GetSettings.server_mail = Me.GetTextBox40.Text.Trim
+        My.Settings.aplicatie_porneste_Automat = Me.CheckBox01.Checked
+        My.Settings.aplicatie_nr_Sec_porneste_automat = Me.NumericUpDown02.Value
+        My.Settings.aplicatie_ecran_complet = Me.GetRadioButton2.Checked
+        My.Settings.aplicatie_ecran_normal = Me.RadioButton04.Checked
+        My.Settings.aplicatie_ecran_minimizat = Me.RadioButton05.Checked
+        My.Settings.aplicatie_mod_bara = Me.GetRadioButton3.Checked
+        My.Settings.aplicatie_scrie_log = Me.GetCheckBox12.Checked
+        My.Settings.trimite_pe_mail_log_aplicatie = Me.LogSendMailCheckBox.Checked
+        My.Settings.aplicatie_cale_Fisier_Log = Me.GetTextBox11.Text.Trim
+        My.Settings.aplicatie_descriere_locatie = Me.GetTextBox24.Text.Trim
+        My.Settings.mail_nu_trimite = Me.GetRadioButton51.Checked
+        My.Settings.mail_trimite = Me.GetRadioButton53.Checked
+        My.Settings.mail_eroare = Me.RadioButton06.Checked
+        My.Settings.mail_eroare_atentionari = Me.GetRadioButton48.Checked
+        My.Settings.nume_locatie_mail = Me.GetTextBox43.Text.Trim
+        My.Settings.server_mail = Me.GetTextBox40.Text.Trim
         If Me.GetTextBox34.Text.Trim <> String.Empty Then
             ' An empty port box leaves the stored port unchanged. Integer.Parse throws on text
             ' that is not a number.
-            AppConfigs.GetSettings.port_server_mail = Integer.Parse(Me.GetTextBox34.Text.Trim)
+            My.Settings.port_server_mail = Integer.Parse(Me.GetTextBox34.Text.Trim)
         End If
-        AppConfigs.GetSettings.utilizator_mail = Me.GetTextBox38.Text.Trim
+        My.Settings.utilizator_mail = Me.GetTextBox38.Text.Trim
         ' The mail password is stored in encrypted form, after trimming.
-        AppConfigs.GetSettings.parola_mail = Me._passwordCipher.Encrypt(Me.GetTextBox36.Text.Trim)
-        AppConfigs.GetSettings.adresa_mail_destinatar = Me.GetTextBox31.Text.Trim
-        AppConfigs.GetSettings.adresa_mail_expeditor = Me.GetTextBox46.Text.Trim
+        My.Settings.parola_mail = Me._passwordCipher.Encrypt(Me.GetTextBox36.Text.Trim)
+        My.Settings.adresa_mail_destinatar = Me.GetTextBox31.Text.Trim
+        My.Settings.adresa_mail_expeditor = Me.GetTextBox46.Text.Trim
         'inceput per. backup
         Me.setari_backup_buffer.scrie_log = Me.GetCheckBox19.Checked
-        Me.setari_backup_buffer.upload_fisier_log_ftp = Me.cbx_s_b_p_proprietati_uploadeaza_log_ftp.Checked
+        Me.setari_backup_buffer.upload_fisier_log_ftp = Me.CheckBox03.Checked
 
-        Me.setari_backup_buffer.trimite_fisier_log_mail = Me.cbx_s_b_p_proprietati_trimite_log_email.Checked
+        Me.setari_backup_buffer.trimite_fisier_log_mail = Me.LogMailCheckBox.Checked
         Me.setari_backup_buffer.afiseaza_fereastra_Atentionari = Me.GetCheckBox16.Checked
         Me.setari_backup_buffer.sterge_automat = Me.CheckBox02.Checked
-        Me.setari_backup_buffer.zile_stergere = Me.nud_s_b_p_stergere_automat_sterge_zile_vechi.Value
+        Me.setari_backup_buffer.zile_stergere = Me.NumericUpDown01.Value
 
         Me.setari_backup_buffer.include_in_log_info_sistem = Me.GetCheckBox22.Checked
 
-        AppConfigs.GetSettings.aplicatie_afis_mesaj_eroare = Me.ShowErrorMessageCheckBox.Checked
+        My.Settings.aplicatie_afis_mesaj_eroare = Me.ShowErrorMessageCheckBox.Checked
         ' An empty command turns its checkbox off, so the option can never be saved as enabled
         ' with no command. The checkbox on screen changes too.
         If Me.BeforeActionTextBox.Text.Trim = String.Empty Then
@@ -77,21 +77,21 @@ Partial Public Class Setari_Form
         ' The combo index maps to a FileAccess value: 0 is Read, 1 is ReadWrite, 2 is Write. Any
         ' other index, including -1 for no selection, keeps the previous value. The order of the
         ' combo items must match this mapping.
-        If Me.cmb_s_b_p_parametrii_copiere_nivel_access_disc_sursa.SelectedIndex = 0 Then
-            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.accessul = System.IO.FileAccess.Read
-        ElseIf Me.cmb_s_b_p_parametrii_copiere_nivel_access_disc_sursa.SelectedIndex = 1 Then
-            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.accessul = System.IO.FileAccess.ReadWrite
-        ElseIf Me.cmb_s_b_p_parametrii_copiere_nivel_access_disc_sursa.SelectedIndex = 2 Then
-            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.accessul = System.IO.FileAccess.Write
+        If Me.ComboBox02.SelectedIndex = 0 Then
+            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.SetFileAccess(System.IO.FileAccess.Read)
+        ElseIf Me.ComboBox02.SelectedIndex = 1 Then
+            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.SetFileAccess(System.IO.FileAccess.ReadWrite)
+        ElseIf Me.ComboBox02.SelectedIndex = 2 Then
+            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.SetFileAccess(System.IO.FileAccess.Write)
         End If
         ' The share mode uses the same index mapping: 0 is Read, 1 is ReadWrite, 2 is Write. Any
         ' other index keeps the previous value.
         If Me.ComboBox01.SelectedIndex = 0 Then
-            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.shareul = System.IO.FileShare.Read
+            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.SetFileShare(System.IO.FileShare.Read)
         ElseIf Me.ComboBox01.SelectedIndex = 1 Then
-            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.shareul = System.IO.FileShare.ReadWrite
+            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.SetFileShare(System.IO.FileShare.ReadWrite)
         ElseIf Me.ComboBox01.SelectedIndex = 2 Then
-            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.shareul = System.IO.FileShare.Write
+            Me.setari_backup_buffer.parametrii_copiere.parametrii_stream_sursa.SetFileShare(System.IO.FileShare.Write)
         End If
 
         Me.setari_backup_buffer.parametrii_zip.nivel_compresie = Me.TrackBar01.Value
@@ -99,38 +99,38 @@ Partial Public Class Setari_Form
         ' and the stored password are cleared. Otherwise the pending password held on MainForm is
         ' used.
         If Me.RadioButton03.Checked = True Then
-            AppContext.GetInstance.MainForm.parola_zip_noua = String.Empty
+            Form1.parola_zip_noua = String.Empty
             Me.setari_backup_buffer.parametrii_zip.parola_zip = String.Empty
         Else
-            Me.setari_backup_buffer.parametrii_zip.parola_zip = AppContext.GetInstance.MainForm.parola_zip_noua
+            Me.setari_backup_buffer.parametrii_zip.parola_zip = Form1.parola_zip_noua
         End If
         Me.setari_backup_buffer.parametrii_zip.implicit_cale_fisier_temp = Me.GetCheckBox56.Checked
         Me.setari_backup_buffer.parametrii_zip.cale_fisier_temp = Me.GetTextBox55.Text
         Me.setari_backup_buffer.parametrii_zip.marja_spatiu_liber_pe_disc_MB = Long.Parse(Me.TextBox06.Text.Trim)
         Me.setari_backup_buffer.parametrii_zip.marja_spatiu_liber_pe_disc = 1024 * 1024 * Me.setari_backup_buffer.parametrii_zip.marja_spatiu_liber_pe_disc_MB
-        If Me.cmb_s_b_p_parametrii_zip_nivel_access_disc_sursa.SelectedIndex = 0 Then
-            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.accessul = System.IO.FileAccess.Read
-        ElseIf Me.cmb_s_b_p_parametrii_zip_nivel_access_disc_sursa.SelectedIndex = 1 Then
-            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.accessul = System.IO.FileAccess.ReadWrite
-        ElseIf Me.cmb_s_b_p_parametrii_zip_nivel_access_disc_sursa.SelectedIndex = 2 Then
-            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.accessul = System.IO.FileAccess.Write
+        If Me.ComboBox04.SelectedIndex = 0 Then
+            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.SetFileAccess(System.IO.FileAccess.Read)
+        ElseIf Me.ComboBox04.SelectedIndex = 1 Then
+            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.SetFileAccess(System.IO.FileAccess.ReadWrite)
+        ElseIf Me.ComboBox04.SelectedIndex = 2 Then
+            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.SetFileAccess(System.IO.FileAccess.Write)
         End If
         If Me.ComboBox03.SelectedIndex = 0 Then
-            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.shareul = System.IO.FileShare.Read
+            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.SetFileShare(System.IO.FileShare.Read)
         ElseIf Me.ComboBox03.SelectedIndex = 1 Then
-            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.shareul = System.IO.FileShare.ReadWrite
+            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.SetFileShare(System.IO.FileShare.ReadWrite)
         ElseIf Me.ComboBox03.SelectedIndex = 2 Then
-            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.shareul = System.IO.FileShare.Write
+            Me.setari_backup_buffer.parametrii_zip.parametrii_stream_sursa.SetFileShare(System.IO.FileShare.Write)
         End If
         Me.setari_backup_buffer.parametrii_ftp.server_ftp = Me.TextBox04.Text.Trim
         Me.setari_backup_buffer.parametrii_ftp.utilizator = Me.TextBox02.Text.Trim
         ' The FTP password comes from the pending value on MainForm, not from a box on this form,
         ' and is encrypted before it is stored.
-        Me.setari_backup_buffer.parametrii_ftp.parola = Me._passwordCipher.Encrypt(AppContext.GetInstance.MainForm.parola_ftp_noua)
+        Me.setari_backup_buffer.parametrii_ftp.parola = Me._passwordCipher.Encrypt(Form1.parola_ftp_noua)
         Me.setari_backup_buffer.parametrii_ftp.eticheta_identificare = Me.TextBox01.Text.Trim
         Me.setari_backup_buffer.parametrii_ftp.eticheta_anlunazi = Me.GetCheckBox8.Checked
-        Me.setari_backup_buffer.parametrii_ftp.eticheta_oraminute = Me.cbx_s_b_p_parametrii_ftp_eticheta_ora_minute.Checked
-        Me.setari_backup_buffer.parametrii_ftp.crc32 = Me.GetCheckBox27.Checked
+        Me.setari_backup_buffer.parametrii_ftp.eticheta_oraminute = Me.CheckBox04.Checked
+        Me.setari_backup_buffer.parametrii_ftp.VerifyCrc32 = Me.GetCheckBox27.Checked
         Me.setari_backup_buffer.parametrii_ftp.timeout = CInt(Me.FtpTimeoutNumeric.Value)
         Me.setari_backup_buffer.parametrii_ftp.pasiv = Me.GetCheckBox44.Checked
         Me.setari_backup_buffer.parametrii_ftp.reincerca_upload = Me.FtpRetryUploadCheckBox.Checked
@@ -151,7 +151,7 @@ Partial Public Class Setari_Form
         TakeControlSnapshot()
         ' The settings are persisted only after every field above has been copied into AppConfigs
         ' and the buffer.
-        AppContext.GetInstance.MainForm.salveaza_lista_si_parametrii()
+        Form1.salveaza_lista_si_parametrii()
 
     End Sub
 
@@ -195,11 +195,11 @@ Partial Public Class Setari_Form
         Me._changedControls.Clear()
         ' The pending zip and FTP passwords on MainForm are dropped when the form closes, so they
         ' do not outlive it.
-        If Not AppContext.GetInstance.MainForm.parola_zip_noua Is Nothing Then
-            AppContext.GetInstance.MainForm.parola_zip_noua = Nothing
+        If Not Form1.parola_zip_noua Is Nothing Then
+            Form1.parola_zip_noua = Nothing
         End If
-        If Not AppContext.GetInstance.MainForm.parola_ftp_noua Is Nothing Then
-            AppContext.GetInstance.MainForm.parola_ftp_noua = Nothing
+        If Not Form1.parola_ftp_noua Is Nothing Then
+            Form1.parola_ftp_noua = Nothing
         End If
         ' From here on the table is Nothing, so any change handler that runs after the form has
         ' closed would throw NullReferenceException.
@@ -208,13 +208,13 @@ Partial Public Class Setari_Form
 
     Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' When the tab control has seven tabs, the seventh is removed.
-        If Me.tc_general.TabPages.Count = 7 Then Me.tc_general.TabPages.RemoveAt(6)
+        If Me.TabControl01.TabPages.Count = 7 Then Me.TabControl01.TabPages.RemoveAt(6)
         UpdateTabState(sender, e)
         ' When the form is opened from adding to the list, it starts on the third tab.
-        If AppContext.GetInstance.MainForm.vine_de_pe_adaugare_in_lista = True Then
-            Me.tc_general.SelectedIndex = 2
+        If Form1.vine_de_pe_adaugare_in_lista = True Then
+            Me.TabControl01.SelectedIndex = 2
         Else
-            Me.tc_general.SelectedIndex = 0
+            Me.TabControl01.SelectedIndex = 0
         End If
 
         ' The snapshot is taken before the options are loaded, and Apply is then disabled, so the
@@ -251,73 +251,73 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub UpdateTabState(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateTabState(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl01.SelectedIndexChanged
         Me.TextBox03.TextAlign = HorizontalAlignment.Center
         ' Each tab branch sets the help text for that tab and refreshes the enabled state of the
         ' controls on it.
-        If Me.tc_general.SelectedTab Is Me.TabPage01 Then 'backupmodes
+        If Me.TabControl01.SelectedTab Is Me.TabPage01 Then 'backupmodes
             OnAutoStartCheckedChanged(sender, e)
             Me.TextBox03.Text = StringTable.LookupString(382300265)
-        ElseIf Me.tc_general.SelectedTab Is Me.GetTabPage28 Then
+        ElseIf Me.TabControl01.SelectedTab Is Me.GetTabPage28 Then
             Me.TextBox03.TextAlign = HorizontalAlignment.Center
             UpdateMailButtonStates()
             Me.TextBox03.Text = StringTable.LookupString(382300572)
-        ElseIf Me.tc_general.SelectedTab Is Me.TabPage02 Then 'proprietati
+        ElseIf Me.TabControl01.SelectedTab Is Me.TabPage02 Then 'proprietati
             OnDeleteAutomaticChanged(sender, e)
             VssCheckChanged(sender, e)
             OnRunBeforeChanged(sender, e)
             OnRunAtEndChanged(sender, e)
             Me.TextBox03.Text = StringTable.LookupString(382300632)
-        ElseIf Me.tc_general.SelectedTab Is Me.TabPage03 Then 'istoricul
+        ElseIf Me.TabControl01.SelectedTab Is Me.TabPage03 Then 'istoricul
             Me.TextBox03.TextAlign = HorizontalAlignment.Center
             Me.TextBox03.Text = StringTable.LookupString(382300693)
-        ElseIf Me.tc_general.SelectedTab Is Me.panel_afisare_tabPage Then 'afisare
+        ElseIf Me.TabControl01.SelectedTab Is Me.TabPage04 Then 'afisare
             Me.TextBox03.TextAlign = HorizontalAlignment.Center
             Me.TextBox03.Text = StringTable.LookupString(382300979)
-        ElseIf Me.tc_general.SelectedTab Is Me.FtpTabPage Then
+        ElseIf Me.TabControl01.SelectedTab Is Me.TabPage05 Then
             FtpRetryUploadChanged(sender, e)
             UpdateButtonStates()
             Me.TextBox04.Focus()
             Me.TextBox03.TextAlign = HorizontalAlignment.Center
             Me.TextBox03.Text = StringTable.LookupString(382307416)
-        ElseIf Me.tc_general.SelectedTab Is Me.GeneralTabPage Then
+        ElseIf Me.TabControl01.SelectedTab Is Me.GeneralTabPage Then
             Me.TextBox03.TextAlign = HorizontalAlignment.Center
             Me.TextBox03.Text = StringTable.LookupString(382307706)
         End If
     End Sub
 
-    Private Sub OkButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OkButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button01.Click
         SaveSettings()
         Me.Button01.Enabled = False
         ' The MainForm menu cms_ns is shown only when auto-start is on in the settings just saved.
-        If AppConfigs.GetSettings.aplicatie_porneste_Automat = True Then
-            AppContext.GetInstance.MainForm.cms_ns.Visible = True
+        If My.Settings.aplicatie_porneste_Automat = True Then
+            Form1.GetHintLabel.Visible = True
         Else
-            AppContext.GetInstance.MainForm.cms_ns.Visible = False
+            Form1.GetHintLabel.Visible = False
         End If
         Me.Close()
     End Sub
 
-    Private Sub CancelButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CancelButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button02.Click
         ' Setting this flag makes FormClosing skip the unsaved-changes prompt, so any edits are
         ' discarded.
         Me._closeWithoutPrompt = True
         Me.Close()
     End Sub
 
-    Private Sub OnAutoStartCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnAutoStartCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox01.CheckedChanged
         If Me.CheckBox01.Checked = True Then
             Me.NumericUpDown02.Enabled = True
-            Me.lbl_nr_sec_porneste_automat.Enabled = True
+            Me.Label15.Enabled = True
             Me.Label16.Enabled = True
         Else
-            Me.lbl_nr_sec_porneste_automat.Enabled = False
+            Me.Label15.Enabled = False
             Me.NumericUpDown02.Enabled = False
             Me.Label16.Enabled = False
             ' Turning auto-start off also forces the normal window mode.
-            Me.rb_normal_dimesiune_fereastra_normal.Checked = True
+            Me.RadioButton04.Checked = True
         End If
-        If AppConfigs.GetSettings.aplicatie_porneste_Automat <> Me.CheckBox01.Checked Then
+        If My.Settings.aplicatie_porneste_Automat <> Me.CheckBox01.Checked Then
             Me._changedControls(Me.CheckBox01.GetHashCode) = True
         Else
             ' When auto-start matches the saved value again, the seconds value is also reset to
@@ -328,17 +328,17 @@ Partial Public Class Setari_Form
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnManualBackupCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnManualBackupCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox01.Click
         ' If auto-start is turned off and manual backup is not allowed, the user is warned and the
         ' box is checked again.
-        If Not Me.CheckBox01.Checked And Not AppConfigs.GetSettings.backup_manual Then
+        If Not Me.CheckBox01.Checked And Not My.Settings.backup_manual Then
             MessageBox.Show(StringTable.LookupString(382308271), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Me.CheckBox01.Checked = True
         End If
     End Sub
 
-    Private Sub OnSecondsChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If AppConfigs.GetSettings.aplicatie_nr_Sec_porneste_automat <> Me.NumericUpDown02.Value Then
+    Private Sub OnSecondsChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDown02.ValueChanged
+        If My.Settings.aplicatie_nr_Sec_porneste_automat <> Me.NumericUpDown02.Value Then
             Me._changedControls(Me.NumericUpDown02.GetHashCode) = True
         Else
             Me._changedControls(Me.NumericUpDown02.GetHashCode) = False
@@ -346,25 +346,25 @@ Partial Public Class Setari_Form
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnFullScreenChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If AppConfigs.GetSettings.aplicatie_ecran_complet <> Me.GetRadioButton2.Checked Then
+    Private Sub OnFullScreenChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetRadioButton2.CheckedChanged
+        If My.Settings.aplicatie_ecran_complet <> Me.GetRadioButton2.Checked Then
             Me._changedControls(Me.GetRadioButton2.GetHashCode) = True
         Else
             Me._changedControls(Me.GetRadioButton2.GetHashCode) = False
         End If
         ' Only one button of the window-mode group can be flagged at a time, so the other three
         ' are reset. The same pattern is used in the three handlers that follow.
-        Me._changedControls(Me.rb_normal_dimesiune_fereastra_normal.GetHashCode) = False
+        Me._changedControls(Me.RadioButton04.GetHashCode) = False
         Me._changedControls(Me.RadioButton05.GetHashCode) = False
         Me._changedControls(Me.GetRadioButton3.GetHashCode) = False
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnNormalScreenChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If AppConfigs.GetSettings.aplicatie_ecran_normal <> Me.rb_normal_dimesiune_fereastra_normal.Checked Then
-            Me._changedControls(Me.rb_normal_dimesiune_fereastra_normal.GetHashCode) = True
+    Private Sub OnNormalScreenChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton04.CheckedChanged
+        If My.Settings.aplicatie_ecran_normal <> Me.RadioButton04.Checked Then
+            Me._changedControls(Me.RadioButton04.GetHashCode) = True
         Else
-            Me._changedControls(Me.rb_normal_dimesiune_fereastra_normal.GetHashCode) = False
+            Me._changedControls(Me.RadioButton04.GetHashCode) = False
         End If
         Me._changedControls(Me.GetRadioButton2.GetHashCode) = False
         Me._changedControls(Me.RadioButton05.GetHashCode) = False
@@ -372,31 +372,31 @@ Partial Public Class Setari_Form
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnMinimizedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If AppConfigs.GetSettings.aplicatie_ecran_minimizat <> Me.RadioButton05.Checked Then
+    Private Sub OnMinimizedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton05.CheckedChanged
+        If My.Settings.aplicatie_ecran_minimizat <> Me.RadioButton05.Checked Then
             Me._changedControls(Me.RadioButton05.GetHashCode) = True
         Else
             Me._changedControls(Me.RadioButton05.GetHashCode) = False
         End If
-        Me._changedControls(Me.rb_normal_dimesiune_fereastra_normal.GetHashCode) = False
+        Me._changedControls(Me.RadioButton04.GetHashCode) = False
         Me._changedControls(Me.GetRadioButton2.GetHashCode) = False
         Me._changedControls(Me.GetRadioButton3.GetHashCode) = False
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnToolbarChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If AppConfigs.GetSettings.aplicatie_mod_bara <> Me.GetRadioButton3.Checked Then
+    Private Sub OnToolbarChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetRadioButton3.CheckedChanged
+        If My.Settings.aplicatie_mod_bara <> Me.GetRadioButton3.Checked Then
             Me._changedControls(Me.GetRadioButton3.GetHashCode) = True
         Else
             Me._changedControls(Me.GetRadioButton3.GetHashCode) = False
         End If
         Me._changedControls(Me.RadioButton05.GetHashCode) = False
-        Me._changedControls(Me.rb_normal_dimesiune_fereastra_normal.GetHashCode) = False
+        Me._changedControls(Me.RadioButton04.GetHashCode) = False
         Me._changedControls(Me.GetRadioButton2.GetHashCode) = False
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnWriteLogChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnWriteLogChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetCheckBox12.CheckedChanged
         ' Turning logging on also turns log e-mailing on. Turning it off disables log e-mailing
         ' and clears it.
         If Me.GetCheckBox12.Checked = True Then
@@ -410,7 +410,7 @@ Partial Public Class Setari_Form
             Me.LogSendMailCheckBox.Enabled = False
             Me.LogSendMailCheckBox.Checked = False
         End If
-        If AppConfigs.GetSettings.aplicatie_scrie_log <> Me.GetCheckBox12.Checked Then
+        If My.Settings.aplicatie_scrie_log <> Me.GetCheckBox12.Checked Then
             Me._changedControls(Me.GetCheckBox12.GetHashCode) = True
         Else
             Me._changedControls(Me.GetCheckBox12.GetHashCode) = False
@@ -418,8 +418,8 @@ Partial Public Class Setari_Form
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnMailLogChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If AppConfigs.GetSettings.trimite_pe_mail_log_aplicatie <> Me.LogSendMailCheckBox.Checked Then
+    Private Sub OnMailLogChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LogSendMailCheckBox.CheckedChanged
+        If My.Settings.trimite_pe_mail_log_aplicatie <> Me.LogSendMailCheckBox.Checked Then
             Me._changedControls(Me.LogSendMailCheckBox.GetHashCode) = True
         Else
             Me._changedControls(Me.LogSendMailCheckBox.GetHashCode) = False
@@ -428,10 +428,10 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub OnDescriptionKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnDescriptionKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GetTextBox24.KeyUp
         ' The trimmed text is compared with the stored value, so edits that only add or remove
         ' spaces do not count as changes.
-        If AppConfigs.GetSettings.aplicatie_descriere_locatie <> Me.GetTextBox24.Text.Trim Then
+        If My.Settings.aplicatie_descriere_locatie <> Me.GetTextBox24.Text.Trim Then
             Me._changedControls(Me.GetTextBox24.GetHashCode) = True
         Else
             Me._changedControls(Me.GetTextBox24.GetHashCode) = False
@@ -439,7 +439,7 @@ Partial Public Class Setari_Form
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnBrowseLogFolder(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnBrowseLogFolder(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetButton10.Click
         Dim af As New FolderBrowserDialog
         af.Description = StringTable.LookupString(382308099)
         If af.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -447,7 +447,7 @@ Partial Public Class Setari_Form
         End If
         ' The comparison runs even when the dialog was cancelled, so the flag always reflects the
         ' current box contents.
-        If AppConfigs.GetSettings.aplicatie_cale_Fisier_Log <> Me.GetTextBox11.Text.Trim Then
+        If My.Settings.aplicatie_cale_Fisier_Log <> Me.GetTextBox11.Text.Trim Then
             Me._changedControls(Me.GetTextBox11.GetHashCode) = True
         Else
             Me._changedControls(Me.GetTextBox11.GetHashCode) = False
@@ -455,24 +455,24 @@ Partial Public Class Setari_Form
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnOpenLogFile(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenLogFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetButton13.Click
         ' The log file path is the folder from the box combined with the log file name held on
         ' MainForm.
-        If IO.File.Exists(IO.Path.Combine(Me.GetTextBox11.Text, AppContext.GetInstance.MainForm.nume_fisier_log_aplicatie)) Then
-            Process.Start(StringTable.LookupString(382281695), IO.Path.Combine(Me.GetTextBox11.Text, AppContext.GetInstance.MainForm.nume_fisier_log_aplicatie))
+        If IO.File.Exists(IO.Path.Combine(Me.GetTextBox11.Text, Form1.nume_fisier_log_aplicatie)) Then
+            Process.Start(StringTable.LookupString(382281695), IO.Path.Combine(Me.GetTextBox11.Text, Form1.nume_fisier_log_aplicatie))
         Else
             MessageBox.Show(StringTable.LookupString(382308182), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 
-    Private Sub OnClearLogFile(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnClearLogFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetButton14.Click
         If MessageBox.Show(StringTable.LookupString(382308220), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Try
                 ' The open log writer is closed first because it holds the file. Errors while
                 ' closing are ignored so the truncation is still tried.
-                If Not AppContext.GetInstance.MainForm.scrie_in_log_aplicatie Is Nothing Then
-                    AppContext.GetInstance.MainForm.scrie_in_log_aplicatie.Close()
-                    AppContext.GetInstance.MainForm.scrie_in_log_aplicatie.Dispose()
+                If Not Form1.scrie_in_log_aplicatie Is Nothing Then
+                    Form1.scrie_in_log_aplicatie.Close()
+                    Form1.scrie_in_log_aplicatie.Dispose()
                 End If
             Catch ex As Exception
 
@@ -480,50 +480,50 @@ Partial Public Class Setari_Form
             Try
                 ' The file is truncated, then reopened by an appending writer with AutoFlush, so
                 ' later log lines are written at once.
-                IO.File.WriteAllText(IO.Path.Combine(Me.GetTextBox11.Text, AppContext.GetInstance.MainForm.nume_fisier_log_aplicatie), String.Empty)
-                AppContext.GetInstance.MainForm.scrie_in_log_aplicatie = New System.IO.StreamWriter(IO.Path.Combine(Me.GetTextBox11.Text, AppContext.GetInstance.MainForm.nume_fisier_log_aplicatie), True)
-                AppContext.GetInstance.MainForm.scrie_in_log_aplicatie.AutoFlush = True
+                IO.File.WriteAllText(IO.Path.Combine(Me.GetTextBox11.Text, Form1.nume_fisier_log_aplicatie), String.Empty)
+                Form1.scrie_in_log_aplicatie = New System.IO.StreamWriter(IO.Path.Combine(Me.GetTextBox11.Text, Form1.nume_fisier_log_aplicatie), True)
+                Form1.scrie_in_log_aplicatie.AutoFlush = True
             Catch ex As UnauthorizedAccessException
-                MessageBox.Show(StringTable.LookupString(382284356) + IO.Path.Combine(Me.GetTextBox11.Text, AppContext.GetInstance.MainForm.nume_fisier_log_aplicatie) + StringTable.LookupString(382306472), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(StringTable.LookupString(382284356) + IO.Path.Combine(Me.GetTextBox11.Text, Form1.nume_fisier_log_aplicatie) + StringTable.LookupString(382306472), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Catch ex As IO.IOException
-                MessageBox.Show(StringTable.LookupString(382284356) + IO.Path.Combine(Me.GetTextBox11.Text, AppContext.GetInstance.MainForm.nume_fisier_log_aplicatie) + StringTable.LookupString(382306319), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(StringTable.LookupString(382284356) + IO.Path.Combine(Me.GetTextBox11.Text, Form1.nume_fisier_log_aplicatie) + StringTable.LookupString(382306319), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Catch ex As Exception
                 MessageBox.Show(ex.Message, StringTable.LookupString(382274985), MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
 
-    Private Sub SetHelpTextLeftOne(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetHelpTextLeftOne(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox01.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Left
         Me.TextBox03.Text = StringTable.LookupString(382306386)
     End Sub
 
-    Private Sub SetHelpTextLeftTwo(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetHelpTextLeftTwo(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDown02.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Left
         Me.TextBox03.Text = StringTable.LookupString(382306767)
     End Sub
 
-    Private Sub SetHelpTextCenterOne(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetHelpTextCenterOne(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetRadioButton2.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Center
         Me.TextBox03.Text = StringTable.LookupString(382306963)
     End Sub
 
-    Private Sub SetHelpTextCenterTwo(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetHelpTextCenterTwo(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton04.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Center
         Me.TextBox03.Text = StringTable.LookupString(382307055)
     End Sub
 
-    Private Sub SetHelpTextCenterThree(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetHelpTextCenterThree(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton05.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Center
         Me.TextBox03.Text = StringTable.LookupString(382306887)
     End Sub
 
-    Private Sub SetHelpTextLeftThree(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetHelpTextLeftThree(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetRadioButton3.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Left
         Me.TextBox03.Text = StringTable.LookupString(382307216)
     End Sub
 
-    Private Sub SetHelpTextLeftFour(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SetHelpTextLeftFour(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetCheckBox12.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Left
         Me.TextBox03.Text = StringTable.LookupString(382307118)
     End Sub

@@ -1,17 +1,17 @@
 Partial Public Class Setari_Form
     Inherits System.Windows.Forms.Form
 
-    Private Sub CenterHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs)
+    Private Sub CenterHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs) Handles LogSendMailCheckBox.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382305356)
     End Sub
 
-    Private Sub LeftHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs)
+    Private Sub LeftHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs) Handles GetTextBox24.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382305691)
     End Sub
 
-    Private Sub LeftHeaderLabelTwo(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LeftHeaderLabelTwo(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox11.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382305642)
     End Sub
@@ -20,43 +20,43 @@ Partial Public Class Setari_Form
     ''' The four mail radio buttons are exclusive, so each handler flags only its own button against
     ''' its stored setting and clears the other three; at most one of the four is ever flagged.
     ''' </summary>
-    Private Sub OnSendMailChecked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSendMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.CheckedChanged
         If GetRadioButton51.Checked Then
             DisableMailFields()
-        ElseIf GetRadioButton53.Checked Or RadioButton_Doar_la_erori.Checked Or GetRadioButton48.Checked Then
+        ElseIf GetRadioButton53.Checked Or RadioButton06.Checked Or GetRadioButton48.Checked Then
             EnableMailFields()
             ' EnableMailFields turns the group boxes back on but not the buttons, so their state
             ' is worked out here from the field contents.
             UpdateMailButtonStates()
         End If
-        If AppSettingsAccessor.GetSettings().mail_nu_trimite <> GetRadioButton51.Checked Then
+        If My.Settings.mail_nu_trimite <> GetRadioButton51.Checked Then
             _changedControls(GetRadioButton51.GetHashCode) = True
         Else
             _changedControls(GetRadioButton51.GetHashCode) = False
         End If
         _changedControls(GetRadioButton53.GetHashCode) = False
-        _changedControls(RadioButton_Doar_la_erori.GetHashCode) = False
+        _changedControls(RadioButton06.GetHashCode) = False
         _changedControls(GetRadioButton48.GetHashCode) = False
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnSendMailAddressChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If AppSettingsAccessor.GetSettings().mail_trimite <> GetRadioButton53.Checked Then
+    Private Sub OnSendMailAddressChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.CheckedChanged
+        If My.Settings.mail_trimite <> GetRadioButton53.Checked Then
             _changedControls(GetRadioButton53.GetHashCode) = True
         Else
             _changedControls(GetRadioButton53.GetHashCode) = False
         End If
         _changedControls(GetRadioButton51.GetHashCode) = False
-        _changedControls(RadioButton_Doar_la_erori.GetHashCode) = False
+        _changedControls(RadioButton06.GetHashCode) = False
         _changedControls(GetRadioButton48.GetHashCode) = False
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnErrorMailChecked(ByVal sender As Object, ByVal e As EventArgs)
-        If AppSettingsAccessor.GetSettings().mail_eroare <> RadioButton_Doar_la_erori.Checked Then
-            _changedControls(RadioButton_Doar_la_erori.GetHashCode) = True
+    Private Sub OnErrorMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton06.CheckedChanged
+        If My.Settings.mail_eroare <> RadioButton06.Checked Then
+            _changedControls(RadioButton06.GetHashCode) = True
         Else
-            _changedControls(RadioButton_Doar_la_erori.GetHashCode) = False
+            _changedControls(RadioButton06.GetHashCode) = False
         End If
         _changedControls(GetRadioButton51.GetHashCode) = False
         _changedControls(GetRadioButton53.GetHashCode) = False
@@ -64,15 +64,15 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnAttentionMailChecked(ByVal sender As Object, ByVal e As EventArgs)
-        If AppSettingsAccessor.GetSettings().mail_eroare_atentionari <> GetRadioButton48.Checked Then
+    Private Sub OnAttentionMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton48.CheckedChanged
+        If My.Settings.mail_eroare_atentionari <> GetRadioButton48.Checked Then
             _changedControls(GetRadioButton48.GetHashCode) = True
         Else
             _changedControls(GetRadioButton48.GetHashCode) = False
         End If
         _changedControls(GetRadioButton51.GetHashCode) = False
         _changedControls(GetRadioButton53.GetHashCode) = False
-        _changedControls(RadioButton_Doar_la_erori.GetHashCode) = False
+        _changedControls(RadioButton06.GetHashCode) = False
         RefreshApplyButton()
     End Sub
 
@@ -80,8 +80,8 @@ Partial Public Class Setari_Form
     ''' Runs on key events only, so the flag tracks keyboard edits; text set from code does not
     ''' update it. Surrounding spaces are ignored in the comparison.
     ''' </summary>
-    Private Sub CheckMailLocationKey(ByVal sender As Object, ByVal e As KeyEventArgs)
-        If AppSettingsAccessor.GetSettings().nume_locatie_mail <> GetTextBox43.Text.Trim Then
+    Private Sub CheckMailLocationKey(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GetTextBox43.KeyUp
+        If My.Settings.nume_locatie_mail <> GetTextBox43.Text.Trim Then
             _changedControls(GetTextBox43.GetHashCode) = True
         Else
             _changedControls(GetTextBox43.GetHashCode) = False
@@ -90,7 +90,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub FilterMailCharacterInput(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub FilterMailCharacterInput(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles GetTextBox43.KeyPress
         ' Letters, digits and control keys such as Backspace pass, plus one extra character from
         ' the table; every other key is dropped and shows a warning each time.
         If Char.IsLetter(e.KeyChar) Or Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
@@ -106,8 +106,8 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub CheckMailServerKey(ByVal sender As Object, ByVal e As KeyEventArgs)
-        If AppSettingsAccessor.GetSettings().server_mail <> GetTextBox40.Text.Trim Then
+    Private Sub CheckMailServerKey(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GetTextBox40.KeyUp
+        If My.Settings.server_mail <> GetTextBox40.Text.Trim Then
             _changedControls(GetTextBox40.GetHashCode) = True
         Else
             _changedControls(GetTextBox40.GetHashCode) = False
@@ -116,9 +116,9 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub CheckMailPortKey(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub CheckMailPortKey(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GetTextBox34.KeyUp
         ' The stored port is compared as text, e.g. 25 matches "25" but not "025".
-        If AppSettingsAccessor.GetSettings().port_server_mail.ToString <> GetTextBox34.Text.Trim Then
+        If My.Settings.port_server_mail.ToString <> GetTextBox34.Text.Trim Then
             _changedControls(GetTextBox34.GetHashCode) = True
         Else
             _changedControls(GetTextBox34.GetHashCode) = False
@@ -130,13 +130,13 @@ Partial Public Class Setari_Form
     ''' <summary>
     ''' Never cancels validation; an emptied port box is refilled with the default text.
     ''' </summary>
-    Private Sub RestoreEmptyPortText(ByVal sender As Object, ByVal e As ComponentModel.CancelEventArgs)
+    Private Sub RestoreEmptyPortText(ByVal sender As Object, ByVal e As ComponentModel.CancelEventArgs) Handles GetTextBox34.Validating
         If GetTextBox34.Text = String.Empty Then
             GetTextBox34.Text = StringTable.LookupString(382298173)
         End If
     End Sub
 
-    Private Sub FilterPortDigits(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub FilterPortDigits(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles GetTextBox34.KeyPress
         ' Order matters: this test blocks non-digits and, once the box already holds six
         ' characters, every key, and the Backspace test below then overrides it so Backspace (code
         ' 8) always works.
@@ -150,8 +150,8 @@ Partial Public Class Setari_Form
         End If
     End Sub
 
-    Private Sub CheckMailUserKey(ByVal sender As Object, ByVal e As KeyEventArgs)
-        If AppSettingsAccessor.GetSettings().utilizator_mail <> GetTextBox38.Text.Trim Then
+    Private Sub CheckMailUserKey(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GetTextBox38.KeyUp
+        If My.Settings.utilizator_mail <> GetTextBox38.Text.Trim Then
             _changedControls(GetTextBox38.GetHashCode) = True
         Else
             _changedControls(GetTextBox38.GetHashCode) = False
@@ -160,8 +160,8 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub CheckMailPasswordKey(ByVal sender As Object, ByVal e As KeyEventArgs)
-        If AppSettingsAccessor.GetSettings().parola_mail <> GetTextBox36.Text.Trim Then
+    Private Sub CheckMailPasswordKey(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GetTextBox36.KeyUp
+        If _passwordCipher.cs(My.Settings.parola_mail) <> GetTextBox36.Text.Trim Then
             _changedControls(GetTextBox36.GetHashCode) = True
         Else
             _changedControls(GetTextBox36.GetHashCode) = False
@@ -170,8 +170,8 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub CheckRecipientKey(ByVal sender As Object, ByVal e As KeyEventArgs)
-        If AppSettingsAccessor.GetSettings().adresa_mail_destinatar <> GetTextBox31.Text.Trim Then
+    Private Sub CheckRecipientKey(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GetTextBox31.KeyUp
+        If My.Settings.adresa_mail_destinatar <> GetTextBox31.Text.Trim Then
             _changedControls(GetTextBox31.GetHashCode) = True
         Else
             _changedControls(GetTextBox31.GetHashCode) = False
@@ -180,7 +180,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub ValidateRecipientEmails(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ValidateRecipientEmails(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox31.Leave
         Dim emails() As String = GetTextBox31.Text.Trim.Split(";")
         Dim email As String
         For Each email In emails
@@ -193,7 +193,7 @@ Partial Public Class Setari_Form
         Next
     End Sub
 
-    Private Sub ValidateSenderEmail(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ValidateSenderEmail(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox46.Leave
         ' Unlike the recipients, an invalid sender is cleared after the message.
         If GetTextBox46.Text <> String.Empty Then
             If verifica_adresa_email(GetTextBox46.Text.Trim) = False Then
@@ -204,8 +204,8 @@ Partial Public Class Setari_Form
         End If
     End Sub
 
-    Private Sub CheckSenderKey(ByVal sender As Object, ByVal e As KeyEventArgs)
-        If AppSettingsAccessor.GetSettings().adresa_mail_expeditor <> GetTextBox46.Text.Trim Then
+    Private Sub CheckSenderKey(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GetTextBox46.KeyUp
+        If My.Settings.adresa_mail_expeditor <> GetTextBox46.Text.Trim Then
             _changedControls(GetTextBox46.GetHashCode) = True
         Else
             _changedControls(GetTextBox46.GetHashCode) = False
@@ -214,7 +214,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub ResetMailSettings(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ResetMailSettings(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton49.Click
         Dim raspunsmessagebox As DialogResult = MessageBox.Show(StringTable.LookupString(382306268), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If raspunsmessagebox = Windows.Forms.DialogResult.Yes Then
             GetRadioButton51.Checked = True
@@ -232,7 +232,7 @@ Partial Public Class Setari_Form
         End If
     End Sub
 
-    Private Sub SendTestMail(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SendTestMail(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton50.Click
         Dim emails() As String
         Dim email As String
         Try
@@ -309,69 +309,69 @@ Partial Public Class Setari_Form
     ''' <summary>
     ''' Each caption handler only sets the text and alignment of TextBox03.
     ''' </summary>
-    Private Sub CenterCaptionOne(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionOne(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382304999)
     End Sub
 
-    Private Sub CenterCaptionTwo(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionTwo(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382304816)
     End Sub
 
-    Private Sub CenterCaptionThree(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionThree(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton06.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382305066)
     End Sub
 
-    Private Sub CenterCaptionFour(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionFour(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton48.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311449)
     End Sub
 
-    Private Sub CenterCaptionFive(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionFive(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox43.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311733)
     End Sub
 
-    Private Sub CenterCaptionSix(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionSix(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox40.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312167)
     End Sub
 
-    Private Sub CenterCaptionSeven(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionSeven(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox34.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311960)
     End Sub
 
-    Private Sub CenterCaptionEight(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionEight(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox38.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312020)
     End Sub
 
-    Private Sub CenterCaptionNine(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionNine(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox36.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312319)
     End Sub
 
-    Private Sub CenterCaptionTen(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionTen(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox31.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382310636)
     End Sub
 
-    Private Sub CenterCaptionEleven(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterCaptionEleven(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox46.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382310477)
     End Sub
 
-    Private Sub OnDeleteAutomaticChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnDeleteAutomaticChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox02.CheckedChanged
         If CheckBox02.Checked Then
             Label02.Enabled = True
-            Numeric_up_down_opt_zile_backup_automat.Enabled = True
+            NumericUpDown01.Enabled = True
             Label01.Enabled = True
         Else
             Label02.Enabled = False
-            Numeric_up_down_opt_zile_backup_automat.Enabled = False
+            NumericUpDown01.Enabled = False
             Label01.Enabled = False
         End If
 
@@ -381,16 +381,16 @@ Partial Public Class Setari_Form
             _changedControls(CheckBox02.GetHashCode) = True
         Else
             _changedControls(CheckBox02.GetHashCode) = False
-            _changedControls(Numeric_up_down_opt_zile_backup_automat.GetHashCode) = False
+            _changedControls(NumericUpDown01.GetHashCode) = False
         End If
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnDeleteDaysChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If setari_backup_parametrii_initiali.zile_stergere <> Numeric_up_down_opt_zile_backup_automat.Value Then
-            _changedControls(Numeric_up_down_opt_zile_backup_automat.GetHashCode) = True
+    Private Sub OnDeleteDaysChanged(ByVal sender As Object, ByVal e As EventArgs) Handles NumericUpDown01.ValueChanged
+        If setari_backup_parametrii_initiali.zile_stergere <> NumericUpDown01.Value Then
+            _changedControls(NumericUpDown01.GetHashCode) = True
         Else
-            _changedControls(Numeric_up_down_opt_zile_backup_automat.GetHashCode) = False
+            _changedControls(NumericUpDown01.GetHashCode) = False
         End If
         RefreshApplyButton()
     End Sub
@@ -398,20 +398,20 @@ Partial Public Class Setari_Form
     Private Sub OnBlankEventHandled(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Private Sub OnWriteLogChanged2(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnWriteLogChanged2(ByVal sender As Object, ByVal e As EventArgs) Handles GetCheckBox19.CheckedChanged
         If GetCheckBox19.Checked Then
-            CheckBoxFTP.Enabled = True
+            CheckBox03.Enabled = True
             GetCheckBox22.Enabled = True
             ' Turning logging on also ticks sending the log by mail; turning it off unticks FTP
             ' upload and mail sending, while GetCheckBox22 keeps its tick but is disabled.
-            CheckBoxTrimite_log_jurnal_evenimente_mail.Checked = True
-            CheckBoxTrimite_log_jurnal_evenimente_mail.Enabled = True
+            LogMailCheckBox.Checked = True
+            LogMailCheckBox.Enabled = True
         Else
-            CheckBoxFTP.Checked = False
-            CheckBoxFTP.Enabled = False
+            CheckBox03.Checked = False
+            CheckBox03.Enabled = False
             GetCheckBox22.Enabled = False
-            CheckBoxTrimite_log_jurnal_evenimente_mail.Checked = False
-            CheckBoxTrimite_log_jurnal_evenimente_mail.Enabled = False
+            LogMailCheckBox.Checked = False
+            LogMailCheckBox.Enabled = False
         End If
 
         If setari_backup_parametrii_initiali.scrie_log <> GetCheckBox19.Checked Then
@@ -422,37 +422,37 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnUploadLogFtpChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If setari_backup_parametrii_initiali.upload_fisier_log_ftp <> CheckBoxFTP.Checked Then
-            _changedControls(CheckBoxFTP.GetHashCode) = True
+    Private Sub OnUploadLogFtpChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox03.CheckedChanged
+        If setari_backup_parametrii_initiali.upload_fisier_log_ftp <> CheckBox03.Checked Then
+            _changedControls(CheckBox03.GetHashCode) = True
         Else
-            _changedControls(CheckBoxFTP.GetHashCode) = False
+            _changedControls(CheckBox03.GetHashCode) = False
         End If
         RefreshApplyButton()
     End Sub
 
-    Private Sub ValidateFtpLogSettings(ByVal sender As Object, ByVal e As EventArgs)
-        If CheckBoxFTP.Checked Then
+    Private Sub ValidateFtpLogSettings(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox03.Click
+        If CheckBox03.Checked Then
             ' FTP upload is refused only when both the FTP server and the user are empty; either
             ' one set is enough.
             If Form1.setari_backup_general.parametrii_ftp.server_ftp = String.Empty And Form1.setari_backup_general.parametrii_ftp.utilizator = String.Empty Then
-                CheckBoxFTP.Checked = False
+                CheckBox03.Checked = False
                 MessageBox.Show(StringTable.LookupString(382310734), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         End If
 
     End Sub
 
-    Private Sub OnSendLogMailChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If setari_backup_parametrii_initiali.trimite_fisier_log_mail <> CheckBoxTrimite_log_jurnal_evenimente_mail.Checked Then
-            _changedControls(CheckBoxTrimite_log_jurnal_evenimente_mail.GetHashCode) = True
+    Private Sub OnSendLogMailChanged(ByVal sender As Object, ByVal e As EventArgs) Handles LogMailCheckBox.CheckedChanged
+        If setari_backup_parametrii_initiali.trimite_fisier_log_mail <> LogMailCheckBox.Checked Then
+            _changedControls(LogMailCheckBox.GetHashCode) = True
         Else
-            _changedControls(CheckBoxTrimite_log_jurnal_evenimente_mail.GetHashCode) = False
+            _changedControls(LogMailCheckBox.GetHashCode) = False
         End If
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnIncludeSystemInfoChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnIncludeSystemInfoChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GetCheckBox22.CheckedChanged
         If setari_backup_parametrii_initiali.include_in_log_info_sistem <> GetCheckBox22.Checked Then
             _changedControls(GetCheckBox22.GetHashCode) = True
         Else
@@ -461,7 +461,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnShowWarningsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnShowWarningsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GetCheckBox16.CheckedChanged
         If setari_backup_parametrii_initiali.afiseaza_fereastra_Atentionari <> GetCheckBox16.Checked Then
             _changedControls(GetCheckBox16.GetHashCode) = True
         Else
@@ -470,10 +470,10 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnShowErrorMessageChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnShowErrorMessageChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ShowErrorMessageCheckBox.CheckedChanged
         ' This option is compared with the application settings, not with the backup parameters
         ' used by the neighbouring handlers.
-        If AppSettingsAccessor.GetSettings().aplicatie_afis_mesaj_eroare <> ShowErrorMessageCheckBox.Checked Then
+        If My.Settings.aplicatie_afis_mesaj_eroare <> ShowErrorMessageCheckBox.Checked Then
             _changedControls(ShowErrorMessageCheckBox.GetHashCode) = True
         Else
             _changedControls(ShowErrorMessageCheckBox.GetHashCode) = False
@@ -481,7 +481,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnRunBeforeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRunBeforeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RunBeforeCheckBox.CheckedChanged
         If RunBeforeCheckBox.Checked Then
             BeforeActionTextBox.Enabled = True
             ExternalActionButton.Enabled = True
@@ -502,14 +502,14 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnRunAtEndChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRunAtEndChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RunAtEndCheckBox.CheckedChanged
         If RunAtEndCheckBox.Checked Then
             AfterActionTextBox.Enabled = True
-            ButtonSelecteaza_Numele_Taskului_Care_Ruleaza_La_Final_Backup.Enabled = True
+            BrowseButton.Enabled = True
             RunAtEndWaitCheckBox.Enabled = True
         Else
             AfterActionTextBox.Enabled = False
-            ButtonSelecteaza_Numele_Taskului_Care_Ruleaza_La_Final_Backup.Enabled = False
+            BrowseButton.Enabled = False
             RunAtEndWaitCheckBox.Enabled = False
             AfterActionTextBox.Text = String.Empty
         End If
@@ -522,7 +522,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub BrowseRunBeforeAction(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BrowseRunBeforeAction(ByVal sender As Object, ByVal e As EventArgs) Handles ExternalActionButton.Click
         ' A cancelled dialog returns an empty string, which replaces any path already shown.
         BeforeActionTextBox.Text = BrowseForFile()
         If setari_backup_parametrii_initiali.actiunea_care_ruleaza_inainte <> BeforeActionTextBox.Text Then
@@ -533,7 +533,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub BrowseRunAtEndAction(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BrowseRunAtEndAction(ByVal sender As Object, ByVal e As EventArgs) Handles BrowseButton.Click
         AfterActionTextBox.Text = BrowseForFile()
         If setari_backup_parametrii_initiali.actiunea_care_ruleaza_la_final <> AfterActionTextBox.Text Then
             _changedControls(AfterActionTextBox.GetHashCode) = True

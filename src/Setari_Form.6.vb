@@ -4,7 +4,7 @@ Imports System.IO
 Partial Public Class Setari_Form
     Inherits Form
 
-    Private Sub RunBeforeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub RunBeforeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.CheckedChanged
         ' This flag tracks only the wait-for-exit option of the program run before the backup.
         If setari_backup_parametrii_initiali.ruleaza_inainte_WaitForExit <> RunBeforeWaitCheckBox.Checked Then
             _changedControls(RunBeforeWaitCheckBox.GetHashCode) = True
@@ -14,7 +14,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub RunAfterCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub RunAfterCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.CheckedChanged
         If setari_backup_parametrii_initiali.ruleza_la_final_WaitForExit <> RunAtEndWaitCheckBox.Checked Then
             _changedControls(RunAtEndWaitCheckBox.GetHashCode) = True
         Else
@@ -23,7 +23,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub VssCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub VssCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles UseVssCheckBox.CheckedChanged
         If Me.UseVssCheckBox.Checked = True Then
             VssOnlyCheckBox.Visible = True
         Else
@@ -44,7 +44,7 @@ Partial Public Class Setari_Form
     ''' Checking VSS-only disables the startup box and GroupBox05/GroupBox09 as a block, and
     ''' unchecking re-enables all three, whatever the copy mode.
     ''' </summary>
-    Private Sub VssOnlyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub VssOnlyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.CheckedChanged
         If Me.VssOnlyCheckBox.Checked = True Then
             StartupGroupBox.Enabled = False
             GroupBox05.Enabled = False
@@ -65,85 +65,85 @@ Partial Public Class Setari_Form
     ''' Each ShowHelpHint handler puts one fixed string-table hint into the shared TextBox03,
     ''' replacing the previous one. Some hints are centred and the rest are left aligned.
     ''' </summary>
-    Private Sub ShowHelpHint01(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint01(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox02.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382311337)
 
     End Sub
-    Private Sub ShowHelpHint02(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint02(ByVal e As Object, ByVal [as] As EventArgs) Handles NumericUpDown01.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309509)
 
     End Sub
-    Private Sub ShowHelpHint03(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint03(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox19.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309503)
 
     End Sub
-    Private Sub ShowHelpHint04(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint04(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox03.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382310098)
 
     End Sub
-    Private Sub ShowHelpHint05(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint05(ByVal e As Object, ByVal [as] As EventArgs) Handles LogMailCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382310389)
 
     End Sub
-    Private Sub ShowHelpHint06(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint06(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox22.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382308514)
 
     End Sub
-    Private Sub ShowHelpHint07(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint07(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox16.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308737)
 
     End Sub
-    Private Sub ShowHelpHint08(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint08(ByVal e As Object, ByVal [as] As EventArgs) Handles ShowErrorMessageCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308713)
 
     End Sub
-    Private Sub ShowHelpHint09(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint09(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308915)
 
     End Sub
-    Private Sub ShowHelpHint10(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint10(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309364)
 
     End Sub
-    Private Sub ShowHelpHint11(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint11(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309195)
 
     End Sub
-    Private Sub ShowHelpHint12(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint12(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315522)
 
     End Sub
-    Private Sub ShowHelpHint13(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint13(ByVal e As Object, ByVal [as] As EventArgs) Handles UseVssCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315617)
 
     End Sub
-    Private Sub ShowHelpHint14(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint14(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315811)
@@ -155,7 +155,7 @@ Partial Public Class Setari_Form
     ''' Only RadioButton02's slot is ever set True and RadioButton01's is always False, so one
     ''' mode switch is counted once, not twice.
     ''' </summary>
-    Private Sub CopyModeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub CopyModeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton02.CheckedChanged, RadioButton01.CheckedChanged
         If RadioButton02.Checked = True Then
             GroupBox05.Enabled = True
             StartupGroupBox.Enabled = True
@@ -181,7 +181,7 @@ Partial Public Class Setari_Form
         End If
         RefreshApplyButton()
     End Sub
-    Private Sub RestrictToDigitsKeyPress(ByVal e As Object, ByVal [as] As KeyPressEventArgs)
+    Private Sub RestrictToDigitsKeyPress(ByVal e As Object, ByVal [as] As KeyPressEventArgs) Handles TextBox05.KeyPress, TextBox06.KeyPress
 
         ' Anything outside ASCII 48-57 ('0' to '9') is swallowed here. For example, '5' (53)
         ' passes and 'a' (97) is blocked.
@@ -197,7 +197,7 @@ Partial Public Class Setari_Form
         End If
 
     End Sub
-    Private Sub CopyFreeSpaceKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+    Private Sub CopyFreeSpaceKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs) Handles TextBox05.KeyUp
         ' The comparison is textual. A saved 100 against typed "0100" counts as changed, while
         ' " 100 " does not, because of Trim.
         If setari_backup_parametrii_initiali.parametrii_copiere.marja_spatiu_liber_pe_disc_MB.ToString <> TextBox05.Text.Trim Then
@@ -208,14 +208,14 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub CopyDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs)
+    Private Sub CopyDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox05.Validating
         ' Leaving the box empty puts back a fixed string-table text, so the field is never
         ' left blank after losing focus.
         If TextBox05.Text = String.Empty Then
             TextBox05.Text = StringTable.LookupString(382298173)
         End If
     End Sub
-    Private Sub CrcCopyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub CrcCopyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles CopyCrcCheckBox.CheckedChanged
         If setari_backup_parametrii_initiali.parametrii_copiere.verifica_crc32_copiere = CopyCrcCheckBox.Checked Then
             _changedControls(CopyCrcCheckBox.GetHashCode) = False
         Else
@@ -224,36 +224,36 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub SourceAccessChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub SourceAccessChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox02.SelectedIndexChanged
         ' Combo index order is 0 = Read, 1 = ReadWrite, 2 = Write. A saved AccessMode outside
         ' these three matches no Case, and the slot keeps its earlier value.
-        Select Case setari_backup_parametrii_initiali.parametrii_copiere.parametrii_stream_sursa.AccessMode
+        Select Case setari_backup_parametrii_initiali.parametrii_copiere.parametrii_stream_sursa.GetFileAccess
             Case Is = FileAccess.Read
-                If acces_fisire_sursa_ComboBox.SelectedIndex = 0 Then
-                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = False
+                If ComboBox02.SelectedIndex = 0 Then
+                    _changedControls(ComboBox02.GetHashCode) = False
                 Else
-                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = True
+                    _changedControls(ComboBox02.GetHashCode) = True
                 End If
             Case Is = FileAccess.ReadWrite
-                If acces_fisire_sursa_ComboBox.SelectedIndex = 1 Then
-                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = False
+                If ComboBox02.SelectedIndex = 1 Then
+                    _changedControls(ComboBox02.GetHashCode) = False
                 Else
-                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = True
+                    _changedControls(ComboBox02.GetHashCode) = True
                 End If
             Case Is = FileAccess.Write
-                If acces_fisire_sursa_ComboBox.SelectedIndex = 2 Then
-                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = False
+                If ComboBox02.SelectedIndex = 2 Then
+                    _changedControls(ComboBox02.GetHashCode) = False
                 Else
-                    _changedControls(acces_fisire_sursa_ComboBox.GetHashCode) = True
+                    _changedControls(ComboBox02.GetHashCode) = True
                 End If
         End Select
         RefreshApplyButton()
     End Sub
 
-    Private Sub SourceShareChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub SourceShareChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox01.SelectedIndexChanged
         ' Index order is 0 = Read, 1 = ReadWrite, 2 = Write. A saved ShareMode such as None or
         ' Delete matches no Case, and the slot is left as it was.
-        Select Case setari_backup_parametrii_initiali.parametrii_copiere.parametrii_stream_sursa.ShareMode
+        Select Case setari_backup_parametrii_initiali.parametrii_copiere.parametrii_stream_sursa.GetFileShare
             Case Is = FileShare.Read
                 If ComboBox01.SelectedIndex = 0 Then
                     _changedControls(ComboBox01.GetHashCode) = False
@@ -275,31 +275,31 @@ Partial Public Class Setari_Form
         End Select
         RefreshApplyButton()
     End Sub
-    Private Sub ShowHelpHint15(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint15(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton02.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382316268)
     End Sub
-    Private Sub ShowHelpHint16(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint16(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382316348)
     End Sub
-    Private Sub ShowHelpHint17(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint17(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox05.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314507)
     End Sub
-    Private Sub ShowHelpHint18(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint18(ByVal e As Object, ByVal [as] As EventArgs) Handles CopyCrcCheckBox.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314809)
     End Sub
-    Private Sub ShowHelpHint19(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint19(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox02.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382315402)
     End Sub
-    Private Sub ShowHelpHint20(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint20(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382315503)
     End Sub
-    Private Sub CompressionLevelChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub CompressionLevelChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles TrackBar01.ValueChanged
         If setari_backup_parametrii_initiali.parametrii_zip.nivel_compresie <> TrackBar01.Value Then
             _changedControls(TrackBar01.GetHashCode) = True
         Else
@@ -311,51 +311,51 @@ Partial Public Class Setari_Form
     ''' RadioButton03 is the no-password choice, and Cu_Parola_Optiuni_Arhivare_CheckBox is the
     ''' with-password one. Label17 always follows whether parola_zip_noua is empty.
     ''' </summary>
-    Public Sub Fara_parola_RadioButton_Click(ByVal sender As Object, ByVal e As EventArgs)
-        If My.Forms.Principal_Form.parola_zip_noua = String.Empty Then
+    Public Sub Fara_parola_RadioButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton03.Click
+        If My.Forms.Form1.parola_zip_noua = String.Empty Then
             status_parola(False)
         Else
             status_parola(True)
         End If
         If RadioButton03.Checked = True Then
-            Optiuni_arhivare_SchimbaParola_Button.Enabled = False
+            Button03.Enabled = False
             Label17.Visible = False
 
             ' Choosing no password counts as a change only when a new archive password is
             ' pending. The checkbox slot is always cleared, so the pair adds at most one flag.
-            If My.Forms.Principal_Form.parola_zip_noua = String.Empty Then
+            If My.Forms.Form1.parola_zip_noua = String.Empty Then
                 _changedControls(Me.RadioButton03.GetHashCode) = False
-                _changedControls(Me.Cu_Parola_Optiuni_Arhivare_CheckBox.GetHashCode) = False
+                _changedControls(Me.RadioButton07.GetHashCode) = False
             Else
                 _changedControls(Me.RadioButton03.GetHashCode) = True
-                _changedControls(Me.Cu_Parola_Optiuni_Arhivare_CheckBox.GetHashCode) = False
+                _changedControls(Me.RadioButton07.GetHashCode) = False
             End If
         Else
-            Optiuni_arhivare_SchimbaParola_Button.Enabled = True
+            Button03.Enabled = True
         End If
         RefreshApplyButton()
     End Sub
-    Private Sub PasswordModeChanged(ByVal e As Object, ByVal [as] As EventArgs)
-        If My.Forms.Principal_Form.parola_zip_noua = String.Empty Then
+    Private Sub PasswordModeChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton07.Click
+        If My.Forms.Form1.parola_zip_noua = String.Empty Then
             status_parola(False)
         Else
             status_parola(True)
         End If
-        If Cu_Parola_Optiuni_Arhivare_CheckBox.Checked = True Then 'with password
-            Optiuni_arhivare_SchimbaParola_Button.Enabled = True
+        If RadioButton07.Checked = True Then 'with password
+            Button03.Enabled = True
         Else
-            Optiuni_arhivare_SchimbaParola_Button.Enabled = False
+            Button03.Enabled = False
         End If
 
         ' The with-password box checked with no pending password is treated as unchanged.
         ' Every other case, including the box being unchecked, flags the checkbox and shows
         ' Label17.
-        If Cu_Parola_Optiuni_Arhivare_CheckBox.Checked = True And My.Forms.Principal_Form.parola_zip_noua = String.Empty Then
-            _changedControls(Me.Cu_Parola_Optiuni_Arhivare_CheckBox.GetHashCode) = False
+        If RadioButton07.Checked = True And My.Forms.Form1.parola_zip_noua = String.Empty Then
+            _changedControls(Me.RadioButton07.GetHashCode) = False
             _changedControls(Me.RadioButton03.GetHashCode) = False
         Else
             Label17.Visible = True
-            _changedControls(Me.Cu_Parola_Optiuni_Arhivare_CheckBox.GetHashCode) = True
+            _changedControls(Me.RadioButton07.GetHashCode) = True
             _changedControls(Me.RadioButton03.GetHashCode) = False
         End If
         RefreshApplyButton()
@@ -365,13 +365,13 @@ Partial Public Class Setari_Form
     ''' selects the no-password button and disables the change-password button.
     ''' </summary>
     Sub seteaza_optiuni_Arhivare()
-        If My.Forms.Principal_Form.parola_zip_noua = String.Empty Then 'without password
+        If My.Forms.Form1.parola_zip_noua = String.Empty Then 'without password
             Me.RadioButton03.Checked = True
-            Optiuni_arhivare_SchimbaParola_Button.Enabled = False
+            Button03.Enabled = False
             status_parola(False)
         Else
-            Me.Cu_Parola_Optiuni_Arhivare_CheckBox.Checked = True
-            Optiuni_arhivare_SchimbaParola_Button.Enabled = True
+            Me.RadioButton07.Checked = True
+            Button03.Enabled = True
             status_parola(True)
         End If
     End Sub
@@ -386,7 +386,7 @@ Partial Public Class Setari_Form
             Label17.Text = StringTable.LookupString(382315355)
         End If
     End Sub
-    Private Sub TempFolderChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub TempFolderChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox56.Click, GetTextBox55.Click
         ' The flag is computed from the checkbox and path as they stand before the folder
         ' dialog below runs. A folder picked in that dialog is not part of this comparison.
         If setari_backup_parametrii_initiali.parametrii_zip.implicit_cale_fisier_temp = GetCheckBox56.Checked And setari_backup_parametrii_initiali.parametrii_zip.cale_fisier_temp = GetTextBox55.Text Then
@@ -420,7 +420,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub ZipFreeSpaceKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+    Private Sub ZipFreeSpaceKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs) Handles TextBox06.KeyUp
         ' This is a textual comparison like the copy free-space box. Leading zeros count as a
         ' change, and surrounding spaces do not.
         If setari_backup_parametrii_initiali.parametrii_zip.marja_spatiu_liber_pe_disc_MB.ToString <> TextBox06.Text.Trim Then
@@ -430,41 +430,41 @@ Partial Public Class Setari_Form
         End If
         RefreshApplyButton()
     End Sub
-    Private Sub ZipDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs)
+    Private Sub ZipDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox06.Validating
         If TextBox06.Text = String.Empty Then
             TextBox06.Text = StringTable.LookupString(382298173)
         End If
     End Sub
-    Private Sub ZipSourceAccessChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ZipSourceAccessChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox04.SelectedIndexChanged
         ' This uses the same 0/1/2 index-to-FileAccess mapping as SourceAccessChanged, but for
         ' the archive source stream.
-        Select Case setari_backup_parametrii_initiali.parametrii_zip.parametrii_stream_sursa.AccessMode
+        Select Case setari_backup_parametrii_initiali.parametrii_zip.parametrii_stream_sursa.GetFileAccess
             Case Is = FileAccess.Read
-                If acces_fisire_arhiva_ComboBox.SelectedIndex = 0 Then
-                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = False
+                If ComboBox04.SelectedIndex = 0 Then
+                    _changedControls(ComboBox04.GetHashCode) = False
                 Else
-                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = True
+                    _changedControls(ComboBox04.GetHashCode) = True
                 End If
             Case Is = FileAccess.ReadWrite
-                If acces_fisire_arhiva_ComboBox.SelectedIndex = 1 Then
-                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = False
+                If ComboBox04.SelectedIndex = 1 Then
+                    _changedControls(ComboBox04.GetHashCode) = False
                 Else
-                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = True
+                    _changedControls(ComboBox04.GetHashCode) = True
                 End If
             Case Is = FileAccess.Write
-                If acces_fisire_arhiva_ComboBox.SelectedIndex = 2 Then
-                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = False
+                If ComboBox04.SelectedIndex = 2 Then
+                    _changedControls(ComboBox04.GetHashCode) = False
                 Else
-                    _changedControls(acces_fisire_arhiva_ComboBox.GetHashCode) = True
+                    _changedControls(ComboBox04.GetHashCode) = True
                 End If
         End Select
         RefreshApplyButton()
     End Sub
 
-    Private Sub ZipSourceShareChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ZipSourceShareChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox03.SelectedIndexChanged
         ' This uses the same 0/1/2 index-to-FileShare mapping as SourceShareChanged, but for
         ' the archive source stream.
-        Select Case setari_backup_parametrii_initiali.parametrii_zip.parametrii_stream_sursa.ShareMode
+        Select Case setari_backup_parametrii_initiali.parametrii_zip.parametrii_stream_sursa.GetFileShare
             Case Is = FileShare.Read
                 If ComboBox03.SelectedIndex = 0 Then
                     _changedControls(ComboBox03.GetHashCode) = False
@@ -491,39 +491,39 @@ Partial Public Class Setari_Form
     ''' The password dialog is modal, so PasswordModeChanged runs only after it closes and sees
     ''' the new parola_zip_noua.
     ''' </summary>
-    Private Sub OpenArchiveOptions(ByVal e As Object, ByVal [as] As EventArgs)
-        My.Forms.Parola_Arhiva_Form.ShowDialog()
+    Private Sub OpenArchiveOptions(ByVal e As Object, ByVal [as] As EventArgs) Handles Button03.Click
+        My.Forms.seteaza_parola_zip_Form.ShowDialog()
         PasswordModeChanged(e, [as])
     End Sub
-    Private Sub ShowHelpHint21(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint21(ByVal e As Object, ByVal [as] As EventArgs) Handles TrackBar01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382313661)
     End Sub
-    Private Sub ShowHelpHint22(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint22(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton03.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382313704)
     End Sub
-    Private Sub ShowHelpHint23(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint23(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton07.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382313911)
     End Sub
-    Private Sub ShowHelpHint24(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint24(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox56.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314175)
     End Sub
-    Private Sub ShowHelpHint25(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint25(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox06.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314272)
     End Sub
-    Private Sub ShowHelpHint26(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint26(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox04.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312518)
     End Sub
-    Private Sub ShowHelpHint27(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub ShowHelpHint27(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox03.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312858)
     End Sub
-    Private Sub FtpServerKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+    Private Sub FtpServerKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs) Handles TextBox04.KeyUp
         ' Only the trimmed text is compared, so added leading or trailing spaces are not a
         ' change.
         If setari_backup_parametrii_initiali.parametrii_ftp.server_ftp <> TextBox04.Text.Trim Then
@@ -536,7 +536,7 @@ Partial Public Class Setari_Form
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpUserKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+    Private Sub FtpUserKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs) Handles TextBox02.KeyUp
         If setari_backup_parametrii_initiali.parametrii_ftp.utilizator <> TextBox02.Text.Trim Then
             _changedControls(TextBox02.GetHashCode) = True
         Else
@@ -545,17 +545,17 @@ Partial Public Class Setari_Form
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpPasswordButtonClick(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub FtpPasswordButtonClick(ByVal e As Object, ByVal [as] As EventArgs) Handles Button04.Click
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312956)
-        My.Forms.Parola_Ftp_Form.ShowDialog()
+        My.Forms.seteaza_parola_ftp_Form.ShowDialog()
         ' The status is set only when a password was entered. Closing the dialog with none
         ' leaves the current FTP password status untouched.
-        If My.Forms.Principal_Form.parola_ftp_noua <> String.Empty Then
+        If My.Forms.Form1.parola_ftp_noua <> String.Empty Then
             status_parola_ftp(True)
         End If
     End Sub
-    Private Sub FtpIdentifierKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs)
+    Private Sub FtpIdentifierKeyUp(ByVal e As Object, ByVal [as] As KeyEventArgs) Handles TextBox01.KeyUp
         If setari_backup_parametrii_initiali.parametrii_ftp.eticheta_identificare <> TextBox01.Text.Trim Then
             _changedControls(TextBox01.GetHashCode) = True
         Else
@@ -564,7 +564,7 @@ Partial Public Class Setari_Form
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpAnlunaziChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub FtpAnlunaziChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox8.CheckedChanged
         If setari_backup_parametrii_initiali.parametrii_ftp.eticheta_anlunazi = GetCheckBox8.Checked Then
             _changedControls(GetCheckBox8.GetHashCode) = False
         Else
@@ -573,17 +573,17 @@ Partial Public Class Setari_Form
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpTimeFormatChanged(ByVal e As Object, ByVal [as] As EventArgs)
-        If setari_backup_parametrii_initiali.parametrii_ftp.eticheta_oraminute = eticheta_oraminute_CheckBox.Checked Then
-            _changedControls(eticheta_oraminute_CheckBox.GetHashCode) = False
+    Private Sub FtpTimeFormatChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox04.CheckedChanged
+        If setari_backup_parametrii_initiali.parametrii_ftp.eticheta_oraminute = CheckBox04.Checked Then
+            _changedControls(CheckBox04.GetHashCode) = False
         Else
-            _changedControls(eticheta_oraminute_CheckBox.GetHashCode) = True
+            _changedControls(CheckBox04.GetHashCode) = True
         End If
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpCrc32Changed(ByVal e As Object, ByVal [as] As EventArgs)
-        If setari_backup_parametrii_initiali.parametrii_ftp.crc32 = GetCheckBox27.Checked Then
+    Private Sub FtpCrc32Changed(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox27.CheckedChanged
+        If setari_backup_parametrii_initiali.parametrii_ftp.VerifyCrc32 = GetCheckBox27.Checked Then
             _changedControls(GetCheckBox27.GetHashCode) = False
         Else
             _changedControls(GetCheckBox27.GetHashCode) = True
@@ -591,7 +591,7 @@ Partial Public Class Setari_Form
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpPassiveChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub FtpPassiveChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox44.CheckedChanged
         If setari_backup_parametrii_initiali.parametrii_ftp.pasiv = GetCheckBox44.Checked Then
             _changedControls(GetCheckBox44.GetHashCode) = False
         Else
@@ -600,7 +600,7 @@ Partial Public Class Setari_Form
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpTimeoutChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub FtpTimeoutChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles FtpTimeoutNumeric.ValueChanged
         ' The saved timeout is compared with the NumericUpDown's Decimal Value, and equal
         ' numbers clear the flag.
         If setari_backup_parametrii_initiali.parametrii_ftp.timeout = FtpTimeoutNumeric.Value Then
@@ -616,7 +616,7 @@ Partial Public Class Setari_Form
     ''' The retry count and interval inputs, along with the three FTP labels, are enabled only
     ''' while upload retry is on.
     ''' </summary>
-    Private Sub FtpRetryUploadChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub FtpRetryUploadChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles FtpRetryUploadCheckBox.CheckedChanged
         If FtpRetryUploadCheckBox.Checked = True Then
             FtpRetryCountNumeric.Enabled = True
             FtpRetryIntervalNumeric.Enabled = True
@@ -643,7 +643,7 @@ Partial Public Class Setari_Form
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpRetryCountChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub FtpRetryCountChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles FtpRetryCountNumeric.ValueChanged
         If setari_backup_parametrii_initiali.parametrii_ftp.nr_reincercari_upload = FtpRetryCountNumeric.Value Then
             _changedControls(FtpRetryCountNumeric.GetHashCode) = False
         Else
@@ -652,7 +652,7 @@ Partial Public Class Setari_Form
         UpdateButtonStates()
         RefreshApplyButton()
     End Sub
-    Private Sub FtpRetryIntervalChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub FtpRetryIntervalChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles FtpRetryIntervalNumeric.ValueChanged
         If setari_backup_parametrii_initiali.parametrii_ftp.interval_astepare_reincercare_upload = FtpRetryIntervalNumeric.Value Then
             _changedControls(FtpRetryIntervalNumeric.GetHashCode) = False
         Else

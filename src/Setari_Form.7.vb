@@ -11,25 +11,25 @@ Partial Public Class Setari_Form
     ''' <summary>
     ''' A Yes answer clears every field of the FTP login. A No answer leaves everything as it was.
     ''' </summary>
-    Private Sub ClearFtpPassword(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearFtpPassword(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton4.Click
 
         If MessageBox.Show("Esti sigur ca vrei sa stergi parola serverului FTP?", "Zalrerel Backup", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Me.status_parola_ftp(False)
             ' The pending password is held on MainForm rather than in a text box, so it is cleared
             ' there. UpdateButtonStates reads it from there.
-            MainForm.parola_ftp_noua = String.Empty
+            Form1.parola_ftp_noua = String.Empty
             Me.TextBox04.Text = String.Empty
             Me.TextBox02.Text = String.Empty
             Me.TextBox01.Text = String.Empty
             Me.GetCheckBox8.Checked = False
-            Me.Pasiv_FTP_TicaServerFTPPasiv.Checked = False
+            Me.GetCheckBox44.Checked = False
             Me.Button04.Enabled = False
             ' This must run after the fields and the pending password are cleared, because it
             ' reads them. With everything empty it disables Button04, GetButton6 and GetButton4.
             Me.UpdateButtonStates()
             Me.Button01.Enabled = True
             Me.GetButton6.Enabled = False
-            Me.checkbox_tagueaza_folder_cu_local_path_remote.Checked = False
+            Me.CheckBox04.Checked = False
 
             Exit Sub
         Else
@@ -38,9 +38,9 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub BrowseFolderOrFile(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BrowseFolderOrFile(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton6.Click
 
-        MainForm.salt_la_Folder_sau_Fisier("file://" + Me.TextBox02.Text.Trim + "\" + Me.TextBox04.Text.Trim)
+        Form1.salt_la_Folder_sau_Fisier("file://" + Me.TextBox02.Text.Trim + "\" + Me.TextBox04.Text.Trim)
 
     End Sub
 
@@ -79,9 +79,9 @@ Partial Public Class Setari_Form
         ' GetButton4 is disabled only when all login fields, the pending password and both check
         ' boxes are empty or unchecked. If neither branch matches, GetButton4 keeps its previous
         ' state.
-        If Me.TextBox04.Text = String.Empty And Me.TextBox02.Text = String.Empty And MainForm.parola_ftp_noua = String.Empty And Me.TextBox01.Text = String.Empty And Me.GetCheckBox8.Checked = False And Me.Pasiv_FTP_TicaServerFTPPasiv.Checked = False Then
+        If Me.TextBox04.Text = String.Empty And Me.TextBox02.Text = String.Empty And Form1.parola_ftp_noua = String.Empty And Me.TextBox01.Text = String.Empty And Me.GetCheckBox8.Checked = False And Me.GetCheckBox44.Checked = False Then
             Me.GetButton4.Enabled = False
-        ElseIf Not Me.TextBox04.Text = String.Empty Or Not Me.TextBox02.Text = String.Empty Or Not MainForm.parola_ftp_noua = String.Empty Or Not Me.TextBox01.Text = String.Empty And Me.GetCheckBox8.Checked = False And Me.Pasiv_FTP_TicaServerFTPPasiv.Checked = False Then
+        ElseIf Not Me.TextBox04.Text = String.Empty Or Not Me.TextBox02.Text = String.Empty Or Not Form1.parola_ftp_noua = String.Empty Or Not Me.TextBox01.Text = String.Empty And Me.GetCheckBox8.Checked = False And Me.GetCheckBox44.Checked = False Then
             Me.GetButton4.Enabled = True
         End If
     End Sub
@@ -160,7 +160,7 @@ Partial Public Class Setari_Form
     ''' The control is marked only while it differs from the baseline. Toggling it back clears the
     ''' mark, so RefreshApplyButton sees net changes rather than edits.
     ''' </summary>
-    Private Sub MarkHiddenFilesChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MarkHiddenFilesChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SyncExcludeHiddenCheckBox.CheckedChanged
 
 
         If setari_backup_parametrii_initiali.parametrii_sincronizare.exclude_fisiere_ascunse <> Me.SyncExcludeHiddenCheckBox.Checked Then
@@ -173,7 +173,7 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub MarkSystemFilesChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MarkSystemFilesChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SyncExcludeSystemCheckBox.CheckedChanged
 
 
         If setari_backup_parametrii_initiali.parametrii_sincronizare.exclude_fisiere_sistem <> Me.SyncExcludeSystemCheckBox.Checked Then
@@ -186,7 +186,7 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub MarkReadOnlyFilesChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MarkReadOnlyFilesChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SyncExcludeReadOnlyCheckBox.CheckedChanged
 
         If setari_backup_parametrii_initiali.parametrii_sincronizare.exclude_fisiere_readonly <> Me.SyncExcludeReadOnlyCheckBox.Checked Then
             _changedControls(Me.SyncExcludeReadOnlyCheckBox.GetHashCode) = True
@@ -198,7 +198,7 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub MarginChanged(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub MarginChanged(ByVal sender As Object, ByVal e As KeyEventArgs) Handles SyncMarginTextBox.KeyUp
 
         ' The comparison is done as text, between the baseline number's ToString and the trimmed
         ' box. Typing "0200" against a baseline of 200 counts as a change.
@@ -223,7 +223,7 @@ Partial Public Class Setari_Form
     ''' This handler never cancels. Only an exactly empty box is refilled with "200", and text made
     ''' only of spaces is kept.
     ''' </summary>
-    Private Sub RestoreDefaultMargin(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub RestoreDefaultMargin(ByVal sender As Object, ByVal e As CancelEventArgs) Handles SyncMarginTextBox.Validating
         If Me.SyncMarginTextBox.Text = String.Empty Then
             Me.SyncMarginTextBox.Text = "200"
         End If

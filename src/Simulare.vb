@@ -15,6 +15,25 @@ Public NotInheritable Class Simulare
     Public Shared Event atentionari As WarningHandler
     Public Shared Event info As InfoHandler
 
+    Public Shared Sub AddWarningHandler(ByVal value As WarningHandler)
+        AddHandler atentionari, value
+    End Sub
+    Public Shared Sub RemoveWarningHandler(ByVal value As WarningHandler)
+        RemoveHandler atentionari, value
+    End Sub
+    Public Shared Sub AddErrorHandler(ByVal value As ErrorHandler)
+        AddHandler erori, value
+    End Sub
+    Public Shared Sub RemoveErrorHandler(ByVal value As ErrorHandler)
+        RemoveHandler erori, value
+    End Sub
+    Public Shared Sub AddInfoHandler(ByVal value As InfoHandler)
+        AddHandler info, value
+    End Sub
+    Public Shared Sub RemoveInfoHandler(ByVal value As InfoHandler)
+        RemoveHandler info, value
+    End Sub
+
     ''' <summary>
     ''' Obiect cu ajutorul caruia se specifica informatii despre erorile aparute in cadrul procesului de simulare
     ''' </summary>
@@ -35,7 +54,7 @@ Public NotInheritable Class Simulare
         If oper.numara_de_cate_ori_applyingchange_este_lansat = 0 Then
             RaiseEvent info("Toate fisierele existente sunt identice!", StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information, True)
         Else
-            RaiseEvent info("Fisierele care vor fi modificate in cadrul actiunii de sincronizare sunt: " + vbNewLine + "Noi: " + oper.numarator_operatii_in_curs.noi.ToString + vbNewLine + "Stergeri: " + oper.numarator_operatii_in_curs.stergeri.ToString + vbNewLine + "Redenumiri: " + oper.numarator_operatii_in_curs.redenumiri.ToString + vbNewLine + "Suprascrieri: " + oper.numarator_operatii_in_curs.suprascrieri.ToString + vbNewLine + "Volum total: " + oper.numarator_operatii_in_curs.dimensiune_total, StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information, True)
+            RaiseEvent info("Fisierele care vor fi modificate in cadrul actiunii de sincronizare sunt: " + vbNewLine + "Noi: " + oper.numarator_operatii_in_curs.NewFiles.ToString + vbNewLine + "Stergeri: " + oper.numarator_operatii_in_curs.stergeri.ToString + vbNewLine + "Redenumiri: " + oper.numarator_operatii_in_curs.redenumiri.ToString + vbNewLine + "Suprascrieri: " + oper.numarator_operatii_in_curs.suprascrieri.ToString + vbNewLine + "Volum total: " + oper.numarator_operatii_in_curs.dimensiune_total, StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information, True)
         End If
     End Sub
 
@@ -45,8 +64,8 @@ Public NotInheritable Class Simulare
     ''' </summary>
     Public Sub New(ByVal directorSursa As System.IO.DirectoryInfo, ByVal directorDestinatie As System.IO.DirectoryInfo, ByVal parametrii_Copiere As Copiere.parametrii, ByVal param_Zip As ZIP.Parametrii, ByVal tipul_de_operatie As Backup.BackupType)
 
-        Me.SourceDirectory = directorSursa
-        Me.DestinationDirectory = directorDestinatie
+        Me.SourceDirectory(directorSursa)
+        Me.DestinationDirectory(directorDestinatie)
 
         If tipul_de_operatie = Backup.BackupType.Copiere Then
             param_streamuri = parametrii_Copiere.parametrii_stream_sursa

@@ -12,6 +12,31 @@ Imports System.IO
     Public Shared Event atentionari As WarningNotifier
     Public Shared Event info As InfoNotifier
     Public Shared Event procent_progressbar As ProgressNotifier
+
+    Public Shared Sub AddErrorListener(ByVal value As ErrorNotifier)
+        AddHandler erori, value
+    End Sub
+    Public Shared Sub RemoveErrorListener(ByVal value As ErrorNotifier)
+        RemoveHandler erori, value
+    End Sub
+    Public Shared Sub AddWarningListener(ByVal value As WarningNotifier)
+        AddHandler atentionari, value
+    End Sub
+    Public Shared Sub RemoveWarningListener(ByVal value As WarningNotifier)
+        RemoveHandler atentionari, value
+    End Sub
+    Public Shared Sub AddInfoListener(ByVal value As InfoNotifier)
+        AddHandler info, value
+    End Sub
+    Public Shared Sub RemoveInfoListener(ByVal value As InfoNotifier)
+        RemoveHandler info, value
+    End Sub
+    Public Shared Sub AddProgressListener(ByVal value As ProgressNotifier)
+        AddHandler procent_progressbar, value
+    End Sub
+    Public Shared Sub RemoveProgressListener(ByVal value As ProgressNotifier)
+        RemoveHandler procent_progressbar, value
+    End Sub
 #End Region
 
 #Region "VARIABILE"

@@ -273,6 +273,25 @@ Public NotInheritable Class ZIP
     Public Shared Event info As InfoHandler
     Public Shared Event arhivare_fisier_temp_Vss As TempArchiveHandler
 
+    Public Shared Sub AddErrorHandler(ByVal value As ErrorHandler)
+        AddHandler erori, value
+    End Sub
+    Public Shared Sub RemoveErrorHandler(ByVal value As ErrorHandler)
+        RemoveHandler erori, value
+    End Sub
+    Public Shared Sub AddWarningHandler(ByVal value As WarningHandler)
+        AddHandler atentionari, value
+    End Sub
+    Public Shared Sub RemoveWarningHandler(ByVal value As WarningHandler)
+        RemoveHandler atentionari, value
+    End Sub
+    Public Shared Sub AddTempArchiveHandler(ByVal value As TempArchiveHandler)
+        AddHandler arhivare_fisier_temp_Vss, value
+    End Sub
+    Public Shared Sub RemoveTempArchiveHandler(ByVal value As TempArchiveHandler)
+        RemoveHandler arhivare_fisier_temp_Vss, value
+    End Sub
+
     Public Delegate Sub ErrorHandler(ByVal p0 As String)
     Public Delegate Sub WarningHandler(ByVal p0 As String)
     Public Delegate Sub InfoHandler(ByVal p0 As String)

@@ -10,6 +10,19 @@ Public NotInheritable Class Copiere
     Public Shared Event erori As ErrorHandler
     Public Shared Event atentionari As WarningHandler
     Public Shared Event info As InfoHandler
+
+    Public Shared Sub AddErrorHandler(ByVal value As ErrorHandler)
+        AddHandler erori, value
+    End Sub
+    Public Shared Sub RemoveErrorHandler(ByVal value As ErrorHandler)
+        RemoveHandler erori, value
+    End Sub
+    Public Shared Sub AddWarningHandler(ByVal value As WarningHandler)
+        AddHandler atentionari, value
+    End Sub
+    Public Shared Sub RemoveWarningHandler(ByVal value As WarningHandler)
+        RemoveHandler atentionari, value
+    End Sub
     ''' <summary>
     ''' These are per-instance counters. The snapshot copier counts its exceptions on
     ''' directoare.exceptii instead.
@@ -540,10 +553,10 @@ Public NotInheritable Class Copiere
     End Sub
     Private vss As New AlphaVSS
     ''' <summary>
-    ''' This defaults to True and is changed only in Combinat and folder VSS mode, so Normal mode
-    ''' takes the True branches in copiere_fisiere.
+    ''' This is set only in Combinat and folder VSS mode. Normal mode keeps False, so a size error
+    ''' there is counted as not copied, not as recovered by VSS.
     ''' </summary>
-    Private poate_fi_folosit_vss As Boolean = True
+    Private poate_fi_folosit_vss As Boolean = False
     Public eroare_la_montare_vss As Boolean = False
     <Serializable()> _
     Public Class parametrii
@@ -574,6 +587,37 @@ Public NotInheritable Class Copiere
         Public copiere_nereusita_prin_vss As Boolean = False
         Public Shared Event procent_progressbar_vss As VssProgressHandler
         Public Shared Event montare_sau_demontare_vss As VssMountHandler
+
+        Public Shared Sub AddVssErrorHandler(ByVal value As VssErrorHandler)
+            AddHandler erori, value
+        End Sub
+        Public Shared Sub RemoveVssErrorHandler(ByVal value As VssErrorHandler)
+            RemoveHandler erori, value
+        End Sub
+        Public Shared Sub AddVssInfoHandler(ByVal value As VssInfoHandler)
+            AddHandler info, value
+        End Sub
+        Public Shared Sub RemoveVssInfoHandler(ByVal value As VssInfoHandler)
+            RemoveHandler info, value
+        End Sub
+        Public Shared Sub AddVssWarningHandler(ByVal value As VssWarningHandler)
+            AddHandler atentionari, value
+        End Sub
+        Public Shared Sub RemoveVssWarningHandler(ByVal value As VssWarningHandler)
+            RemoveHandler atentionari, value
+        End Sub
+        Public Shared Sub AddVssProgressHandler(ByVal value As VssProgressHandler)
+            AddHandler procent_progressbar_vss, value
+        End Sub
+        Public Shared Sub RemoveVssProgressHandler(ByVal value As VssProgressHandler)
+            RemoveHandler procent_progressbar_vss, value
+        End Sub
+        Public Shared Sub AddVssMountHandler(ByVal value As VssMountHandler)
+            AddHandler montare_sau_demontare_vss, value
+        End Sub
+        Public Shared Sub RemoveVssMountHandler(ByVal value As VssMountHandler)
+            RemoveHandler montare_sau_demontare_vss, value
+        End Sub
         Private m_oCPR As VssCopyProgressCallback
         Public Sub New()
             SetBytesTransferred(0)

@@ -564,6 +564,78 @@ Imports ICSharpCode.SharpZipLib
             _nr_exceptii_la_copiere_cu_vss = value
         End Sub
 
+        ''' <summary>
+        ''' The names Backup reads, each on the counter the workers set.
+        ''' </summary>
+        Public Function eroare_generala() As Boolean
+            Return GetFatalError()
+        End Function
+
+        ''' <summary>
+        ''' The workers mark a destination without enough free space as a fatal error.
+        ''' </summary>
+        Public Function eroare_folder_out_of_space() As Boolean
+            Return GetFatalError()
+        End Function
+
+        Public Function eroare_fisiere_blocate_total() As Integer
+            Return GetFileInUseCount()
+        End Function
+
+        ''' <summary>
+        ''' Files that came out of the copy with another size, the other kind retried through VSS.
+        ''' </summary>
+        Public Function eroare_fisiere_blocate_sursa() As Integer
+            Return GetSizeErrorCount() + GetSizeErrorCopiedCount()
+        End Function
+
+        Public Function eroare_fisier_sursa_nu_exista() As Integer
+            Return GetFileNotFoundCount()
+        End Function
+
+        Public Function eroare_cale_sursa_prea_lunga() As Integer
+            Return GetPathTooLongFileCount()
+        End Function
+
+        Public Function eroare_cale_destinatie_prea_lunga() As Integer
+            Return GetPathTooLongDirectoryCount()
+        End Function
+
+        ''' <summary>
+        ''' Source folders that were not found while walking the tree.
+        ''' </summary>
+        Public Function eroare_calea_destinatie_sursa_invalida() As Integer
+            Return GetDirectoryNotFoundCount()
+        End Function
+
+        Public Function eroare_calea_destinatie_existenta() As Integer
+            Return If(GetTargetExists(), 1, 0)
+        End Function
+
+        Public Function eroare_fisier_sursa_blocat() As Integer
+            Return GetUnauthorizedFileCount()
+        End Function
+
+        Public Function eroare_fisiere_calea_destinatie_blocata() As Integer
+            Return GetUnauthorizedDirectoryCount()
+        End Function
+
+        Public Function eroare_fisiere_fail_vss_canceled() As Integer
+            Return GetVssCopyFailedCount()
+        End Function
+
+        ''' <summary>
+        ''' No worker sets a time limit on a file or checks the length of a relative path, so these
+        ''' stay 0 and False.
+        ''' </summary>
+        Public Function eroare_timeout_fisier() As Integer
+            Return 0
+        End Function
+
+        Public Function eroare_cale_relativa_prea_lunga() As Boolean
+            Return False
+        End Function
+
     End Class
 
     <Serializable()> Public NotInheritable Class info_director

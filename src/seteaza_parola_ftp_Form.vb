@@ -60,7 +60,7 @@ Public Class seteaza_parola_ftp_Form
         ' Both entries are trimmed before they are compared and stored, so leading and trailing
         ' spaces never count.
         If Me.Afiseaza_parola_CheckBox.Checked OrElse Me.parola_ftp_TextBox.Text.Trim = Me.reintroduceti_parola_ftp_TextBox.Text.Trim Then
-            MainForm.parola_ftp_noua = Me.parola_ftp_TextBox.Text.Trim
+            Form1.parola_ftp_noua = Me.parola_ftp_TextBox.Text.Trim
             Me.Close()
         Else
             MessageBox.Show("Parolele scrise in cele doua casute text nu coincid.", "Zalrerel Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)

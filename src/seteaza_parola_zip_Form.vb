@@ -48,7 +48,7 @@ Public Class seteaza_parola_zip_Form
         ' Both values are trimmed, so surrounding spaces neither cause a mismatch nor reach the
         ' stored password.
         If parola_arhiva_TextBox.Text.Trim = reintroduceti_parola_arhiva_TextBox.Text.Trim Then
-            My.Forms.globale.parola_zip_noua = parola_arhiva_TextBox.Text.Trim
+            My.Forms.Form1.parola_zip_noua = parola_arhiva_TextBox.Text.Trim
             Me.Close()
         Else
             MessageBox.Show(StringTable.LookupString(382318150), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)

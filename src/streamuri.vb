@@ -58,6 +58,13 @@ Imports System.IO
     End Sub
     Public Shared Event procent_progressbar As StreamProgressNotifier
 
+    Public Shared Sub AddProgressListener(ByVal value As StreamProgressNotifier)
+        AddHandler procent_progressbar, value
+    End Sub
+    Public Shared Sub RemoveProgressListener(ByVal value As StreamProgressNotifier)
+        RemoveHandler procent_progressbar, value
+    End Sub
+
     Dim calculator_crc32 As New CRC32
 
     Public Sub CopyStream(ByVal stream_plecare As FileStream, ByVal stream_destinatie As Stream, ByVal compara_crc32 As Boolean)
@@ -107,8 +114,8 @@ Imports System.IO
                     stream_plecare.Position = 0
                     stream_destinatie.Position = 0
 
-                    calculator_crc32.SourceCrc(calculator_crc32.ComputeChecksum(stream_plecare))
-                    calculator_crc32.DestinationCrc(calculator_crc32.ComputeChecksum(stream_destinatie))
+                    calculator_crc32.SourceCrc = calculator_crc32.ComputeChecksum(stream_plecare)
+                    calculator_crc32.DestinationCrc = calculator_crc32.ComputeChecksum(stream_destinatie)
                     If calculator_crc32.SourceCrc() = calculator_crc32.DestinationCrc() Then
                         SetFileCorrupt(False)
                     Else
