@@ -583,7 +583,8 @@ Imports ICSharpCode.SharpZipLib
         End Function
 
         ''' <summary>
-        ''' Files that came out of the copy with another size, the other kind retried through VSS.
+        ''' Files whose copy came out with another size: besides locked files, the other kind that a
+        ''' Combinat copy retries through VSS, so both are set against the VSS successes.
         ''' </summary>
         Public Function eroare_fisiere_blocate_sursa() As Integer
             Return GetSizeErrorCount() + GetSizeErrorCopiedCount()

@@ -264,6 +264,7 @@ Public Class EngineTests
         Assert.Equal(Backup.tip_status.Ok, b.GetFtpUploadStatus)
         Dim log As String = LogText(b)
         Assert.Contains("Modul ftp pasiv", log)
+        Assert.Contains("Timeout: 40 secunde", log)
         Assert.Contains("Upload Ftp SUCCEDED", log)
         Assert.Contains("Valoarea Crc32 a fisierului original copiat in Ftp si Crc32 al arhivei sterse coincid", log)
         Assert.DoesNotContain("nu coincid", log)
@@ -326,7 +327,9 @@ Public Class EngineTests
         Run(b)
 
         Assert.Equal(Backup.tip_status.Eroare, b.GetFtpUploadStatus)
-        Assert.Contains("Atentie: Crc32 ul intre fisierul sursa copiat in ftp si arhiva sterse de pe server nu coincid", LogText(b))
+        Dim log As String = LogText(b)
+        Assert.Contains("Atentie: Crc32 ul intre fisierul sursa copiat in ftp si arhiva sterse de pe server nu coincid", log)
+        Assert.Contains("Terminat cu status sursa backup:Ok  Terminat cu status upload:Eroare", log)
     End Sub
 #End Region
 
