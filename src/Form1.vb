@@ -235,11 +235,13 @@ Partial Public Class Form1
     ''' Sets the start-up values that the Shown handler, InitializeApplication and the log read: the
     ''' program folder, the per-user settings folder, the application log's file name, the e-mail
     ''' copy of the log, the time stamper and the decryptor. The form counts as started as an
-    ''' application, so closing it saves the list.
+    ''' application, so closing it saves the list, and no run is pending, so a loaded or new list
+    ''' leaves the add and start controls enabled.
     ''' </summary>
     Public Sub New()
         InitializeComponent()
         aplicatie_start = True
+        _backupFinished = True
         cale_aplicatie = My.Application.Info.DirectoryPath
         cale_fisiere_Setari = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), nume_aplicatie)
         nume_fisier_log_aplicatie = "Log aplicatie.txt"

@@ -1,6 +1,5 @@
 Imports System.Globalization
 Imports System.Runtime.Serialization.Formatters.Binary
-Imports System.Threading
 Imports ICSharpCode.SharpZipLib.Zip
 Imports WindowsApplication1
 
@@ -286,7 +285,6 @@ Public Class EngineTests
         Assert.Equal(File.ReadAllBytes(Path.Combine(_dest, "sursa.zip")), File.ReadAllBytes(Path.Combine(_root, "ftp", "sursa.zip")))
         Assert.Equal(Backup.tip_status.Ok, b.GetFtpUploadStatus)
         Assert.Contains("Modul ftp activ", LogText(b))
-        Assert.True(PumpUntil(Function() File.Exists(Path.Combine(_root, "ftp", "Log FTP - sursa.txt")), 10000))
         Assert.Equal(File.ReadAllText(b.GetLogFile.FullName), File.ReadAllText(Path.Combine(_root, "ftp", "Log FTP - sursa.txt")))
     End Sub
 

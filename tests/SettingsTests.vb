@@ -16,6 +16,13 @@ Public Class SettingsTests
     Private ReadOnly _roots As New List(Of String)
     Private ReadOnly _forms As New List(Of Form)
     Private ReadOnly _general As Backup.Parametrii = Form1.setari_backup_general
+    Private ReadOnly _valori As New Dictionary(Of String, Object)
+
+    Public Sub New()
+        For Each p As System.Configuration.SettingsProperty In Settings.Properties
+            _valori(p.Name) = Settings.Item(p.Name)
+        Next
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Using New DialogAnswerer(DialogResult.No)
@@ -27,6 +34,9 @@ Public Class SettingsTests
         If main.scrie_in_log_aplicatie IsNot Nothing Then main.scrie_in_log_aplicatie.Dispose()
         main.scrie_in_log_aplicatie = Nothing
         Form1.setari_backup_general = _general
+        For Each v As KeyValuePair(Of String, Object) In _valori
+            Settings.Item(v.Key) = v.Value
+        Next
         For Each r As String In _roots
             Try
                 Directory.Delete(r, True)
@@ -61,6 +71,7 @@ Public Class SettingsTests
         main.vine_de_pe_adaugare_in_lista = False
         Form1.setari_backup_general = New Backup.Parametrii
         For Each p As System.Configuration.SettingsProperty In Settings.Properties
+            If p.DefaultValue Is Nothing Then Continue For
             Settings.Item(p.Name) = TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(p.DefaultValue))
         Next
         Settings.aplicatie_cale_Fisier_Log = root

@@ -268,7 +268,7 @@ Public Class WindowsTests
         Dim lista As ListView = Ctl(Of ListView)(f, "UnitListView")
         lista.Items.Add("K:").Tag = pastrata
         lista.Items.Add("L:").Tag = stearsa
-        Dim hl As IntPtr = lista.Handle
+        Dim h As IntPtr = lista.Handle
         lista.Items(1).Selected = True
 
         CallPrivate(f, "sterge_unitate_backup_toolstripmenuitem_Click", Nothing, EventArgs.Empty)
@@ -402,7 +402,7 @@ Public Class WindowsTests
         Dim f As Despre_Form
         Using d As New DialogAnswerer()
             f = Deschide(Of Despre_Form)()
-            Assert.True(d.Seen.Count = 0, CStr(InfoAplicatie("DirectoryPath")) & " | " & String.Join(",", Directory.GetFiles(CStr(InfoAplicatie("DirectoryPath")), "*.rtf")))
+            Assert.Empty(d.Seen)
         End Using
 
         Assert.Equal("Versiune " & InfoAplicatie("Version").ToString(), Ctl(Of Label)(f, "VersionLabel").Text)
