@@ -32,11 +32,11 @@ Public Class mapeaza_unitate_Form
         For Each unitate As DriveInfo In DriveInfo.GetDrives()
             ' DriveInfo.Name looks like "C:\"; the first two characters give "C:", which matches
             ' the list entries. Removing a letter that is not in the list does nothing.
-            litere_disponibile.Remove(unitate.Name.Substring(0, 2).ToUpper)
+            litere_disponibile.Remove(Strings.Left(unitate.Name, 2).ToUpper)
             If unitate.DriveType = System.IO.DriveType.Network Then
                 ' Network drives come back under a suffixed entry, so a letter that is already
                 ' mapped can still be picked.
-                litere_disponibile.Add(unitate.Name.Substring(0, 2).ToUpper + " - retea")
+                litere_disponibile.Add(Strings.Left(unitate.Name, 2).ToUpper + " - retea")
             End If
         Next
         UnitComboBox.DataSource = litere_disponibile

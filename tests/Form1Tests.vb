@@ -526,7 +526,7 @@ Public Class Form1Tests
             Item(f, "GetProfileMenuItem").PerformClick()
             Assert.Empty(a.Seen)
         End Using
-        Assert.True(fir.Join(10000))
+        Assert.True(PumpUntil(Function() Not fir.IsAlive, 10000))
         Assert.False(Flag(f, "_isCalculatingInfo"))
         Assert.Equal("În curs de calcul...", Lista(f).Items(0).SubItems(2).Text)
     End Sub
@@ -810,5 +810,20 @@ Public Class Form1Tests
     End Sub
 
 #End Region
+
+    <Fact>
+    Public Sub Dbg()
+        Dim root As String = NewRoot()
+        Dim f As TestForm1 = Start(root)
+        Add(f, Entry(root, "unu"), Entry(root, "doi"))
+        Dim sb As New System.Text.StringBuilder
+        Using a As New DialogAnswerer()
+            Key(f, Keys.F2)
+            sb.AppendLine("seen=" & a.Seen.Count & " idx=" & Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex)
+            Dim e As New KeyEventArgs(Keys.Control Or Keys.A)
+            sb.AppendLine("kv=" & e.KeyValue & " ctl=" & e.Control & " and=" & CStr(Keys.A And e.Control))
+        End Using
+        File.WriteAllText("/tmp/f1/dbg.txt", sb.ToString())
+    End Sub
 
 End Class

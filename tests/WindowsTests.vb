@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Reflection
-Imports System.Text.RegularExpressions
 Imports Microsoft.Win32.TaskScheduler
 Imports WindowsApplication1
 
@@ -87,16 +86,6 @@ Public Class WindowsTests
         Next
     End Sub
 
-    ''' <summary>A control or other Friend member of a window, by its declared name.</summary>
-    Private Shared Function Ctl(Of T)(ByVal f As Form, ByVal nume As String) As T
-        Return DirectCast(f.GetType().GetProperty(nume, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(f, Nothing), T)
-    End Function
-
-    ''' <summary>A Shared Friend function of the program (SystemReports and the like).</summary>
-    Private Shared Function CallFriend(ByVal tip As String, ByVal nume As String, ByVal ParamArray args As Object()) As Object
-        Return CallPrivate(Program.GetType("WindowsApplication1." & tip), nume, args)
-    End Function
-
     Private Function Deschide(Of T As {Form, New})() As T
         Dim f As New T
         _forms.Add(f)
@@ -129,15 +118,15 @@ Public Class WindowsTests
     <Fact>
     Public Sub Scheduler_AutomaticDailySave_RegistersTheTaskAndStoresTheSchedule()
         Dim f As programator_Form = Deschide(Of programator_Form)()
-        Ctl(Of RadioButton)(f, "AutomaticRadioButton").Checked = True
-        Ctl(Of ComboBox)(f, "AutomaticRunComboBox").SelectedIndex = 0
-        Ctl(Of NumericUpDown)(f, "RunEveryNumericUpDown").Value = 3
-        Ctl(Of DateTimePicker)(f, "StartDatePicker").Value = New Date(2030, 5, 17)
-        Ctl(Of DateTimePicker)(f, "StartTimePicker").Value = New Date(2030, 5, 17, 9, 7, 45)
-        Ctl(Of CheckBox)(f, "WakeComputerCheckBox").Checked = True
+        f.AutomaticRadioButton.Checked = True
+        f.AutomaticRunComboBox.SelectedIndex = 0
+        f.RunEveryNumericUpDown.Value = 3
+        f.StartDatePicker.Value = New Date(2030, 5, 17)
+        f.StartTimePicker.Value = New Date(2030, 5, 17, 9, 7, 45)
+        f.WakeComputerCheckBox.Checked = True
 
         Using d As New DialogAnswerer()
-            Ctl(Of Button)(f, "SaveButton").PerformClick()
+            f.SaveButton.PerformClick()
             Assert.Single(d.Seen)
         End Using
 
@@ -164,9 +153,9 @@ Public Class WindowsTests
         serviciu.RootFolder.RegisterTaskDefinition(NumeTask(), definitie)
         Dim f As programator_Form = Deschide(Of programator_Form)()
 
-        Ctl(Of RadioButton)(f, "ManualRadioButton").Checked = True
+        f.ManualRadioButton.Checked = True
         Using d As New DialogAnswerer()
-            Ctl(Of Button)(f, "SaveButton").PerformClick()
+            f.SaveButton.PerformClick()
             Assert.Empty(d.Seen)
         End Using
 
@@ -178,14 +167,14 @@ Public Class WindowsTests
     <Fact>
     Public Sub Scheduler_WeeklyChoice_ChecksTheDaysIntoTheTriggerWithTheWeekInterval()
         Dim f As programator_Form = Deschide(Of programator_Form)()
-        Ctl(Of RadioButton)(f, "AutomaticRadioButton").Checked = True
-        Ctl(Of ComboBox)(f, "AutomaticRunComboBox").SelectedIndex = 1
-        Ctl(Of CheckBox)(f, "MondayCheckBox").Checked = True
-        Ctl(Of CheckBox)(f, "FridayCheckBox").Checked = True
-        Ctl(Of NumericUpDown)(f, "RunEveryNumericUpDown").Value = 2
+        f.AutomaticRadioButton.Checked = True
+        f.AutomaticRunComboBox.SelectedIndex = 1
+        f.MondayCheckBox.Checked = True
+        f.FridayCheckBox.Checked = True
+        f.RunEveryNumericUpDown.Value = 2
 
         Using New DialogAnswerer()
-            Ctl(Of Button)(f, "SaveButton").PerformClick()
+            f.SaveButton.PerformClick()
         End Using
 
         Dim saptamanal As WeeklyTrigger = Assert.IsType(Of WeeklyTrigger)(Assert.Single(TaskInregistrat().Definition.Triggers))
@@ -198,12 +187,12 @@ Public Class WindowsTests
     <Fact>
     Public Sub Scheduler_WeeklyWithoutADay_IsRefusedAndNothingIsRegisteredOrStored()
         Dim f As programator_Form = Deschide(Of programator_Form)()
-        Ctl(Of RadioButton)(f, "AutomaticRadioButton").Checked = True
-        Ctl(Of ComboBox)(f, "AutomaticRunComboBox").SelectedIndex = 1
-        Ctl(Of NumericUpDown)(f, "RunEveryNumericUpDown").Value = 4
+        f.AutomaticRadioButton.Checked = True
+        f.AutomaticRunComboBox.SelectedIndex = 1
+        f.RunEveryNumericUpDown.Value = 4
 
         Using d As New DialogAnswerer()
-            Ctl(Of Button)(f, "SaveButton").PerformClick()
+            f.SaveButton.PerformClick()
             Assert.Single(d.Seen)
         End Using
 
@@ -217,15 +206,32 @@ Public Class WindowsTests
 
 #Region "network drive"
 
-    ' The window's Load lists drive letters from DriveInfo names ("C:\"); here the only drive is
-    ' "/", so Load stops there (Windows-only). The tests below drive the window without it.
+    <Fact>
+    Public Sub NetworkDrive_Load_ListsTheFreeLettersAndTheKnownMappings()
+        Dim mapare As New Backup.unitatate_retea
+        mapare.SetDrive(New DriveInfo(DriveInfo.GetDrives()(0).Name))
+        mapare.SetMappedPath("\\server\share")
+        mapare.SetUser("utilizator")
+        Form1.setari_backup_general.lista_unitati_mapate.Add(mapare)
+
+        Dim f As mapeaza_unitate_Form = Deschide(Of mapeaza_unitate_Form)()
+
+        Dim litere As List(Of String) = f.UnitComboBox.Items.Cast(Of String)().ToList()
+        Assert.Equal(Enumerable.Range(AscW("A"c), 25).Select(Function(c) ChrW(c) & ":").Where(Function(l) Not DriveInfo.GetDrives().Any(Function(u) u.Name.ToUpper().StartsWith(l))), litere)
+        Assert.Equal("L:", f.UnitComboBox.SelectedItem)
+        Dim rand As ListViewItem = Assert.Single(f.UnitListView.Items.Cast(Of ListViewItem)())
+        Assert.Same(mapare, rand.Tag)
+        Assert.Equal("\\server\share", rand.SubItems(1).Text)
+        Assert.Contains("Utilizator resursa", rand.SubItems(2).Text)
+        Assert.False(f.MapButton.Enabled)
+    End Sub
 
     <Fact>
     Public Sub NetworkDrive_Map_WithoutNetUse_ShowsTheErrorRecordsNothingAndCloses()
         Dim f As mapeaza_unitate_Form = Creeaza(Of mapeaza_unitate_Form)()
-        Ctl(Of TextBox)(f, "DirectoryTextBox").Text = "\\server\share"
-        Ctl(Of ComboBox)(f, "UnitComboBox").Items.Add("L:")
-        Ctl(Of ComboBox)(f, "UnitComboBox").SelectedIndex = 0
+        f.DirectoryTextBox.Text = "\\server\share"
+        f.UnitComboBox.Items.Add("L:")
+        f.UnitComboBox.SelectedIndex = 0
 
         Using d As New DialogAnswerer()
             CallPrivate(f, "Mapeaza_Button_Click", Nothing, EventArgs.Empty)
@@ -239,11 +245,11 @@ Public Class WindowsTests
     <Fact>
     Public Sub NetworkDrive_RecordWithoutMapping_WithoutDriveLetters_ShowsTheErrorAndResetsTheWindow()
         Dim f As mapeaza_unitate_Form = Creeaza(Of mapeaza_unitate_Form)()
-        Ctl(Of TextBox)(f, "DirectoryTextBox").Text = "\\server\share"
-        Ctl(Of TextBox)(f, "UserTextBox").Text = "utilizator"
-        Ctl(Of ComboBox)(f, "UnitComboBox").Items.Add("L:")
-        Ctl(Of ComboBox)(f, "UnitComboBox").SelectedIndex = 0
-        Ctl(Of Button)(f, "AddToListButton").Enabled = True
+        f.DirectoryTextBox.Text = "\\server\share"
+        f.UserTextBox.Text = "utilizator"
+        f.UnitComboBox.Items.Add("L:")
+        f.UnitComboBox.SelectedIndex = 0
+        f.AddToListButton.Enabled = True
 
         Using d As New DialogAnswerer()
             CallPrivate(f, "Adauga_in_lista_unitati_Button_Click", Nothing, EventArgs.Empty)
@@ -251,9 +257,9 @@ Public Class WindowsTests
         End Using
 
         Assert.Empty(Form1.setari_backup_general.lista_unitati_mapate)
-        Assert.Equal(String.Empty, Ctl(Of TextBox)(f, "DirectoryTextBox").Text)
-        Assert.Equal(String.Empty, Ctl(Of TextBox)(f, "UserTextBox").Text)
-        Assert.False(Ctl(Of Button)(f, "AddToListButton").Enabled)
+        Assert.Equal(String.Empty, f.DirectoryTextBox.Text)
+        Assert.Equal(String.Empty, f.UserTextBox.Text)
+        Assert.False(f.AddToListButton.Enabled)
     End Sub
 
     <Fact>
@@ -265,7 +271,7 @@ Public Class WindowsTests
         Form1.setari_backup_general.lista_unitati_mapate.Add(pastrata)
         Form1.setari_backup_general.lista_unitati_mapate.Add(stearsa)
         Dim f As mapeaza_unitate_Form = Creeaza(Of mapeaza_unitate_Form)()
-        Dim lista As ListView = Ctl(Of ListView)(f, "UnitListView")
+        Dim lista As ListView = f.UnitListView
         lista.Items.Add("K:").Tag = pastrata
         lista.Items.Add("L:").Tag = stearsa
         Dim h As IntPtr = lista.Handle
@@ -280,23 +286,23 @@ Public Class WindowsTests
     <Fact>
     Public Sub NetworkDrive_PathCheck_RefusesALocalPathAndAcceptsAUncPath()
         Dim f As mapeaza_unitate_Form = Creeaza(Of mapeaza_unitate_Form)()
-        Dim cale As TextBox = Ctl(Of TextBox)(f, "DirectoryTextBox")
+        Dim cale As TextBox = f.DirectoryTextBox
 
         cale.Text = "C:\local"
         Using d As New DialogAnswerer()
             CallPrivate(f, "mapeaza_unitate_Form_Click", cale, EventArgs.Empty)
             Assert.Single(d.Seen)
         End Using
-        Assert.False(Ctl(Of Button)(f, "MapButton").Enabled)
-        Assert.False(Ctl(Of Button)(f, "AddToListButton").Enabled)
+        Assert.False(f.MapButton.Enabled)
+        Assert.False(f.AddToListButton.Enabled)
 
         cale.Text = "\\server\share"
         Using d As New DialogAnswerer()
             CallPrivate(f, "mapeaza_unitate_Form_Click", cale, EventArgs.Empty)
             Assert.Empty(d.Seen)
         End Using
-        Assert.True(Ctl(Of Button)(f, "MapButton").Enabled)
-        Assert.True(Ctl(Of Button)(f, "AddToListButton").Enabled)
+        Assert.True(f.MapButton.Enabled)
+        Assert.True(f.AddToListButton.Enabled)
     End Sub
 
 #End Region
@@ -309,25 +315,24 @@ Public Class WindowsTests
     <Fact>
     Public Sub SystemInfo_DiskAndNetworkReports_ReachTheWindowThroughTheHolder()
         Dim f As info_sistem_form = Creeaza(Of info_sistem_form)()
-        Dim rapoarte As Object = Activator.CreateInstance(Program.GetType("WindowsApplication1.SettingsHolder"))
-        Dim unitati As Object = Activator.CreateInstance(Program.GetType("WindowsApplication1.DriveInventory"))
-        CallPrivate(rapoarte, "je_sistem_info", "raportul sistemului")
-        CallPrivate(rapoarte, "je_info_disk", unitati.ToString())
-        CallPrivate(rapoarte, "je_network_info", CallFriend("SystemReports", "BuildNetworkReport"))
+        Dim rapoarte As New SettingsHolder
+        rapoarte.je_sistem_info("raportul sistemului")
+        rapoarte.je_info_disk(New DriveInventory().ToString())
+        rapoarte.je_network_info(SystemReports.BuildNetworkReport())
 
         CallPrivate(f, "actualizeaza_interfata", rapoarte)
 
-        Assert.Equal("raportul sistemului", Ctl(Of TextBox)(f, "ReportTextBox").Text)
-        Assert.Contains(Dns.GetHostName(), Ctl(Of TextBox)(f, "DetailsTextBox").Text)
-        Assert.Contains(DriveInfo.GetDrives().First(Function(u) u.IsReady).Name, Ctl(Of TextBox)(f, "SummaryTextBox").Text)
+        Assert.Equal("raportul sistemului", f.ReportTextBox.Text)
+        Assert.Contains(Dns.GetHostName(), f.DetailsTextBox.Text)
+        Assert.Contains(DriveInfo.GetDrives().First(Function(u) u.IsReady).Name, f.SummaryTextBox.Text)
     End Sub
 
     <Fact>
     Public Sub SystemInfo_Export_WritesTheThreeReportsToTheChosenFile()
         Dim f As info_sistem_form = Creeaza(Of info_sistem_form)()
-        Ctl(Of TextBox)(f, "ReportTextBox").Text = "sistem"
-        Ctl(Of TextBox)(f, "SummaryTextBox").Text = "unitati"
-        Ctl(Of TextBox)(f, "DetailsTextBox").Text = "retea"
+        f.ReportTextBox.Text = "sistem"
+        f.SummaryTextBox.Text = "unitati"
+        f.DetailsTextBox.Text = "retea"
         Dim fisier As String = Path.Combine(_root, "info.txt")
 
         Using New DialogAnswerer(DialogResult.OK, Choose(fisier))
@@ -348,9 +353,9 @@ Public Class WindowsTests
 
         Dim f As Cod_calculator_Form = Deschide(Of Cod_calculator_Form)()
 
-        Dim cod As String = Ctl(Of TextBox)(f, "cod_unic_calculator_TextBox").Text
+        Dim cod As String = f.cod_unic_calculator_TextBox.Text
         Assert.Matches("^[0-9a-f]{32}$", cod)
-        Assert.Equal(CStr(CallFriend("SystemReports", "BuildLicenseKey")), cod)
+        Assert.Equal(SystemReports.BuildLicenseKey(), cod)
     End Sub
 
     <Fact>
@@ -359,11 +364,11 @@ Public Class WindowsTests
         Settings.detinator_licenta = String.Empty
         DefaultMain().inter = "0123456789abcdef0123456789abcdef"
         Dim f As Inregistreaza_Form = Deschide(Of Inregistreaza_Form)()
-        Dim nume As TextBox = Ctl(Of TextBox)(f, "nume_TextBox")
-        Dim licenta As TextBox = Ctl(Of TextBox)(f, "licenta_TextBox")
-        Dim buton As Button = Ctl(Of Button)(f, "inregistreaza_Button")
+        Dim nume As TextBox = f.nume_TextBox
+        Dim licenta As TextBox = f.licenta_TextBox
+        Dim buton As Button = f.inregistreaza_Button
 
-        Assert.Equal("0123456789abcdef0123456789abcdef", Ctl(Of TextBox)(f, "cod_unic_calculator_TextBox").Text)
+        Assert.Equal("0123456789abcdef0123456789abcdef", f.cod_unic_calculator_TextBox.Text)
         Assert.False(licenta.Enabled)
         Assert.False(buton.Enabled)
         nume.Text = "Ion Popescu"
@@ -379,11 +384,11 @@ Public Class WindowsTests
         Settings.detinator_licenta = "PROPRIETAR"
         DefaultMain().inter = "0123456789abcdef0123456789abcdef"
         Dim f As Inregistreaza_Form = Deschide(Of Inregistreaza_Form)()
-        Ctl(Of TextBox)(f, "nume_TextBox").Text = "Ion Popescu"
-        Ctl(Of TextBox)(f, "licenta_TextBox").Text = "ffffffffffffffffffffffffffffffff"
+        f.nume_TextBox.Text = "Ion Popescu"
+        f.licenta_TextBox.Text = "ffffffffffffffffffffffffffffffff"
 
         Using d As New DialogAnswerer()
-            Ctl(Of Button)(f, "inregistreaza_Button").PerformClick()
+            f.inregistreaza_Button.PerformClick()
             Assert.Single(d.Seen)
         End Using
 
@@ -405,9 +410,9 @@ Public Class WindowsTests
             Assert.Empty(d.Seen)
         End Using
 
-        Assert.Equal("Versiune " & InfoAplicatie("Version").ToString(), Ctl(Of Label)(f, "VersionLabel").Text)
-        Assert.Equal(CStr(InfoAplicatie("ProductName")), Ctl(Of Label)(f, "AppNameLabel").Text)
-        Assert.StartsWith("{\rtf", Ctl(Of RichTextBox)(f, "LicenseRichTextBox").Rtf)
+        Assert.Equal("Versiune " & InfoAplicatie("Version").ToString(), f.VersionLabel.Text)
+        Assert.Equal(CStr(InfoAplicatie("ProductName")), f.AppNameLabel.Text)
+        Assert.StartsWith("{\rtf", f.LicenseRichTextBox.Rtf)
     End Sub
 
 #End Region
