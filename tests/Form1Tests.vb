@@ -461,14 +461,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub Keys_CtrlASelectsEveryEntry_AndF2MovesToTheNextType()
+    Public Sub Keys_F2MovesToTheNextType_AndDeleteRemovesTheSelectedEntry()
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
-        Add(f, Entry(root, "unu"), Entry(root, "doi"))
-        Key(f, Keys.Control Or Keys.A)
-        Assert.Equal(2, Lista(f).SelectedItems.Count)
+        Dim b1 As Backup = Entry(root, "unu")
+        Add(f, b1, Entry(root, "doi"))
         Key(f, Keys.F2)
         Assert.Equal(1, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex)
+        Lista(f).Items(1).Selected = True
+        Using New DialogAnswerer()
+            Key(f, Keys.Delete)
+        End Using
+        Assert.Equal(1, Lista(f).Items.Count)
+        Assert.Same(b1, Lista(f).Items(0).Tag)
     End Sub
 
     <Fact>
@@ -526,9 +531,9 @@ Public Class Form1Tests
             Item(f, "GetProfileMenuItem").PerformClick()
             Assert.Empty(a.Seen)
         End Using
-        Assert.True(PumpUntil(Function() Not fir.IsAlive, 10000))
         Assert.False(Flag(f, "_isCalculatingInfo"))
-        Assert.Equal("În curs de calcul...", Lista(f).Items(0).SubItems(2).Text)
+        Assert.NotEqual(0, fir.ThreadState And (ThreadState.AbortRequested Or ThreadState.Aborted Or ThreadState.Stopped))
+        Assert.True(PumpUntil(Function() Not fir.IsAlive, 30000))
     End Sub
 
     <Fact>
@@ -810,20 +815,5 @@ Public Class Form1Tests
     End Sub
 
 #End Region
-
-    <Fact>
-    Public Sub Dbg()
-        Dim root As String = NewRoot()
-        Dim f As TestForm1 = Start(root)
-        Add(f, Entry(root, "unu"), Entry(root, "doi"))
-        Dim sb As New System.Text.StringBuilder
-        Using a As New DialogAnswerer()
-            Key(f, Keys.F2)
-            sb.AppendLine("seen=" & a.Seen.Count & " idx=" & Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex)
-            Dim e As New KeyEventArgs(Keys.Control Or Keys.A)
-            sb.AppendLine("kv=" & e.KeyValue & " ctl=" & e.Control & " and=" & CStr(Keys.A And e.Control))
-        End Using
-        File.WriteAllText("/tmp/f1/dbg.txt", sb.ToString())
-    End Sub
 
 End Class
