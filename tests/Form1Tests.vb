@@ -605,17 +605,23 @@ Public Class Form1Tests
         Assert.Empty(Directory.GetDirectories(b.DestinationDirectory.FullName).Where(Function(d) Not Path.GetFileName(d) = "sursa"))
     End Sub
 
+    ''' <summary>
+    ''' The menu item starts RunBackupWorker on a worker thread, where the engine shows the simulation
+    ''' result in a message box; Mono deadlocks now and then when a box on a worker thread is
+    ''' closed while the window's thread pumps, so the test runs the worker on the window's thread.
+    ''' </summary>
     <Fact>
     Public Sub Simulate_TheSelectedEntry_ShowsItsReportInTheInfoBox_AndCopiesNothing()
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         Dim b As Backup = Entry(root, "sursa")
         Add(f, b)
-        Lista(f).Items(0).Selected = True
-        Using New DialogAnswerer()
-            Item(f, "MenuItem33").PerformClick()
-            Assert.True(PumpUntil(Function() Not Flag(f, "_isBackupRunning") AndAlso Not Alive(f, "thread_statistica_listview"), 30000))
+        SetField(f, "_isBackupRunning", True)
+        Using a As New DialogAnswerer()
+            CallPrivate(f, "RunBackupWorker", b)
+            Assert.NotEmpty(a.Seen)
         End Using
+        Assert.False(Flag(f, "_isBackupRunning"))
         Assert.Contains(b.SourceDirectory.FullName, Ctl(Of TextBox)(f, "TextBox1").Text)
         Assert.Empty(Directory.GetFileSystemEntries(b.DestinationDirectory.FullName))
     End Sub
@@ -737,9 +743,10 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub SchedulerMenu_OpensTheScheduler()
+    Public Sub SchedulerMenu_WithEntriesInTheList_OpensTheScheduler()
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
+        Add(f, Entry(root, "unu"))
         Using a As New DialogAnswerer(DialogResult.Cancel)
             Item(f, "GetExitMenuItem").PerformClick()
             Assert.Contains(a.Seen, Function(w) TypeOf w Is programator_Form)

@@ -17,6 +17,8 @@ Public Class SettingsTests
     Private ReadOnly _forms As New List(Of Form)
     Private ReadOnly _general As Backup.Parametrii = Form1.setari_backup_general
     Private ReadOnly _valori As New Dictionary(Of String, Object)
+    Private _main As Form1
+    Private _campuri As Object()
 
     Public Sub New()
         For Each p As System.Configuration.SettingsProperty In Settings.Properties
@@ -30,9 +32,16 @@ Public Class SettingsTests
                 If Not f.IsDisposed Then f.Dispose()
             Next
         End Using
-        Dim main As Form1 = DefaultMain()
-        If main.scrie_in_log_aplicatie IsNot Nothing Then main.scrie_in_log_aplicatie.Dispose()
-        main.scrie_in_log_aplicatie = Nothing
+        If _main IsNot Nothing Then
+            If _main.scrie_in_log_aplicatie IsNot Nothing Then _main.scrie_in_log_aplicatie.Dispose()
+            _main.scrie_in_log_aplicatie = Nothing
+            _main.cale_aplicatie = CStr(_campuri(0))
+            _main.cale_fisiere_Setari = CStr(_campuri(1))
+            _main.nume_fisier_log_aplicatie = CStr(_campuri(2))
+            _main.parola_zip_noua = CStr(_campuri(3))
+            _main.parola_ftp_noua = CStr(_campuri(4))
+            _main.vine_de_pe_adaugare_in_lista = CBool(_campuri(5))
+        End If
         Form1.setari_backup_general = _general
         For Each v As KeyValuePair(Of String, Object) In _valori
             Settings.Item(v.Key) = v.Value
@@ -62,6 +71,10 @@ Public Class SettingsTests
         Dim root As String = NewTempFolder()
         _roots.Add(root)
         Dim main As Form1 = DefaultMain()
+        If _main Is Nothing Then
+            _main = main
+            _campuri = {main.cale_aplicatie, main.cale_fisiere_Setari, main.nume_fisier_log_aplicatie, main.parola_zip_noua, main.parola_ftp_noua, main.vine_de_pe_adaugare_in_lista}
+        End If
         main.cale_aplicatie = root
         main.cale_fisiere_Setari = Path.Combine(root, "settings")
         Directory.CreateDirectory(main.cale_fisiere_Setari)
