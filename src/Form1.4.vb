@@ -85,7 +85,7 @@ Partial Public Class Form1
                 End Try
             Catch ex As Exception
                 _logSink?.Invoke("Eroare Form Loader." & _timeStamper.LongTime & " Nu se mai scriu Setarile Backupului")
-                MessageBox.Show(StringTable.LookupString(382284763) & ex.Message, StringTable.LookupString(382284567), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(Global.StringTable.LookupString(382284763) & ex.Message, Global.StringTable.LookupString(382284567), MessageBoxButtons.OK, MessageBoxIcon.Error)
                 If System.IO.File.Exists(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat")) Then
                     Try
                         System.IO.File.Delete(System.IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"))

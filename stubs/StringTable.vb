@@ -3,8 +3,12 @@
 ''' gives String.Empty. The program's own text, file names, separators and formats that rest
 ''' on it are therefore empty here (see README).
 ''' </summary>
-Public Module StringTable
-    Public Function LookupString(ByVal n As Integer) As String
-        Return String.Empty
-    End Function
-End Module
+Namespace Global
+
+    Public Module StringTable
+        Public Function LookupString(ByVal n As Integer) As String
+            Return String.Empty
+        End Function
+    End Module
+
+End Namespace

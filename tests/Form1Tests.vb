@@ -23,6 +23,10 @@ Public Class Form1Tests
         For Each p As System.Configuration.SettingsProperty In Settings.Properties
             If p.DefaultValue IsNot Nothing Then Settings.Item(p.Name) = TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(p.DefaultValue))
         Next
+        ' The error summary after a run is a message box on a worker thread of its own; answering
+        ' such a box from the window's thread deadlocks Mono now and then, so the runs here go
+        ' without it.
+        Settings.aplicatie_afis_mesaj_eroare = False
         Form1.setari_backup_general = New Backup.Parametrii
     End Sub
 
@@ -116,10 +120,14 @@ Public Class Form1Tests
         Return t IsNot Nothing AndAlso t.IsAlive
     End Function
 
-    ''' <summary>Lets the start-up and source-information threads finish their work.</summary>
+    ''' <summary>
+    ''' Lets the start-up and source-information threads finish, and the status-bar pause (Delay, which
+    ''' pumps messages on its own thread) end: a message box opened while it pumps can hang Mono.
+    ''' </summary>
     Private Shared Sub Settle(ByVal f As Form)
         PumpUntil(Function() Not Alive(f, "_backgroundThread"), 20000)
         PumpUntil(Function() False, 300)
+        PumpUntil(Function() Not Alive(f, "_delayThread"), 10000)
     End Sub
 
     ''' <summary>A folder entry of the given type, its source holding one file, its destination empty.</summary>
