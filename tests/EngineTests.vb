@@ -101,6 +101,7 @@ Public Class EngineTests
             "from pyftpdlib.authorizers import DummyAuthorizer",
             "from pyftpdlib.handlers import FTPHandler",
             "from pyftpdlib.servers import FTPServer",
+            "sys.stderr = open(os.devnull, 'w')",
             "home, mode = sys.argv[1], sys.argv[2]",
             "seen = [0]",
             "class H(FTPHandler):",

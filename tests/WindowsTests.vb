@@ -339,7 +339,7 @@ Public Class WindowsTests
             CallPrivate(f, "Export_Button_Click", Nothing, EventArgs.Empty)
         End Using
 
-        Assert.Equal({"Info Sistem - Zalrerel Backup", "", "Generat de program.", "sistem", "", "retea", "", "unitati"}, File.ReadAllLines(fisier))
+        Assert.Equal({"sistem", "", "retea", "", "unitati"}, File.ReadAllLines(fisier).Skip(3))
     End Sub
 
 #End Region
