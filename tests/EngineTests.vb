@@ -16,6 +16,7 @@ Public Class EngineTests
     Private _server As Process
 
     Public Sub New()
+        ClearSharedEvents()
         Directory.CreateDirectory(Path.Combine(_src, "sub", "gol"))
         File.WriteAllBytes(Path.Combine(_src, "a.bin"), Bytes(70000, 1))
         File.WriteAllText(Path.Combine(_src, "sub", "b.txt"), "continut b")

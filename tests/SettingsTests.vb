@@ -21,6 +21,7 @@ Public Class SettingsTests
     Private _campuri As Object()
 
     Public Sub New()
+        ClearSharedEvents()
         For Each p As System.Configuration.SettingsProperty In Settings.Properties
             _valori(p.Name) = Settings.Item(p.Name)
         Next

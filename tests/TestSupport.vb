@@ -23,6 +23,17 @@ Public Module TestSupport
         End Get
     End Property
 
+    ''' <summary>
+    ''' Drops the listeners that the windows of earlier tests left on the program's Shared events.
+    ''' </summary>
+    Public Sub ClearSharedEvents()
+        For Each t As Type In GetType(WindowsApplication1.Form1).Assembly.GetTypes()
+            For Each camp As FieldInfo In t.GetFields(BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+                If GetType([Delegate]).IsAssignableFrom(camp.FieldType) AndAlso camp.Name.EndsWith("Event") AndAlso Not camp.IsLiteral Then camp.SetValue(Nothing, Nothing)
+            Next
+        Next
+    End Sub
+
     Public Function NewTempFolder() As String
         Dim cale As String = Path.Combine(Path.GetTempPath(), "wa1-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(cale)
@@ -34,6 +45,7 @@ Public Module TestSupport
     ''' made, and InitializeApplication not yet called.
     ''' </summary>
     Public Function CreateMainForm(ByVal root As String) As TestForm1
+        ClearSharedEvents()
         Settings.aplicatie_cale_Fisier_Log = String.Empty
         Dim f As New TestForm1
         Dim aplicatie As String = Path.Combine(root, "app")

@@ -21,6 +21,7 @@ Public Class WindowsTests
     Private ReadOnly _inter As String
 
     Public Sub New()
+        ClearSharedEvents()
         For Each nume As String In SetariAtinse
             _setari(nume) = Settings(nume)
         Next
