@@ -24,12 +24,14 @@ Public Module TestSupport
     End Property
 
     ''' <summary>
-    ''' Drops the listeners that the windows of earlier tests left on the program's Shared events.
+    ''' Drops the listeners that the windows of earlier tests left on the program's Shared events and
+    ''' Shared delegate fields (such as Form1's log sink).
     ''' </summary>
     Public Sub ClearSharedEvents()
         For Each t As Type In GetType(WindowsApplication1.Form1).Assembly.GetTypes()
+            If t.Name.Contains("$") OrElse t.Name.Contains("<") Then Continue For
             For Each camp As FieldInfo In t.GetFields(BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
-                If GetType([Delegate]).IsAssignableFrom(camp.FieldType) AndAlso camp.Name.EndsWith("Event") AndAlso Not camp.IsLiteral Then camp.SetValue(Nothing, Nothing)
+                If GetType([Delegate]).IsAssignableFrom(camp.FieldType) AndAlso Not camp.IsLiteral AndAlso Not camp.IsInitOnly Then camp.SetValue(Nothing, Nothing)
             Next
         Next
     End Sub
