@@ -58,15 +58,6 @@ Public Module TestSupport
         Return f
     End Function
 
-    ''' <summary>CreateMainForm, then the start-up that runs behind the check.</summary>
-    Public Function StartMainForm(ByVal root As String) As TestForm1
-        Dim f As TestForm1 = CreateMainForm(root)
-        Using New DialogAnswerer()
-            CallPrivate(f, "InitializeApplication")
-        End Using
-        Return f
-    End Function
-
     Private Function FindMethod(ByVal t As Type, ByVal name As String, ByVal args As Object()) As MethodInfo
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
         While t IsNot Nothing
