@@ -19,7 +19,7 @@ Public Class Form1Tests
     Private ReadOnly _general As Backup.Parametrii = Form1.setari_backup_general
 
     Public Sub New()
-        ResetShared()
+        ClearSharedEvents()
         For Each p As System.Configuration.SettingsProperty In Settings.Properties
             If p.DefaultValue IsNot Nothing Then Settings.Item(p.Name) = TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(p.DefaultValue))
         Next
@@ -42,7 +42,7 @@ Public Class Form1Tests
                 End If
             Next
         End Using
-        ResetShared()
+        ClearSharedEvents()
         SetDefaultMain(Nothing)
         Form1.setari_backup_general = _general
         For Each r As String In _roots
@@ -54,19 +54,6 @@ Public Class Form1Tests
     End Sub
 
 #Region "helpers"
-
-    ''' <summary>The Shared log listeners point at a window; each test starts without them.</summary>
-    Private Shared Sub ResetShared()
-        SetField(GetType(Form1), "scrie_log_aplicatieEvent", Nothing)
-        SetField(GetType(Form1), "actiune_sistemEvent", Nothing)
-        SetField(GetType(Form1), "_logSink", Nothing)
-    End Sub
-
-    Private Shared Sub SetDefaultMain(ByVal f As Form1)
-        Dim myProject As Type = GetType(Form1).Assembly.GetType("WindowsApplication1.My.MyProject")
-        Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing, Nothing)
-        forms.GetType().GetField("m_Form1", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(forms, f)
-    End Sub
 
     Private Function NewRoot() As String
         Dim r As String = NewTempFolder()
@@ -209,24 +196,6 @@ Public Class Form1Tests
     Private Shared Sub Key(ByVal f As Form, ByVal k As Keys)
         CallPrivate(f, "OnKeyDown", New KeyEventArgs(k))
     End Sub
-
-    Private Shared Function FreePort() As Integer
-        Dim l As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = DirectCast(l.LocalEndpoint, System.Net.IPEndPoint).Port
-        l.Stop()
-        Return port
-    End Function
-
-    Private Shared Function CanConnect(ByVal port As Integer) As Boolean
-        Try
-            Using c As New System.Net.Sockets.TcpClient("127.0.0.1", port)
-                Return True
-            End Using
-        Catch
-            Return False
-        End Try
-    End Function
 
 #End Region
 

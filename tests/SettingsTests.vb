@@ -57,13 +57,6 @@ Public Class SettingsTests
 
 #Region "helpers"
 
-    ''' <summary>The default instance of the main window (My.Forms.Form1) on this thread.</summary>
-    Private Shared Function DefaultMain() As Form1
-        Dim myProject As Type = GetType(Form1).Assembly.GetType("WindowsApplication1.My.MyProject")
-        Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing, Nothing)
-        Return DirectCast(forms.GetType().GetProperty("Form1").GetValue(forms, Nothing), Form1)
-    End Function
-
     ''' <summary>
     ''' A temporary root, the main window's folders in it, and every setting back at its default
     ''' (in memory).
@@ -383,16 +376,6 @@ Public Class SettingsTests
             server.WaitForExit(5000)
         End Try
     End Sub
-
-    Private Shared Function CanConnect(ByVal port As Integer) As Boolean
-        Try
-            Using c As New TcpClient("127.0.0.1", port)
-                Return True
-            End Using
-        Catch
-            Return False
-        End Try
-    End Function
 
 #End Region
 

@@ -36,6 +36,42 @@ Public Module TestSupport
         Next
     End Sub
 
+    ''' <summary>A Shared member of the program's My.MyProject (Forms, Application …).</summary>
+    Public Function MyProjectMember(ByVal nume As String) As Object
+        Dim myProject As Type = GetType(WindowsApplication1.Form1).Assembly.GetType("WindowsApplication1.My.MyProject")
+        Return myProject.GetProperty(nume, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing, Nothing)
+    End Function
+
+    ''' <summary>The default instance of the main window (My.Forms.Form1) on this thread.</summary>
+    Public Function DefaultMain() As WindowsApplication1.Form1
+        Dim forms As Object = MyProjectMember("Forms")
+        Return DirectCast(forms.GetType().GetProperty("Form1").GetValue(forms, Nothing), WindowsApplication1.Form1)
+    End Function
+
+    ''' <summary>Makes f the default instance of the main window (Nothing drops it).</summary>
+    Public Sub SetDefaultMain(ByVal f As WindowsApplication1.Form1)
+        Dim forms As Object = MyProjectMember("Forms")
+        forms.GetType().GetField("m_Form1", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(forms, f)
+    End Sub
+
+    Public Function FreePort() As Integer
+        Dim l As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = DirectCast(l.LocalEndpoint, System.Net.IPEndPoint).Port
+        l.Stop()
+        Return port
+    End Function
+
+    Public Function CanConnect(ByVal port As Integer) As Boolean
+        Try
+            Using c As New System.Net.Sockets.TcpClient("127.0.0.1", port)
+                Return True
+            End Using
+        Catch
+            Return False
+        End Try
+    End Function
+
     Public Function NewTempFolder() As String
         Dim cale As String = Path.Combine(Path.GetTempPath(), "wa1-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(cale)

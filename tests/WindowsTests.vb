@@ -62,18 +62,6 @@ Public Class WindowsTests
 
 #Region "helpers"
 
-    Private Shared ReadOnly Program As Assembly = GetType(Form1).Assembly
-
-    Private Shared Function MyProjectMember(ByVal nume As String) As Object
-        Dim myProject As Type = Program.GetType("WindowsApplication1.My.MyProject")
-        Return myProject.GetProperty(nume, BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing, Nothing)
-    End Function
-
-    ''' <summary>The default instance of the main window (My.Forms.Form1).</summary>
-    Private Shared Function DefaultMain() As Form1
-        Dim forms As Object = MyProjectMember("Forms")
-        Return DirectCast(forms.GetType().GetProperty("Form1").GetValue(forms, Nothing), Form1)
-    End Function
 
     ''' <summary>The name the scheduler registers its task under (My.Application.Info.AssemblyName).</summary>
     Private Shared Function NumeTask() As String
