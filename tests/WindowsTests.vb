@@ -62,7 +62,6 @@ Public Class WindowsTests
 
 #Region "helpers"
 
-
     ''' <summary>The name the scheduler registers its task under (My.Application.Info.AssemblyName).</summary>
     Private Shared Function NumeTask() As String
         Return CStr(InfoAplicatie("AssemblyName"))
