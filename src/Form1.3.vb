@@ -264,14 +264,15 @@ Partial Public Class Form1
                 Case Keys.F12
                     OnStartBackupClicked(sender, e)
                 Case Keys.F2
-                    ' F2 cycles the profile 0 -> 1 -> 2 -> 3 -> 0. Any other index, such as -1
+                    ' F2 cycles through the types the list holds (0 -> 1 -> 2 -> 3 -> 0, or
+                    ' 0 -> 1 -> 2 -> 0 once the sync type is removed). Any other index, such as -1
                     ' with nothing selected, is left unchanged.
                     If GetProfileComboBox.SelectedIndex = 0 Then
                         GetProfileComboBox.SelectedIndex = 1
                     ElseIf GetProfileComboBox.SelectedIndex = 1 Then
                         GetProfileComboBox.SelectedIndex = 2
                     ElseIf GetProfileComboBox.SelectedIndex = 2 Then
-                        GetProfileComboBox.SelectedIndex = 3
+                        GetProfileComboBox.SelectedIndex = 3 Mod GetProfileComboBox.Items.Count
 
                     ElseIf GetProfileComboBox.SelectedIndex = 3 Then
                         GetProfileComboBox.SelectedIndex = 0

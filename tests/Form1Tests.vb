@@ -1,4 +1,5 @@
 Imports System.ComponentModel
+Imports System.Globalization
 Imports System.Reflection
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports System.Threading
@@ -454,6 +455,18 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Keys_F2OnTheLastType_GoesBackToTheFirst()
+        Dim root As String = NewRoot()
+        Dim f As TestForm1 = Start(root)
+        Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex = 2
+        Using a As New DialogAnswerer()
+            Key(f, Keys.F2)
+            Assert.Empty(a.Seen)
+        End Using
+        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex)
+    End Sub
+
+    <Fact>
     Public Sub Properties_OfOneEntry_TakeTheDialogsRetention_ForEveryEntryWithThatDestination()
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
@@ -546,21 +559,31 @@ Public Class Form1Tests
             Settings.adresa_mail_destinatar = "destinatar@example.ro"
             Settings.adresa_mail_expeditor = "backup@example.ro"
             Dim b As Backup = Entry(root, "sursa")
-            Add(f, b)
-            Using New DialogAnswerer()
+            Dim b2 As Backup = Entry(root, "doi")
+            b.param_backup.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows
+            b2.param_backup.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows
+            Add(f, b, b2)
+            Using a As New DialogAnswerer()
                 Ctl(Of ToolStripSplitButton)(f, "SplitButton2").PerformButtonClick()
                 WaitRun(f)
+                Assert.Empty(a.Seen)
             End Using
             Dim datat As String = Path.Combine(b.DestinationDirectory.FullName, Backup.GetDirectoryStructure())
             Assert.NotEqual(b.DestinationDirectory.FullName.TrimEnd("/"c), datat.TrimEnd("/"c))
             Assert.True(Directory.Exists(datat))
             Assert.Equal(datat, b.GetLogFile().DirectoryName)
             Assert.True(b.GetLogFile().Exists)
-            Assert.NotEqual("Neefectuat", Lista(f).Items(0).SubItems(3).Text)
+            For Each rand As ListViewItem In Lista(f).Items
+                Assert.Equal("Ok", rand.SubItems(4).Text)
+                DateTime.ParseExact(rand.SubItems(3).Text, "dd/MM/yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+            Next
+            Assert.Contains(b2.SourceDirectory.FullName, Ctl(Of TextBox)(f, "TextBox1").Text)
+            Assert.Null(GetField(GetType(Backup), "raport_final_backupEvent"))
             Assert.True(PumpUntil(Function() Directory.GetFiles(Path.Combine(cutie, "new")).Length = 1, 15000))
             Dim mesaj As String = File.ReadAllText(Directory.GetFiles(Path.Combine(cutie, "new"))(0))
             Assert.Contains("destinatar@example.ro", mesaj)
             Assert.Contains("Raportul salvarilor", mesaj)
+            Assert.DoesNotContain("Neefectuat", mesaj)
         Finally
             server.Kill()
             server.WaitForExit(5000)
