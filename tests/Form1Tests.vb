@@ -32,6 +32,10 @@ Public Class Form1Tests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In _forms
+            PumpUntil(Function() Not Alive(f, "BackupThread"), 60000)
+            Settle(f)
+        Next
         Using New DialogAnswerer(DialogResult.No)
             For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
                 If TypeOf w IsNot Form1 Then w.Close()
@@ -776,6 +780,7 @@ Public Class Form1Tests
         Dim fereastra As info_sistem_form = Application.OpenForms.OfType(Of info_sistem_form)().First()
         fereastra.Invoke(New MethodInvoker(AddressOf fereastra.Close))
         Assert.True(PumpUntil(Function() Not Application.OpenForms.OfType(Of info_sistem_form)().Any(), 10000))
+        fereastra.Dispose()
     End Sub
 
     <Fact>

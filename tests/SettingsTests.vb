@@ -18,7 +18,6 @@ Public Class SettingsTests
     Private ReadOnly _general As Backup.Parametrii = Form1.setari_backup_general
     Private ReadOnly _valori As New Dictionary(Of String, Object)
     Private _main As Form1
-    Private _campuri As Object()
 
     Public Sub New()
         ClearSharedEvents()
@@ -35,13 +34,8 @@ Public Class SettingsTests
         End Using
         If _main IsNot Nothing Then
             If _main.scrie_in_log_aplicatie IsNot Nothing Then _main.scrie_in_log_aplicatie.Dispose()
-            _main.scrie_in_log_aplicatie = Nothing
-            _main.cale_aplicatie = CStr(_campuri(0))
-            _main.cale_fisiere_Setari = CStr(_campuri(1))
-            _main.nume_fisier_log_aplicatie = CStr(_campuri(2))
-            _main.parola_zip_noua = CStr(_campuri(3))
-            _main.parola_ftp_noua = CStr(_campuri(4))
-            _main.vine_de_pe_adaugare_in_lista = CBool(_campuri(5))
+            _main.Dispose()
+            SetDefaultMain(Nothing)
         End If
         Form1.setari_backup_general = _general
         For Each v As KeyValuePair(Of String, Object) In _valori
@@ -65,10 +59,7 @@ Public Class SettingsTests
         Dim root As String = NewTempFolder()
         _roots.Add(root)
         Dim main As Form1 = DefaultMain()
-        If _main Is Nothing Then
-            _main = main
-            _campuri = {main.cale_aplicatie, main.cale_fisiere_Setari, main.nume_fisier_log_aplicatie, main.parola_zip_noua, main.parola_ftp_noua, main.vine_de_pe_adaugare_in_lista}
-        End If
+        _main = main
         main.cale_aplicatie = root
         main.cale_fisiere_Setari = Path.Combine(root, "settings")
         Directory.CreateDirectory(main.cale_fisiere_Setari)

@@ -17,6 +17,9 @@ Public Module TestSupport
         End Sub
     End Class
 
+    ''' <summary>The main windows the tests made (CreateMainForm).</summary>
+    Private ReadOnly MainWindows As New List(Of WindowsApplication1.Form1)
+
     Public ReadOnly Property Settings As WindowsApplication1.My.MySettings
         Get
             Return WindowsApplication1.My.MySettings.Default
@@ -91,6 +94,7 @@ Public Module TestSupport
         f.cale_aplicatie = aplicatie
         f.cale_fisiere_Setari = Path.Combine(root, "settings")
         Dim h As IntPtr = f.Handle
+        MainWindows.Add(f)
         Return f
     End Function
 
@@ -136,11 +140,26 @@ Public Module TestSupport
         FindField(t, name).SetValue(If(TypeOf target Is Type, Nothing, target), value)
     End Sub
 
-    ''' <summary>Runs the message loop until the condition holds or the time runs out.</summary>
+    ''' <summary>
+    ''' True while a main window's status-bar pause (Form1.Delay on its _delayThread) runs: that thread
+    ''' pumps messages itself, and Mono's X11 driver hangs or crashes now and then when the window's
+    ''' thread pumps or scrolls a text box at the same time.
+    ''' </summary>
+    Public Function Pausing() As Boolean
+        Return MainWindows.Any(Function(m)
+                                   Dim t As Thread = TryCast(GetField(m, "_delayThread"), Thread)
+                                   Return t IsNot Nothing AndAlso t.IsAlive
+                               End Function)
+    End Function
+
+    ''' <summary>
+    ''' Runs the message loop until the condition holds or the time runs out; while a main window
+    ''' pauses (Pausing) it only waits.
+    ''' </summary>
     Public Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 30000) As Boolean
         Dim sw As Stopwatch = Stopwatch.StartNew()
         While sw.ElapsedMilliseconds < timeoutMs
-            Application.DoEvents()
+            If Not Pausing() Then Application.DoEvents()
             If condition() Then Return True
             Thread.Sleep(20)
         End While
@@ -173,7 +192,8 @@ Public Module TestSupport
     ''' <summary>
     ''' While it lives, every modal window (message box or dialog) that opens on this thread is
     ''' handed to the handler, if any, and, unless the handler returns True, closed with the answer.
-    ''' The title and text of each one are kept in Seen.
+    ''' The title and text of each one are kept in Seen. At the end it disposes those that were
+    ''' closed: Mono leaves a closed modal window, message boxes included, to the finalizer.
     ''' </summary>
     Public NotInheritable Class DialogAnswerer
         Implements IDisposable
@@ -207,6 +227,10 @@ Public Module TestSupport
         Public Sub Dispose() Implements IDisposable.Dispose
             _timer.Stop()
             _timer.Dispose()
+            For Each f As Form In Seen
+                If f.InvokeRequired Then PumpUntil(Function() Not f.Visible, 5000)
+                If Not f.IsDisposed AndAlso Not f.Visible Then f.Dispose()
+            Next
         End Sub
     End Class
 

@@ -18,14 +18,14 @@ Public Class WindowsTests
     Private ReadOnly _forms As New List(Of Form)
     Private ReadOnly _root As String = NewTempFolder()
     Private ReadOnly _general As Backup.Parametrii = Form1.setari_backup_general
-    Private ReadOnly _inter As String
+    Private ReadOnly _main As Form1
 
     Public Sub New()
         ClearSharedEvents()
         For Each nume As String In SetariAtinse
             _setari(nume) = Settings(nume)
         Next
-        _inter = DefaultMain().inter
+        _main = DefaultMain()
         Form1.setari_backup_general = New Backup.Parametrii
         StergeTaskuri()
         ' A stored schedule every test starts from: manual, daily, every day, no day, no shutdown.
@@ -52,7 +52,8 @@ Public Class WindowsTests
         For Each pereche As KeyValuePair(Of String, Object) In _setari
             Settings(pereche.Key) = pereche.Value
         Next
-        DefaultMain().inter = _inter
+        _main.Dispose()
+        SetDefaultMain(Nothing)
         Form1.setari_backup_general = _general
         Try
             Directory.Delete(_root, True)
