@@ -551,10 +551,8 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim cutie As String = Path.Combine(root, "cutie")
         Dim port As Integer = FreePort()
-        Dim server As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3",
-            String.Format("-m aiosmtpd -n -l 127.0.0.1:{0} -c aiosmtpd.handlers.Mailbox ""{1}""", port, cutie)) With {.UseShellExecute = False})
+        Dim server As Process = StartMailServer(cutie, port)
         Try
-            Assert.True(PumpUntil(Function() Directory.Exists(Path.Combine(cutie, "new")) AndAlso CanConnect(port), 15000))
             Dim f As TestForm1 = Start(root)
             Settings.mail_nu_trimite = False
             Settings.mail_trimite = True
@@ -583,8 +581,7 @@ Public Class Form1Tests
             Next
             Assert.Contains(b2.SourceDirectory.FullName, Ctl(Of TextBox)(f, "TextBox1").Text)
             Assert.Null(GetField(GetType(Backup), "raport_final_backupEvent"))
-            Assert.True(PumpUntil(Function() Directory.GetFiles(Path.Combine(cutie, "new")).Length = 1, 15000))
-            Dim mesaj As String = File.ReadAllText(Directory.GetFiles(Path.Combine(cutie, "new"))(0))
+            Dim mesaj As String = ReceivedMail(cutie)
             Assert.Contains("destinatar@example.ro", mesaj)
             Assert.Contains("Raportul salvarilor", mesaj)
             Assert.DoesNotContain("Neefectuat", mesaj)

@@ -1,6 +1,4 @@
 Imports System.ComponentModel
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Reflection
 Imports WindowsApplication1
 
@@ -339,14 +337,9 @@ Public Class SettingsTests
     Public Sub TestMail_IsReceivedByTheServer()
         Dim root As String = Fresh()
         Dim cutie As String = Path.Combine(root, "cutie")
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = DirectCast(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Dim server As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3",
-            String.Format("-m aiosmtpd -n -l 127.0.0.1:{0} -c aiosmtpd.handlers.Mailbox ""{1}""", port, cutie)) With {.UseShellExecute = False})
+        Dim port As Integer = FreePort()
+        Dim server As Process = StartMailServer(cutie, port)
         Try
-            Assert.True(PumpUntil(Function() Directory.Exists(Path.Combine(cutie, "new")) AndAlso CanConnect(port), 15000))
             Dim d As Setari_Form = Open()
             Tab(d, "GetTabPage28")
             C(Of RadioButton)(d, "GetRadioButton53").Checked = True
@@ -358,8 +351,7 @@ Public Class SettingsTests
             Using New DialogAnswerer(DialogResult.OK)
                 Click(C(Of Button)(d, "GetButton50"))
             End Using
-            Assert.True(PumpUntil(Function() Directory.GetFiles(Path.Combine(cutie, "new")).Length = 1, 15000))
-            Dim mesaj As String = File.ReadAllText(Directory.GetFiles(Path.Combine(cutie, "new"))(0))
+            Dim mesaj As String = ReceivedMail(cutie)
             Assert.Contains("destinatar@example.ro", mesaj)
             Assert.Contains("backup@example.ro", mesaj)
         Finally

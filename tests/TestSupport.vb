@@ -75,6 +75,24 @@ Public Module TestSupport
         End Try
     End Function
 
+    ''' <summary>
+    ''' Starts a local SMTP server (Debian's aiosmtpd) on 127.0.0.1 and the port, which keeps what it
+    ''' receives in the mailbox folder cutie, and waits until it answers.
+    ''' </summary>
+    Public Function StartMailServer(ByVal cutie As String, ByVal port As Integer) As Process
+        Dim server As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3",
+            String.Format("-m aiosmtpd -n -l 127.0.0.1:{0} -c aiosmtpd.handlers.Mailbox ""{1}""", port, cutie)) With {.UseShellExecute = False})
+        If PumpUntil(Function() Directory.Exists(Path.Combine(cutie, "new")) AndAlso CanConnect(port), 15000) Then Return server
+        server.Kill()
+        Throw New TimeoutException("the SMTP server did not start")
+    End Function
+
+    ''' <summary>The one message that the mailbox folder cutie received, once it is there.</summary>
+    Public Function ReceivedMail(ByVal cutie As String) As String
+        Assert.True(PumpUntil(Function() Directory.GetFiles(Path.Combine(cutie, "new")).Length = 1, 15000))
+        Return File.ReadAllText(Directory.GetFiles(Path.Combine(cutie, "new"))(0))
+    End Function
+
     Public Function NewTempFolder() As String
         Dim cale As String = Path.Combine(Path.GetTempPath(), "wa1-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(cale)
