@@ -567,7 +567,7 @@ Partial Public Class Form1
                 Me.StatusLabel1.Text = Me._statusText
                 Exit Sub
             End If
-            Application.DoEvents()
+            If InvokeRequired Then Thread.Sleep(10) Else Application.DoEvents()
         Loop
         ' While auto-starting, the label is left as is at the end of the wait instead of being
         ' restored.

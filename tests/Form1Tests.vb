@@ -113,8 +113,7 @@ Public Class Form1Tests
     End Function
 
     ''' <summary>
-    ''' Lets the start-up and source-information threads finish, and the status-bar pause (Delay, which
-    ''' pumps messages on its own thread) end: a message box opened while it pumps can hang Mono.
+    ''' Lets the start-up and source-information threads finish, and the status-bar pause (Delay) end.
     ''' </summary>
     Private Shared Sub Settle(ByVal f As Form)
         PumpUntil(Function() Not Alive(f, "_backgroundThread"), 20000)
@@ -327,7 +326,7 @@ Public Class Form1Tests
         Dim dialoguri As New List(Of Object)
         Using New DialogAnswerer(DialogResult.Cancel, Pick(dialoguri, fisier, dest))
             Item(f, "MenuItem17").PerformClick()
-            PumpUntil(Function() False, 300)
+            PumpUntil(Function() False, 300, waitOutPauses:=True)
         End Using
         Assert.Equal(2, dialoguri.Count)
         Assert.IsType(Of OpenFileDialog)(dialoguri(0))

@@ -159,9 +159,9 @@ Public Module TestSupport
     End Sub
 
     ''' <summary>
-    ''' True while a main window's status-bar pause (Form1.Delay on its _delayThread) runs: that thread
-    ''' pumps messages itself, and Mono's X11 driver hangs or crashes now and then when the window's
-    ''' thread pumps or scrolls a text box at the same time.
+    ''' True while a main window's status-bar pause (Form1.Delay on its _delayThread) runs. A test that
+    ''' answers Mono's file dialog waits it out (PumpUntil's waitOutPauses): pumping through such a
+    ''' pause, its answer once hung in a message box that the dialog opened.
     ''' </summary>
     Public Function Pausing() As Boolean
         Return MainWindows.Any(Function(m)
@@ -171,13 +171,13 @@ Public Module TestSupport
     End Function
 
     ''' <summary>
-    ''' Runs the message loop until the condition holds or the time runs out; while a main window
-    ''' pauses (Pausing) it only waits.
+    ''' Runs the message loop until the condition holds or the time runs out; with waitOutPauses it
+    ''' only waits while a main window pauses (Pausing).
     ''' </summary>
-    Public Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 30000) As Boolean
+    Public Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 30000, Optional ByVal waitOutPauses As Boolean = False) As Boolean
         Dim sw As Stopwatch = Stopwatch.StartNew()
         While sw.ElapsedMilliseconds < timeoutMs
-            If Not Pausing() Then Application.DoEvents()
+            If Not (waitOutPauses AndAlso Pausing()) Then Application.DoEvents()
             If condition() Then Return True
             Thread.Sleep(20)
         End While
