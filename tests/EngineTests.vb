@@ -154,7 +154,7 @@ Public Class EngineTests
 
 #Region "Copiere"
     <Fact>
-    Public Sub CopyFolder_WindowsMode_CopiesTreeWritesLogAndStatus()
+    Public Sub CopyFolderAndFile_WindowsMode_CopiesTreeAndFileWritesLogAndStatus()
         Dim b As Backup = Job(_src, Backup.BackupType.Copiere)
         b.param_backup.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows
 
@@ -169,6 +169,12 @@ Public Class EngineTests
         Assert.Contains("Terminat cu status: Ok", log)
         Assert.Equal(Backup.tip_status.Ok, b.GetStatus)
         AssertPerformedNow(b)
+
+        Dim fisier As Backup = Job(Path.Combine(_src, "a.bin"), Backup.BackupType.Copiere)
+        fisier.param_backup.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows
+        Assert.Empty(Run(fisier))
+        Assert.Equal(File.ReadAllBytes(Path.Combine(_src, "a.bin")), File.ReadAllBytes(Path.Combine(_dest, "a.bin")))
+        Assert.Equal(Backup.tip_status.Ok, fisier.GetStatus)
     End Sub
 
     <Fact>
