@@ -136,6 +136,7 @@ Public NotInheritable Class FTP
             Else : RaiseEvent info("Conectare la " & My.Computer.Clock.LocalTime.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.GetCultureInfo("en")) & " la serverul ftp... ") : End If
             Dim ftp_serverul_meu As FtpWebRequest = WebRequest.Create(uriResult)
             ftp_serverul_meu.UsePassive = param_ftp.pasiv
+            ftp_serverul_meu.EnableSsl = param_ftp.UseSsl
             ftp_serverul_meu.Method = WebRequestMethods.Ftp.UploadFile
             ftp_serverul_meu.Credentials = New NetworkCredential(param_ftp.utilizator, Me.decriptare_noua.Decript_3DES_cu_parola_de_criptare(param_ftp.parola))
             ftp_serverul_meu.KeepAlive = False
@@ -180,8 +181,10 @@ Public NotInheritable Class FTP
                 Dim ftpReq As FtpWebRequest
                 ftpReq = WebRequest.Create(fisier_vechi)
                 ftpReq.Credentials = New NetworkCredential(param_ftp.utilizator, decriptare_noua.Decript_3DES_cu_parola_de_criptare(param_ftp.parola))
+                ftpReq.EnableSsl = param_ftp.UseSsl
                 ftpReq.Method = WebRequestMethods.Ftp.DeleteFile
                 Dim ftpResp As FtpWebResponse = ftpReq.GetResponse()
+                ftpResp.Close()
             Catch e As Exception
                 RaiseEvent erori("Problema in timpul Stergere-ului: " & e.Message)
             End Try
@@ -191,29 +194,32 @@ Public NotInheritable Class FTP
     ''' Metoda genereaza un nou stream de date din file-ul local ,in vederea calculului sumei de dispersie
     ''' </summary>
     Private Function scoate_din_file_crc32(ByVal calea_sursa As String) As Int32
-        Dim reader_stream_sursa_local As New FileStream(calea_sursa, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
-        ' The checksum covers the whole local file, read in 8192-byte blocks.
-        Return Me.scoate_crc32.ComputeChecksum(reader_stream_sursa_local)
+        Using reader_stream_sursa_local As New FileStream(calea_sursa, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
+            ' The checksum covers the whole local file, read in 8192-byte blocks.
+            Return Me.scoate_crc32.ComputeChecksum(reader_stream_sursa_local)
+        End Using
     End Function
     ''' <summary>
     ''' Metoda genereaza un nou stream de date din file-ul arhiva in vederea calculului sumei de dispersie
     ''' </summary>
     Public Sub VerifyUploadedFile(ByVal param_ftp As Parametrii)
-        Dim response_ftp As FtpWebResponse
+        Dim response_ftp As FtpWebResponse = Nothing
         Dim request_ftp As FtpWebRequest
-        Dim fisier_sters As FtpWebResponse
+        Dim fisier_sters As FtpWebResponse = Nothing
         Dim fisierul_sters As FtpWebRequest
         Try
             ' If the upload never built the remote address, this request fails and the handler
             ' below reports size 0.
             request_ftp = WebRequest.Create(adresa_fisier_ftp)
             request_ftp.Credentials = New NetworkCredential(param_ftp.utilizator, decriptare_noua.Decript_3DES_cu_parola_de_criptare(param_ftp.parola))
+            request_ftp.EnableSsl = param_ftp.UseSsl
             request_ftp.Method = WebRequestMethods.Ftp.GetFileSize
             response_ftp = request_ftp.GetResponse()
             RaiseEvent info(My.Computer.Clock.LocalTime.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.GetCultureInfo("en")) & " Dimensiunea arhivei pe server este de: " & response_ftp.ContentLength)
             If param_ftp.VerifyCrc32 Then
                 fisierul_sters = WebRequest.Create(adresa_fisier_ftp)
                 fisierul_sters.Credentials = New NetworkCredential(param_ftp.utilizator, decriptare_noua.Decript_3DES_cu_parola_de_criptare(param_ftp.parola))
+                fisierul_sters.EnableSsl = param_ftp.UseSsl
                 fisierul_sters.Method = WebRequestMethods.Ftp.DownloadFile
                 fisierul_sters.Timeout = param_ftp.timeout * 1000
                 fisier_sters = fisierul_sters.GetResponse()
@@ -240,7 +246,9 @@ Public NotInheritable Class FTP
             RaiseEvent dimensiune_arhiva_pe_server_ftp(0)
             RaiseEvent erori(My.Computer.Clock.LocalTime.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.GetCultureInfo("en")) & " Problema la verificarea fisierului pe serverul ftp: " & ex.Message)
         Finally
-
+            ' Closing each response also closes its stream and frees its connection.
+            If fisier_sters IsNot Nothing Then fisier_sters.Close()
+            If response_ftp IsNot Nothing Then response_ftp.Close()
         End Try
     End Sub
 #End Region

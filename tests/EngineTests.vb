@@ -337,6 +337,27 @@ Public Class EngineTests
         Assert.Contains("Atentie: Crc32 ul intre fisierul sursa copiat in ftp si arhiva sterse de pe server nu coincid", log)
         Assert.Contains("Terminat cu status sursa backup:Ok  Terminat cu status upload:Eroare", log)
     End Sub
+
+    <Fact>
+    Public Sub Ftp_WithSsl_SendsNothingToAServerWithoutTls()
+        Dim b As Backup = FtpJob(StartFtp("normal"), True)
+        b.param_backup.parametrii_ftp.UseSsl = True
+
+        Run(b)
+
+        Assert.Equal(Backup.tip_status.Eroare, b.GetFtpUploadStatus)
+        Assert.Empty(Directory.GetFiles(Path.Combine(_root, "ftp")))
+    End Sub
+
+    <Fact>
+    Public Sub Ftp_WithCrc_LeavesTheLocalArchiveFreeAfterTheUpload()
+        Dim b As Backup = FtpJob(StartFtp("normal"), True)
+
+        Run(b)
+
+        Assert.Equal(Backup.tip_status.Ok, b.GetFtpUploadStatus)
+        File.Open(Path.Combine(_dest, "sursa.zip"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
+    End Sub
 #End Region
 
 #Region "Simulare, programe, retentie, lista"
