@@ -61,12 +61,9 @@ Public NotInheritable Class ZIP
                     End If
                     copiere_stream.SetTotalSize(param_zip.info_sursa.dimensiune)
 
-                    stream_destinatie = New ZipOutputStream(File.Create(_fisier_destinatie.FullName))
-                    ConfigureStream(_sursa.FullName, parametri)
 
-
-                    ' The free-space check runs after the archive file has been created. If it
-                    ' fails, that archive is still finished and closed in Finally.
+                    ' The free-space and VSS checks run before the archive file is created, so a
+                    ' refused run leaves no archive behind.
                     If New DriveInfo(director_destinatie.Root.ToString).AvailableFreeSpace > param_zip.marja_spatiu_liber_pe_disc Then
                         If utilizare_vss = True Then
                             ' VSS is used only on a fixed drive whose format matches the expected
@@ -90,6 +87,8 @@ Public NotInheritable Class ZIP
                         Else
                             poate_fi_folosit_vss = False
                         End If
+                        stream_destinatie = New ZipOutputStream(File.Create(_fisier_destinatie.FullName))
+                        ConfigureStream(_sursa.FullName, parametri)
                         ArchiveDirectory(_sursa.FullName)
 
                     Else
@@ -116,6 +115,7 @@ Public NotInheritable Class ZIP
         Catch exep As Exception
             ' The Romanian message also includes the source and the stack trace. For any language
             ' other than Ro or En, nothing is raised.
+            exceptii.SetFatalError(True)
             If limba.GetCurrentLanguage = limba.limbi_disponibile.Ro Then
                 RaiseEvent erori(StringTable.LookupString(382207104) & exep.Message & exep.Source & exep.StackTrace & StringTable.LookupString(382335595))
             ElseIf limba.GetCurrentLanguage = limba.limbi_disponibile.En Then
@@ -127,10 +127,13 @@ Public NotInheritable Class ZIP
             ' Finish must come before Close, so the zip central directory is written and the
             ' archive can be opened.
             If stream_destinatie IsNot Nothing Then
-                stream_destinatie.Finish()
-                stream_destinatie.Close()
-                stream_destinatie.Dispose()
-                stream_destinatie = Nothing
+                Try
+                    stream_destinatie.Finish()
+                Finally
+                    stream_destinatie.Close()
+                    stream_destinatie.Dispose()
+                    stream_destinatie = Nothing
+                End Try
             End If
             ' The snapshot is released before ReleaseResources sets vss to Nothing. Reversing this
             ' order would leave the snapshot mounted.
@@ -177,9 +180,6 @@ Public NotInheritable Class ZIP
                     End If
                     copiere_stream.SetTotalSize(param_zip.info_sursa.dimensiune)
 
-                    stream_destinatie = New ZipOutputStream(File.Create(_fisier_destinatie.FullName))
-                    ConfigureStream(_fisier_sursa.FullName, parametri)
-
                     If New DriveInfo(director_destinatie.Root.ToString).AvailableFreeSpace > param_zip.marja_spatiu_liber_pe_disc Then
                         If utilizare_vss = True Then
                             If New DriveInfo(_fisier_sursa.Directory.Root.ToString).DriveType = DriveType.Fixed And New DriveInfo(_fisier_sursa.Directory.Root.ToString).DriveFormat.ToUpper = StringTable.LookupString(382333506) And vss.IsVssAvailable = True Then
@@ -195,6 +195,8 @@ Public NotInheritable Class ZIP
                         Else
                             poate_fi_folosit_vss = False
                         End If
+                        stream_destinatie = New ZipOutputStream(File.Create(_fisier_destinatie.FullName))
+                        ConfigureStream(_fisier_sursa.FullName, parametri)
                         ' Here doar_vss decides whether the file is read directly or only through
                         ' the snapshot. numai_vss is not set by this constructor, so an in-use
                         ' file still falls back to VSS.
@@ -232,6 +234,7 @@ Public NotInheritable Class ZIP
             RaiseEvent atentionari(directoare.exceptii.mesaje.FormatPairMessage(Path.Combine(_destinatie.FullName, _fisier_sursa.FullName.Substring(_fisier_sursa.FullName.IndexOf(StringTable.LookupString(382281184)) + 1)), exep.Message))
 
         Catch exep As Exception
+            exceptii.SetFatalError(True)
             If limba.GetCurrentLanguage = limba.limbi_disponibile.Ro Then
                 RaiseEvent erori(StringTable.LookupString(382207056) & exep.Message & StringTable.LookupString(382335595))
             ElseIf limba.GetCurrentLanguage = limba.limbi_disponibile.En Then
@@ -243,10 +246,13 @@ Public NotInheritable Class ZIP
             ' In VSS-only mode, the success count is set back to zero once the run ends.
             If doar_vss = True Then nr_fisiere_succes_vss = 0
             If stream_destinatie IsNot Nothing Then
-                stream_destinatie.Finish()
-                stream_destinatie.Close()
-                stream_destinatie.Dispose()
-                stream_destinatie = Nothing
+                Try
+                    stream_destinatie.Finish()
+                Finally
+                    stream_destinatie.Close()
+                    stream_destinatie.Dispose()
+                    stream_destinatie = Nothing
+                End Try
             End If
             vss.ReleaseSnapshot()
             ReleaseResources()
