@@ -1021,7 +1021,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                                             ElseIf Not Me.zip_nou.exceptii.eroare_fisier_sursa_nu_exista = 0 Or
                                                    Not Me.zip_nou.exceptii.eroare_cale_sursa_prea_lunga = 0 Or
                                                    Not Me.zip_nou.exceptii.eroare_calea_destinatie_sursa_invalida = 0 Or
-                                                   Not Me.zip_nou.exceptii.eroare_cale_destinatie_prea_lunga = 0 Then
+                                                   Not Me.zip_nou.exceptii.eroare_cale_destinatie_prea_lunga = 0 Or Not Me.zip_nou.nr_fisiere_fail_vss = 0 Then
 
                                                 Me.SetStatus(Backup.tip_status.Atentionari)
                                             End If
@@ -1401,17 +1401,26 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
         Catch ex As PathTooLongException
             ' PathTooLongException derives from IOException, so this Catch has to stay above the
             ' IOException Catch. If it were moved below, it would never be reached, and paths that
-            ' are too long would end the run silently, like any other I/O error.
+            ' are too long would end the run without this message, like any other I/O error.
             MessageBox.Show("Acesta nu a putut fi salvat, deoarece unul dintre numele de fisiere/cai, este prea lung. Mesaj eroare: " & ex.Message, "Eroare backup!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.SetStatus(Backup.tip_status.Eroare)
+            Me.SetPerformedDate(My.Computer.Clock.LocalTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.GetCultureInfo("en-US")))
 
         Catch ex As IOException
+            ' Other IOExceptions, such as a log that cannot be opened, end the run in Eroare with
+            ' its date set, and raport_final_backup carries the exception's message.
+            Me.SetStatus(Backup.tip_status.Eroare)
+            Me.SetFtpUploadStatus(Backup.tip_status.Eroare)
+            Me.SetPerformedDate(My.Computer.Clock.LocalTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.GetCultureInfo("en-US")))
+            RaiseEvent raport_final_backup(ex.Message)
 
         Catch ex As Exception
-            ' Other IOExceptions and thread aborts end the run here without any message. The
-            ' status keeps whatever value it had when the exception was raised, and
-            ' raport_final_backup is not raised. A ThreadAbortException is raised again by the
+            ' Thread aborts end the run without any message; the status keeps whatever value it
+            ' had when the exception was raised. A ThreadAbortException is raised again by the
             ' runtime at the end of its empty Catch, and the Finally below still runs.
             MessageBox.Show(ex.Message & vbCrLf & ex.StackTrace, "Eroare backup!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.SetStatus(Backup.tip_status.Eroare)
+            Me.SetPerformedDate(My.Computer.Clock.LocalTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.GetCultureInfo("en-US")))
 
         Finally
 
@@ -1525,12 +1534,16 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
             End If
             Exit Sub
 
+        Catch ex As System.Threading.ThreadAbortException
+
         Catch ex As Exception
+            RaiseEvent raport_final_simulare(log_simulare.Append(ex.Message).ToString)
+            log_simulare.Remove(0, log_simulare.Length)
 
         Finally
             ' Removal passes new delegate instances. Delegates with the same target and method
             ' compare equal, and that equality is what matches them to the handlers added at the
-            ' start. Exceptions in the simulation are swallowed, but the handlers are still
+            ' start. An exception in the simulation is reported, and the handlers are still
             ' removed.
             Simulare.RemoveWarningHandler(New Simulare.WarningHandler(AddressOf Me.AfiseazaMesajeSimulare))
             Simulare.RemoveErrorHandler(New Simulare.ErrorHandler(AddressOf Me.AfiseazaMesajeSimulare))

@@ -219,6 +219,28 @@ Public Class EngineTests
         Assert.Equal(Backup.tip_status.Eroare, b.GetStatus)
         AssertPerformedNow(b)
     End Sub
+
+    <Fact>
+    Public Sub Copy_WhoseLogFolderIsMissing_EndsInErrorWithItsDateAndReport()
+        Dim raport As String = Nothing
+        Dim h As New Backup.BackupReportHandler(Sub(t) raport = t)
+        Dim b As Backup = Job(Path.Combine(_src, "a.bin"), Backup.BackupType.Copiere)
+        Backup.SetDirectoryStructure("lipsa")
+        Backup.SubscribeFinalBackupReport(h)
+        Try
+            Using answerer As New DialogAnswerer()
+                b.RunBackup()
+                Assert.Empty(answerer.Seen)
+            End Using
+        Finally
+            Backup.UnsubscribeFinalBackupReport(h)
+            Backup.SetDirectoryStructure(String.Empty)
+        End Try
+
+        Assert.Equal(Backup.tip_status.Eroare, b.GetStatus)
+        AssertPerformedNow(b)
+        Assert.NotNull(raport)
+    End Sub
 #End Region
 
 #Region "Zip"
