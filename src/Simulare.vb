@@ -75,9 +75,9 @@ Public NotInheritable Class Simulare
 
         Try
             copiereDirectoare(directorSursa.FullName, directorDestinatie.FullName)
-            ' Success needs all five counters at zero. Missing files or folders are only warned
+            ' Success needs all six counters at zero. Missing files or folders are only warned
             ' about and never block it.
-            If exceptii.GetFileInUseCount() = 0 And exceptii.GetPathTooLongFileCount() = 0 And exceptii.GetPathTooLongDirectoryCount() = 0 And exceptii.GetUnauthorizedFileCount() = 0 And exceptii.GetUnauthorizedDirectoryCount() = 0 Then
+            If exceptii.GetFileInUseCount() = 0 And exceptii.GetPathTooLongFileCount() = 0 And exceptii.GetPathTooLongDirectoryCount() = 0 And exceptii.GetUnauthorizedFileCount() = 0 And exceptii.GetUnauthorizedDirectoryCount() = 0 And exceptii.GetGeneralExceptionCount() = 0 Then
                 RaiseEvent info("Actiunea de simulare pentru directorul: " + directorSursa.FullName + " a fost executata cu succes!" & vbNewLine & "Nu au fost gasite erori", StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information, True)
             Else
                 RaiseEvent info(StringTable.LookupString(382206577) & directorSursa.FullName & StringTable.LookupString(382206905) & exceptii.GetFileInUseCount().ToString & StringTable.LookupString(382206962) & exceptii.GetPathTooLongDirectoryCount() & StringTable.LookupString(382206755) & exceptii.GetPathTooLongFileCount() & StringTable.LookupString(382206807) & exceptii.GetUnauthorizedDirectoryCount() & StringTable.LookupString(382213248) & exceptii.GetUnauthorizedFileCount(), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, False)
@@ -133,7 +133,9 @@ Public NotInheritable Class Simulare
             exceptii.SetUnauthorizedDirectoryCount(exceptii.GetUnauthorizedDirectoryCount() + 1)
             RaiseEvent atentionari(directoare.exceptii.mesaje.FormatSimpleMessage(ex.Message))
         Catch ex As Exception
-            ' Languages other than Ro and En raise no error event.
+            ' Any other failure, an I/O error included, is counted, so the preview does not report
+            ' success. Languages other than Ro and En raise no error event.
+            exceptii.SetGeneralExceptionCount(exceptii.GetGeneralExceptionCount() + 1)
             If limba.GetCurrentLanguage() = limba.limbi_disponibile.Ro Then
                 RaiseEvent erori("EROARE CRITICA!" & vbNewLine & "Copiere A esuat!" & vbNewLine & ex.Message)
             ElseIf limba.GetCurrentLanguage() = limba.limbi_disponibile.En Then
