@@ -134,9 +134,9 @@ Imports System.IO
                 End If
 
                 Try
-                    ' Runs before the simulation exit, so the destination copy of this file is
-                    ' removed even in simulation whenever the source has none.
-                    If Not File.Exists(Path.Combine(sursa.FullName, StringTable.LookupString(382290483))) Then
+                    ' Outside simulation, the destination copy of this file is removed whenever
+                    ' the source has none; a simulation deletes nothing.
+                    If Not File.Exists(Path.Combine(sursa.FullName, StringTable.LookupString(382290483))) And param_sinc.simulare = False Then
                         File.Delete(Path.Combine(destinatie.FullName, StringTable.LookupString(382290483)))
                     End If
 

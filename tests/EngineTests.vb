@@ -409,6 +409,21 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub Simulation_OfASync_TriesToDeleteNothing()
+        Dim p As New Sincronizare.Parametrii
+        p.guid_sursa = Guid.NewGuid().ToString()
+        p.guid_destinatie = Guid.NewGuid().ToString()
+        p.simulare = True
+
+        ' The marker file's name is a hidden string, empty here, so a delete would aim at the
+        ' destination folder itself and be counted as an exception.
+        Dim s As New Sincronizare(New DirectoryInfo(_src), New DirectoryInfo(_dest), p, False)
+
+        Assert.Equal(0, s.numarator_operatii.nr_exceptii_generale)
+        Assert.True(Directory.Exists(_dest))
+    End Sub
+
+    <Fact>
     Public Sub Programs_RunBeforeAndAfterTheJob()
         Dim marcaj As String = Path.Combine(_root, "marcaj.txt")
         Dim inainte As String = Path.Combine(_root, "inainte.sh")
