@@ -240,15 +240,25 @@ Imports ICSharpCode.SharpZipLib
                 ' reported there and the loop goes on with its siblings.
                 DeleteDirectoryRecursive(director)
             Next
+            ' A file that cannot be deleted does not stop the loop: the first such failure is kept
+            ' and reported below, once for this folder, after the other files are deleted.
+            Dim eroare_fisier As Exception = Nothing
             For Each fisier In Directory.GetFiles(cale)
                 Dim infoFil As New FileInfo(fisier)
                 ' The file may have gone since the listing was taken; files that no longer exist
                 ' are skipped without an error.
                 If infoFil.Exists Then
-                    File.Delete(fisier)
+                    Try
+                        File.Delete(fisier)
+                    Catch ex4 As Exception
+                        If eroare_fisier Is Nothing Then eroare_fisier = ex4
+                    End Try
                 End If
             Next
-            Directory.Delete(cale)
+            If eroare_fisier IsNot Nothing Then Throw eroare_fisier
+            ' A subfolder left behind was already reported by its own call, so this folder, no
+            ' longer empty, is then kept without a second report.
+            If Directory.GetFileSystemEntries(cale).Length = 0 Then Directory.Delete(cale)
         Catch ex2 As ThreadAbortException
             'Nimic
         Catch ex8 As FileNotFoundException

@@ -468,6 +468,29 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub Retention_AFileThatCannotBeDeletedDoesNotKeepTheOthersOfItsFolder()
+        Dim vechi As String = Path.Combine(_dest, "vechi")
+        Directory.CreateDirectory(vechi)
+        For i As Integer = 1 To 4
+            File.WriteAllText(Path.Combine(vechi, "f" & i.ToString & ".txt"), "x")
+        Next
+        ' The first file of the listing cannot be deleted, so the deletion meets it first. Mono
+        ' deletes a file held open or read-only; Linux refuses to delete an immutable one.
+        Dim blocat As String = Directory.GetFiles(vechi)(0)
+        Process.Start("chattr", "+i """ & blocat & """").WaitForExit()
+
+        Dim sterg As New directoare()
+        Try
+            sterg.DeleteDirectoryRecursive(vechi)
+        Finally
+            Process.Start("chattr", "-i """ & blocat & """").WaitForExit()
+        End Try
+
+        Assert.Equal({blocat}, Directory.GetFiles(vechi))
+        Assert.Equal(1, sterg.excep.GetUnauthorizedDirectoryCount())
+    End Sub
+
+    <Fact>
     Public Sub List_WithARunJobAndAMappedDrive_SavesAndLoads()
         Dim b As Backup = Job(Path.Combine(_src, "a.bin"), Backup.BackupType.Copiere)
         Dim unitate As New Backup.unitatate_retea
