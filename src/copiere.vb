@@ -687,7 +687,7 @@ Public NotInheritable Class Copiere
                 Return False
             End Try
         End Function
-        Private Sub VSS_Backup_Restore_eveniment_schimbare_stare_copiere(ByVal TotalFileSize As Long, ByVal TotalBytesTransferred As Long, ByVal StreamSize As Long, ByVal StreamBytesTransferred As Long, ByVal dwStreamNumber As Integer, ByVal dwCallbackReason As Integer, ByVal hSourceFile As Integer, ByVal hDestinationFile As Integer, ByVal lpData As Integer)
+        Private Function VSS_Backup_Restore_eveniment_schimbare_stare_copiere(ByVal TotalFileSize As Long, ByVal TotalBytesTransferred As Long, ByVal StreamSize As Long, ByVal StreamBytesTransferred As Long, ByVal dwStreamNumber As Integer, ByVal dwCallbackReason As Integer, ByVal hSourceFile As Integer, ByVal hDestinationFile As Integer, ByVal lpData As Integer) As Integer
             If dimensiune_totala <> 0 Then
                 ' Percent is bytes from earlier files plus bytes of the current file, over the
                 ' total. Example: 30,000,000 done, 5,000,000 of the current file, total 50,000,000
@@ -696,7 +696,9 @@ Public NotInheritable Class Copiere
                 param_progressbar_vss.procent = Convert.ToInt32(((Me.GetBytesTransferred + TotalBytesTransferred)) / dimensiune_totala * 100)
                 RaiseEvent procent_progressbar_vss(Me, param_progressbar_vss)
             End If
-        End Sub
+            ' CopyFileEx goes on copying only when the progress routine returns PROGRESS_CONTINUE (0).
+            Return 0
+        End Function
         ''' <summary>
         ''' The steps follow the VSS order: initialize, set backup state, gather writer metadata,
         ''' start set, add volume, prepare, snapshot, read properties. Each async step is awaited
@@ -711,8 +713,7 @@ Public NotInheritable Class Copiere
 
                 'Load VSS Managed wrapper assembly
                 Dim oWMI As Alphaleonis.Win32.Vss.IVssImplementation = Alphaleonis.Win32.Vss.VssUtils.LoadImplementation()
-                ' The mounted flag is set before components exist. The Catch clears it only if
-                ' AbortBackup succeeds.
+                ' The mounted flag is set before components exist. The Catch clears it.
                 SetVssMounted(True)
                 'Create VSS Class 
                 oVSS = oWMI.CreateVssBackupComponents()
@@ -739,25 +740,27 @@ Public NotInheritable Class Copiere
                 If limba.GetCurrentLanguage = limba.limbi_disponibile.Ro Then
                     RaiseEvent erori(StringTable.LookupString(382334893) & ex.Message + StringTable.LookupString(382335595))
                 End If
-                ' If AbortBackup throws, IsVssMounted and HasMountError keep whatever they held.
+                ' The flags are set first, so they hold even if AbortBackup throws.
                 Try
-                    'sters saved copy
-                    oVSS.AbortBackup()
                     SetVssMounted(False)
                     SetMountError(True)
+                    'sters saved copy
+                    oVSS.AbortBackup()
+                    oVSS.Dispose()
                 Catch ex_dez As Exception
                     RaiseEvent info(StringTable.LookupString(382332931) & ex_dez.Message)
                 End Try
             End Try
         End Sub
         Public Sub ReleaseSnapshot()
-            ' After a mount error nothing is deleted here. IsVssMounted is not reset and oVSS is
-            ' not set to Nothing.
+            ' After a mount error nothing is deleted here. After a release oVSS is Nothing, so a
+            ' second call does nothing.
             If oVSS IsNot Nothing And HasMountError() = False Then
                 Try
                     'sters snapshot
                     oVSS.DeleteSnapshotSet(gSnapshotSet, True)
                     oVSS.Dispose()
+                    oVSS = Nothing
                     RaiseEvent info(StringTable.LookupString(382281192) + Now.ToLongTimeString + StringTable.LookupString(382332973))
                 Catch ex As Exception
                     If limba.GetCurrentLanguage = limba.limbi_disponibile.Ro Then
@@ -825,7 +828,7 @@ Public NotInheritable Class Copiere
         Public Delegate Sub VssWarningHandler(ByVal mesaj As String)
         Public Delegate Sub VssMountHandler(ByVal montat As Boolean)
         Public Delegate Sub VssProgressHandler(ByVal sender As Object, ByVal e As streamuri.ProgressBar_EventArgs)
-        Friend Delegate Sub VssCopyProgressCallback(ByVal TotalFileSize As Long, ByVal TotalBytesTransferred As Long, ByVal StreamSize As Long, ByVal StreamBytesTransferred As Long, ByVal dwStreamNumber As Integer, ByVal dwCallbackReason As Integer, ByVal hSourceFile As Integer, ByVal hDestinationFile As Integer, ByVal lpData As Integer)
+        Friend Delegate Function VssCopyProgressCallback(ByVal TotalFileSize As Long, ByVal TotalBytesTransferred As Long, ByVal StreamSize As Long, ByVal StreamBytesTransferred As Long, ByVal dwStreamNumber As Integer, ByVal dwCallbackReason As Integer, ByVal hSourceFile As Integer, ByVal hDestinationFile As Integer, ByVal lpData As Integer) As Integer
     End Class
     Public Delegate Sub ErrorHandler(ByVal mesaj As String)
     Public Delegate Sub WarningHandler(ByVal mesaj As String)
