@@ -91,6 +91,7 @@ Partial Public Class Form1
                             End If
                             item.Checked = True
                         Else
+                            backup_config.SetCurrentItem(item.Index)
                             _logSink?.Invoke("Nu exista:" + backup_config.SourceDirectory.FullName +
                                                           " Destinatie: " + backup_config.DestinationDirectory.FullName + " Tip: " + backup_config.GetBackupType().ToString + " Destination empty?:")
                             backup_config.SetLogFile(Nothing)
@@ -145,6 +146,7 @@ Partial Public Class Form1
                                 item.ForeColor = Color.Black
                             End If
                         Else
+                            backup_config.SetCurrentItem(item.Index)
                             _logSink?.Invoke("Nu exista:" + backup_config.SourceFile.FullName +
                                                           " Destinatie: " + backup_config.DestinationDirectory.FullName + " Tip: " + backup_config.GetBackupType().ToString + " Destination empty?:")
                             backup_config.SetLogFile(Nothing)

@@ -605,6 +605,27 @@ Public Class Form1Tests
         Assert.Empty(Directory.GetDirectories(b.DestinationDirectory.FullName).Where(Function(d) Not Path.GetFileName(d) = "sursa"))
     End Sub
 
+    <Fact>
+    Public Sub PlainCopy_AnEntryWhoseSourceIsMissing_ShowsTheErrorOnItsOwnRow()
+        Dim root As String = NewRoot()
+        Dim f As TestForm1 = Start(root)
+        Dim b2 As Backup = Entry(root, "doi")
+        Dim b3 As Backup = Entry(root, "trei")
+        b3.param_backup.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows
+        Add(f, Entry(root, "unu"), b2, b3)
+        Lista(f).Items(0).Selected = True
+        Using New DialogAnswerer()
+            Item(f, "ToolButton1").PerformClick()
+        End Using
+        Directory.Delete(b2.SourceDirectory.FullName, True)
+        Using New DialogAnswerer()
+            Item(f, "MenuItem26").PerformClick()
+            WaitRun(f)
+        End Using
+        Assert.Equal("Eroare", Lista(f).Items(0).SubItems(4).Text)
+        Assert.Equal("Ok", Lista(f).Items(1).SubItems(4).Text)
+    End Sub
+
     ''' <summary>
     ''' The menu item starts RunBackupWorker on a worker thread, where the engine shows the simulation
     ''' result in a message box; Mono deadlocks now and then when a box on a worker thread is
