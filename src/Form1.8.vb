@@ -107,6 +107,9 @@ Partial Public Class Form1
                 ' MessageBox.Show blocks this worker thread, so the remaining jobs wait until the
                 ' box is closed.
                 MessageBox.Show(StringTable.LookupString(382294969) & ex.Message, StringTable.LookupString(382274985), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                serializare.SetStatus(Backup.tip_status.Eroare)
+                If serializare.GetBackupType() = Backup.BackupType.FTP Then serializare.SetFtpUploadStatus(Backup.tip_status.Eroare)
+                serializare.SetPerformedDate(My.Computer.Clock.LocalTime.ToString("g", CultureInfo.GetCultureInfo("ro-RO")))
             Finally
                 ' UpdateBackupRow sets this back to True once the row is drawn.
                 _backupFinished = False
@@ -182,10 +185,11 @@ Partial Public Class Form1
 
                 ' A folder is kept out of cleanup when any job in the second list with the same
                 ' destination ended in error. Sync jobs are the exception: their errors do not
-                ' block deletion, so old backups survive a failed copy, zip or FTP run.
+                ' block deletion, so old backups survive a failed copy, zip or FTP run. An FTP
+                ' job also ends in error by its upload status alone.
                 For Each backup_automat_executat As Backup In DirectCast(lista_primita(1), List(Of Backup))
                     If old_bck.DestinationDirectory.FullName = backup_automat_executat.DestinationDirectory.FullName Then
-                        If backup_automat_executat.GetStatus() = Backup.tip_status.Eroare And Not backup_automat_executat.GetBackupType() = Backup.BackupType.Sincronizare Then
+                        If (backup_automat_executat.GetStatus() = Backup.tip_status.Eroare Or (backup_automat_executat.GetFtpUploadStatus() = Backup.tip_status.Eroare And backup_automat_executat.GetBackupType() = Backup.BackupType.FTP)) And Not backup_automat_executat.GetBackupType() = Backup.BackupType.Sincronizare Then
                             If Not _logSink Is Nothing Then _logSink("Nu voi sterge directorul " & old_bck.DestinationDirectory.FullName & ", pentru ca am avut erori.")
                             da_drumul_la_toti_backupurile_automate = False
                             Exit For
@@ -433,6 +437,8 @@ Partial Public Class Form1
                         client_smtp.Credentials = New NetworkCredential(My.Settings.utilizator_mail, decriptor.Decrypt(My.Settings.parola_mail))
                     End If
                     client_smtp.Send(mesaj)
+                    mesaj.Dispose()
+                    client_smtp.Dispose()
                     If Not _logSink Is Nothing Then _logSink(StringTable.LookupString(382293819) & _currentRecipient.Trim())
                     _statusText = StringTable.LookupString(382293885)
                 End If
@@ -456,6 +462,8 @@ Partial Public Class Form1
             _statusText = "Am terminat tot!"
             Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), _statusText, 3)
             _hasPendingWork = False
+            If mesaj IsNot Nothing Then mesaj.Dispose()
+            If client_smtp IsNot Nothing Then client_smtp.Dispose()
         End Try
     End Sub
 

@@ -626,6 +626,28 @@ Public Class Form1Tests
         Assert.Equal("Ok", Lista(f).Items(1).SubItems(4).Text)
     End Sub
 
+    <Fact>
+    Public Sub PlainCopy_AnFtpJobWhoseUploadFails_KeepsItsOldBackups()
+        Dim root As String = NewRoot()
+        Dim f As TestForm1 = Start(root)
+        Dim b As Backup = Entry(root, "sursa", Backup.BackupType.FTP)
+        b.param_backup.sterge_automat = True
+        With b.param_backup.parametrii_ftp
+            .server_ftp = "127.0.0.1:" & FreePort().ToString
+            .utilizator = "u"
+            .parola = New Decryptor().cr("p")
+            .reincerca_upload = False
+        End With
+        Call New ICSharpCode.SharpZipLib.Zip.FastZip().CreateZip(Path.Combine(b.DestinationDirectory.FullName, "sursa.zip"), b.SourceDirectory.FullName, True, Nothing)
+        Add(f, b)
+        Using New DialogAnswerer()
+            Item(f, "MenuItem26").PerformClick()
+            WaitRun(f)
+        End Using
+        Assert.Equal(Backup.tip_status.Eroare, b.GetFtpUploadStatus())
+        Assert.Contains("Nu voi sterge directorul " & b.DestinationDirectory.FullName, AppLog(f))
+    End Sub
+
     ''' <summary>
     ''' The menu item starts RunBackupWorker on a worker thread, where the engine shows the simulation
     ''' result in a message box; Mono deadlocks now and then when a box on a worker thread is
