@@ -11,6 +11,7 @@ Partial Public Class Form1
     Private aplicatie_start As Boolean
 
     Private data_ora_pornire_backup As Date
+    Private data_ora_pornire_countdown As Date
     Private info_interval As DataTimp.info_interval
     Private verificare_actualizari_indreptata_de_utiliz As Boolean
     Private operatie_in_curs As Boolean
@@ -523,8 +524,7 @@ Partial Public Class Form1
         Me.Invoke(New UiActionHandler(AddressOf PorneBackups))
     End Sub
     Private Sub PorneBackups()
-        ' Shared start time: the duration timer and the countdown both measure from it. Whichever
-        ' sets it last defines both.
+        ' Start time of the duration timer; the countdown measures from its own start time.
         data_ora_pornire_backup = Now()
         GetStatusLabel.Text = StringTable.LookupString(382275718)
         GetStatusLabel.Image = ImageList1.Images(14)
@@ -534,14 +534,14 @@ Partial Public Class Form1
     Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs) Handles GetBackupTimer.Tick
         If verificare_actualizari_indreptata_de_utiliz = False Then
             ' The countdown text is shown only when the check was not started by the user. It
-            ' counts seconds since data_ora_pornire_backup, which actualizarea_programata resets
+            ' counts seconds since data_ora_pornire_countdown, which actualizarea_programata sets
             ' just before starting the timer.
-            StatusLabel1.Text = StringTable.LookupString(382285308) & _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_backup, Now) & StringTable.LookupString(382285095)
+            StatusLabel1.Text = StringTable.LookupString(382285308) & _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_countdown, Now) & StringTable.LookupString(382285095)
         End If
-        ' Stops when exactly one second remains. For example, with a delay of 30 and a start at
+        ' Stops when one second or less remains. For example, with a delay of 30 and a start at
         ' 10:00:00, a tick at 10:00:29 gives 30 - 29 = 1 and stops the timer. A check started by
         ' the user stops it on the first tick.
-        If _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_backup, Now) = 1 Or verificare_actualizari_indreptata_de_utiliz = True Then
+        If _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_countdown, Now) <= 1 Or verificare_actualizari_indreptata_de_utiliz = True Then
             GetBackupTimer.Stop()
         End If
 
@@ -551,7 +551,7 @@ Partial Public Class Form1
         Me.Invoke(New UiActionHandler(AddressOf actualizarea_programata))
     End Sub
     Private Sub actualizarea_programata()
-        data_ora_pornire_backup = Now
+        data_ora_pornire_countdown = Now
         GetBackupTimer.Start()
     End Sub
 

@@ -693,6 +693,16 @@ Public Class Form1Tests
         Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetBackupTimer").Enabled, 5000))
     End Sub
 
+    <Fact>
+    Public Sub CountdownTimer_ATickMoreThanASecondLate_StillStops()
+        Dim root As String = NewRoot()
+        Dim f As TestForm1 = Start(root)
+        SetField(f, "_autoStartDelaySeconds", 2)
+        CallPrivate(f, "actualizarea_programata")
+        Thread.Sleep(2100)
+        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetBackupTimer").Enabled, 3000))
+    End Sub
+
 #End Region
 
 #Region "drives, log and other windows"
