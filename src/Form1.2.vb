@@ -85,6 +85,7 @@ Partial Public Class Form1
             setari_backup_general.lista_unitati_mapate = parameters.lista_unitati_mapate
         End If
         If settingsForm IsNot Nothing Then
+            settingsForm.Dispose()
             settingsForm = Nothing
         End If
     End Sub

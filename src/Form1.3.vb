@@ -173,6 +173,7 @@ Partial Public Class Form1
 
             End If
             If Not formular_setari Is Nothing Then
+                formular_setari.Dispose()
                 formular_setari = Nothing
             End If
             ' Checked whether or not the dialog changed anything. And, not AndAlso, evaluates all
