@@ -5,6 +5,7 @@ Partial Public Class Form1
 
     'metoda de adaugare backup in lista
     Private Sub StartBackup(ByVal tip_backup As ActionKind, ByVal path_interior_tipul_Folder As String)
+        Dim nr_inregistrari_inainte As Integer = Me.ListView1.Items.Count
         Try
 
             Dim backup_nou As Backup
@@ -275,6 +276,8 @@ Partial Public Class Form1
             ' or leave _isLoaded True.
             If tip_backup = ActionKind.FTP And Not Me._isLoaded Then
                 Me.StartBackup(ActionKind.FTP, String.Empty)
+                ' This call's own entry passed validation, whatever the next call left.
+                Me._isLoaded = False
             End If
 
             If Me.ListView1.Items.Count = 1 Then
@@ -329,17 +332,17 @@ Partial Public Class Form1
 
 
         Catch ex As Exception
-            ' The extra text is added only when the last item's source or destination starts with
-            ' the 382291737 prefix.
-            MessageBox.Show(StringTable.LookupString(382290933) & ex.Message & StringTable.LookupString(382290697) & IIf(Me.ListView1.Items(Me.ListView1.Items.Count - 1).SubItems(1).Text.StartsWith(StringTable.LookupString(382291737)) Or _
-                                                                                                                        Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text.StartsWith(StringTable.LookupString(382291737)), _
+            ' The extra text is added only when this call's new item is still in the list, last,
+            ' and its source or destination starts with the 382291737 prefix.
+            MessageBox.Show(StringTable.LookupString(382290933) & ex.Message & StringTable.LookupString(382290697) & IIf(Me.ListView1.Items.Count > nr_inregistrari_inainte AndAlso (Me.ListView1.Items(Me.ListView1.Items.Count - 1).SubItems(1).Text.StartsWith(StringTable.LookupString(382291737)) Or _
+                                                                                                                        Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text.StartsWith(StringTable.LookupString(382291737))), _
                                                                                                                         StringTable.LookupString(382290706), String.Empty), _
                             StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            ' Removes the last item only if its source or destination is empty or has that prefix,
-            ' so a complete entry survives a later exception.
-            If Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text = String.Empty Or Me.ListView1.Items(Me.ListView1.Items.Count - 1).SubItems(1).Text = String.Empty Or _
+            ' Removes the last item only if it is this call's new item and its source or destination
+            ' is empty or has that prefix, so a complete entry survives a later exception.
+            If Me.ListView1.Items.Count > nr_inregistrari_inainte AndAlso (Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text = String.Empty Or Me.ListView1.Items(Me.ListView1.Items.Count - 1).SubItems(1).Text = String.Empty Or _
               Me.ListView1.Items(Me.ListView1.Items.Count - 1).SubItems(1).Text.StartsWith(StringTable.LookupString(382291737)) Or _
-              Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text.StartsWith(StringTable.LookupString(382291737)) Then
+              Me.ListView1.Items(Me.ListView1.Items.Count - 1).Text.StartsWith(StringTable.LookupString(382291737))) Then
 
                 Me.ListView1.Items.RemoveAt(Me.ListView1.Items.Count - 1)
 
@@ -430,9 +433,9 @@ Partial Public Class Form1
 
         End If
 
-        ' Plain substring test, case-sensitive. For example, source "D:\data" with destination
-        ' "D:\data\bk" is rejected.
-        If path_folder_backup.Contains(item_path) Then
+        ' A destination inside the source, in any letter case, is rejected. For example, source
+        ' "D:\data" with destination "D:\Data\bk" is rejected, and "D:\data2" is not.
+        If (path_folder_backup.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar).StartsWith(item_path.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then
             If _logSink IsNot Nothing Then
                 _logSink.Invoke(StringTable.LookupString(382289202) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
             End If

@@ -349,6 +349,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub AddSpecialFolder_Favorites_WhichMonoLeavesEmpty_ShowsTheError_AndKeepsTheEntries()
+        Dim root As String = NewRoot()
+        Dim f As TestForm1 = Start(root)
+        Using a As New DialogAnswerer()
+            Item(f, "MenuItem27").PerformClick()
+            Add(f, Entry(root, "unu"))
+            Item(f, "MenuItem27").PerformClick()
+            Assert.Equal(2, a.Seen.Count)
+        End Using
+        Assert.Equal(1, Lista(f).Items.Count)
+    End Sub
+
+    <Fact>
     Public Sub FixedDestination_TheNextFolderTakesTheDestinationOfTheEntryBefore()
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
@@ -763,6 +776,19 @@ Public Class Form1Tests
         Assert.Equal(0, Lista(f).Items.Count)
         Assert.True(Flag(f, "_isLoaded"))
         Assert.DoesNotContain(sursa, Lines(AppLog(f)).Last())
+    End Sub
+
+    <Fact>
+    Public Sub NewEntryValidation_ASiblingDestinationBeginningWithTheSourceName_IsNotTakenAsInsideIt()
+        Dim root As String = NewRoot()
+        Dim f As TestForm1 = Start(root)
+        Dim sursa As String = Directory.CreateDirectory(Path.Combine(root, "sursa")).FullName
+        Dim dest As String = Directory.CreateDirectory(Path.Combine(root, "sursa-copii")).FullName
+        Lista(f).Items.Add(sursa).SubItems.Add(dest)
+        Using New DialogAnswerer()
+            CallPrivate(f, "ValidateBackupPath", sursa, dest, 0)
+        End Using
+        Assert.Contains(sursa, Lines(AppLog(f)).Last())
     End Sub
 
     <Fact>
