@@ -567,7 +567,7 @@ Partial Public Class Form1
 
         Do While DateAndTime.Now <= t_DelayFinal
             If Me._autoStartPending Then
-                Me.StatusLabel1.Text = Me._statusText
+                If IsHandleCreated AndAlso InvokeRequired Then Me.BeginInvoke(New UiActionHandler(Sub() Me.StatusLabel1.Text = Me._statusText)) Else Me.StatusLabel1.Text = Me._statusText
                 Exit Sub
             End If
             If InvokeRequired Then Thread.Sleep(10) Else Application.DoEvents()
@@ -576,7 +576,7 @@ Partial Public Class Form1
         ' restored.
         If Not Me._isAutoStarting Then
             Try
-                Me.StatusLabel1.Text = Me._statusText
+                If IsHandleCreated AndAlso InvokeRequired Then Me.BeginInvoke(New UiActionHandler(Sub() Me.StatusLabel1.Text = Me._statusText)) Else Me.StatusLabel1.Text = Me._statusText
 
             Catch ex As Exception
                 MessageBox.Show(StringTable.LookupString(382288580) & ex.Message, StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)
