@@ -65,6 +65,7 @@ Partial Public Class Form1
                 Dim lista_backupuri As List(Of Backup)
                 Using Stream_Process_List As FileStream = New FileStream(IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"), FileMode.Open)
                     Dim bf_setari As BinaryFormatter = New BinaryFormatter()
+                    bf_setari.Binder = New SetariSerializationBinder()
                     Dim obj As Object = bf_setari.Deserialize(Stream_Process_List)
                     lista_backupuri = CType(obj, List(Of Backup))
                 End Using
@@ -108,13 +109,14 @@ Partial Public Class Form1
             Try
                 Using stream_params_generale As FileStream = New FileStream(IO.Path.Combine(cale_fisiere_Setari, "Setari.dat"), FileMode.Open)
                     Dim bf_setari_generale = New BinaryFormatter()
+                    bf_setari_generale.Binder = New SetariSerializationBinder()
                     setari_backup_general = bf_setari_generale.Deserialize(stream_params_generale)
 
                     If setari_backup_general.lista_unitati_mapate.Count <> 0 Then
                         _logSink?.Invoke("Extrag unitatile din setarile speciale ale programului!")
 
                         For Each unitate As Backup.unitatate_retea In setari_backup_general.lista_unitati_mapate
-                            _logSink?.Invoke("Adaugat " & unitate.GetDrive.Name.ToString & Chr(9) & unitate.GetMappedPath & Chr(9) & IIf(unitate.IsForcedMappingOnSave = True, "✓", String.Empty) & Chr(9) & IIf(unitate.IsPersistent = True, "F", String.Empty) & Chr(9) & IIf(unitate.GetUser <> String.Empty, "P", String.Empty) & Chr(9) & IIf(unitate.GetPassword <> String.Empty, "U", String.Empty))
+                            _logSink?.Invoke("Adaugat " & unitate.GetDrive.Name.ToString & Chr(9) & unitate.GetMappedPath & Chr(9) & IIf(unitate.IsForcedMappingOnSave = True, "✓", String.Empty) & Chr(9) & IIf(unitate.IsPersistent = True, "F", String.Empty) & Chr(9) & IIf(unitate.GetUser <> String.Empty, "U", String.Empty) & Chr(9) & IIf(unitate.GetPassword <> String.Empty, "P", String.Empty))
                         Next
                     End If
 
@@ -166,6 +168,31 @@ Partial Public Class Form1
         End If
         controale_activare_dezactivare()
     End Sub
+    ''' <summary>
+    ''' Lets the formatters that read Setari.dat and SetariListaBackupuri.dat build only the types
+    ''' those files hold: the program's own types, lists and arrays of them, and the framework types
+    ''' their fields and message delegates are saved with. Any other type is refused with a
+    ''' SerializationException, which the load's Catch reports.
+    ''' </summary>
+    Private NotInheritable Class SetariSerializationBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Private Shared ReadOnly tipuri_permise As Type() = {GetType(String), GetType(Guid), GetType(Type), GetType(List(Of )), GetType(DirectoryInfo), GetType(FileInfo), _
+            GetType(FileAttributes), GetType(FileAccess), GetType(FileShare), GetType(System.Text.StringBuilder), Type.GetType("System.DelegateSerializationHolder"), _
+            Type.GetType("System.DelegateSerializationHolder+DelegateEntry"), Type.GetType("System.Reflection.MemberInfoSerializationHolder")}
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim tip As Type = Type.GetType(typeName & ", " & assemblyName, False)
+            If tip Is Nothing OrElse Not este_permis(tip) Then Throw New System.Runtime.Serialization.SerializationException("Tip nepermis in fisierul de setari: " & typeName)
+            Return tip
+        End Function
+
+        Private Shared Function este_permis(ByVal tip As Type) As Boolean
+            If tip.HasElementType Then Return este_permis(tip.GetElementType())
+            If tip.IsGenericType AndAlso Not tip.IsGenericTypeDefinition Then Return este_permis(tip.GetGenericTypeDefinition()) AndAlso tip.GetGenericArguments().All(AddressOf este_permis)
+            Return tip.Assembly Is GetType(Form1).Assembly OrElse tip.IsPrimitive OrElse tipuri_permise.Contains(tip)
+        End Function
+    End Class
 #End Region
 
 

@@ -427,6 +427,27 @@ Public Class Form1Tests
         Assert.Equal(21D, Form1.setari_backup_general.zile_stergere)
     End Sub
 
+    ''' <summary>
+    ''' An entry whose message delegate points at a method of a framework collection brings that
+    ''' collection's type into the list file; loading refuses it, says so and resets the list.
+    ''' </summary>
+    <Fact>
+    Public Sub SaveAndReload_AListFileHoldingAnotherType_IsRefusedAndReset()
+        Dim root As String = NewRoot()
+        Dim b As Backup = Entry(root, "unu")
+        Dim camp As FieldInfo = GetType(Backup).GetField("var_delegat_mesaje", BindingFlags.Instance Or BindingFlags.NonPublic)
+        camp.SetValue(b, [Delegate].CreateDelegate(camp.FieldType, New System.Collections.Specialized.StringCollection(), "Remove"))
+        SaveListFile(root, b)
+        Dim g As TestForm1 = Create(root)
+        Using a As New DialogAnswerer()
+            CallPrivate(g, "LoadBackupState")
+            Assert.NotEmpty(a.Seen)
+        End Using
+        Settle(g)
+        Assert.Equal(0, Lista(g).Items.Count)
+        Assert.Empty(SavedList(g))
+    End Sub
+
     <Fact>
     Public Sub TickAll_UnticksAndTicksEveryEntry()
         Dim root As String = NewRoot()
