@@ -23,7 +23,7 @@ Partial Public Class Form1
             Backup.SubscribeFinalSimulationReport(New Backup.SimulationReportHandler(AddressOf mesaj_actiune_in_log))
             CType(p0, Backup).SimulateBackup(CType(p0, Backup).GetBackupType())
             _isBackupRunning = False
-            Me.UseWaitCursor = False
+            Invoke(New UiActionHandler(Sub() Me.UseWaitCursor = False))
 
             _statusText = StringTable.LookupString(382274649)
             ' This method runs off the UI thread, so status and control updates go through Invoke.
@@ -31,7 +31,16 @@ Partial Public Class Form1
             Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), _statusText, 3)
 
             Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
+        Catch eT As ThreadAbortException
         Catch ex As Exception
+            ' A failure clears the running flag, the wait cursor and the locked controls, and is
+            ' shown, unless the window has already closed.
+            _isBackupRunning = False
+            If IsHandleCreated Then
+                Invoke(New UiActionHandler(Sub() Me.UseWaitCursor = False))
+                Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
+                MessageBox.Show(ex.Message, StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         Finally
             ' Unsubscribing in Finally removes the handler even when the simulation throws.
             Backup.UnsubscribeFinalSimulationReport(New Backup.SimulationReportHandler(AddressOf mesaj_actiune_in_log))
@@ -170,13 +179,13 @@ Partial Public Class Form1
                                 StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
             End If
-            ' Close does not leave this method. The layout and start-up steps below still run
-            ' after it.
+            ' After Close the method ends, so the layout and start-up steps below do not run.
             If File.Exists(System.IO.Path.Combine(cale_aplicatie, StringTable.LookupString(382299833))) = False Then
                 MessageBox.Show(StringTable.LookupString(382299867) & cale_aplicatie & StringTable.LookupString(382299666), _
                                 StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me._closeRequested = True
                 Me.Close()
+                Exit Sub
 
             End If
 
@@ -406,6 +415,7 @@ Partial Public Class Form1
                 ' ReadToEnd blocks until the process closes its output. Standard error is not
                 ' redirected, so only standard output reaches the log.
                 output = rezultatul_bloc_cmd.StandardOutput.ReadToEnd()
+                rezultatul_bloc_cmd.Dispose()
 
 
                 If output <> String.Empty Then
@@ -475,7 +485,7 @@ Partial Public Class Form1
 
     Private Sub ShowRegistryValue(ByVal sender As Object, ByVal e As EventArgs)
         MsgBox(_helperForm.cs(My.Computer.Registry.GetValue(StringTable.LookupString(382298338), StringTable.LookupString(382298150), _
-                        StringTable.LookupString(382298173)).ToString))
+                        StringTable.LookupString(382298173))?.ToString))
 
     End Sub
 
