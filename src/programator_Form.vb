@@ -66,7 +66,7 @@ Public Class programator_Form
             FridayCheckBox.Checked = False
             SaturdayCheckBox.Checked = False
             SundayCheckBox.Checked = False
-            AllCheckBox.Enabled = False
+            AllCheckBox.Checked = False
         ElseIf AutomaticRunComboBox.SelectedIndex = 1 Then
 
             StartDatePicker.Enabled = True
@@ -245,7 +245,7 @@ Public Class programator_Form
                     task.Settings.WakeToRun = False
                 End If
                 ' PASUL 3 - Setam prioritatea
-                task.Settings.Priority = System.Diagnostics.ProcessPriorityClass.RealTime
+                task.Settings.Priority = System.Diagnostics.ProcessPriorityClass.Normal
 
                 ' pastram in Windows scheduler unul din tipurile selectate din combobox
 
@@ -346,6 +346,8 @@ Public Class programator_Form
                 Next
             Catch ex As Exception
                 MessageBox.Show("Eroare: " & ex.Message, "Info", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Finally
+                Input_Scheduler.Dispose()
             End Try
         End If
 
@@ -843,10 +845,14 @@ Public Class programator_Form
         Dim prProcess As New Process
         prProcess.StartInfo.FileName = sHelpPath
         prProcess.StartInfo.Arguments = String.Empty
-        prProcess.StartInfo.UseShellExecute = False
+        prProcess.StartInfo.UseShellExecute = True
         prProcess.StartInfo.CreateNoWindow = True
 
-        prProcess.Start()
+        Try
+            prProcess.Start()
+        Catch ex As Exception
+            MessageBox.Show("Eroare: " & ex.Message, "Info", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Try
 
     End Sub
 

@@ -191,6 +191,16 @@ Public Class WindowsTests
         Assert.True(f.Visible)
     End Sub
 
+    <Fact>
+    Public Sub Scheduler_HelpButtonWithTheShutdownBoxChecked_RaisesNoError()
+        Dim f As programator_Form = Deschide(Of programator_Form)()
+        f.CloseComputerCheckBox.Checked = True
+
+        Using New DialogAnswerer()
+            Assert.Null(Record.Exception(Sub() f.CancelButton.PerformClick()))
+        End Using
+    End Sub
+
 #End Region
 
 #Region "network drive"
