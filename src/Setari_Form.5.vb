@@ -245,12 +245,14 @@ Partial Public Class Setari_Form
                     subiect = StringTable.LookupString(382306111)
                     ' The From address joins the name from GetTextBox43 and the address from
                     ' GetTextBox46 with table strings.
-                    Dim mymessage As New System.Net.Mail.MailMessage(StringTable.LookupString(382293800) & GetTextBox43.Text.Trim & StringTable.LookupString(382293808) & GetTextBox46.Text.Trim, email.Trim, StringTable.LookupString(382304756), subiect)
+                    Using mymessage As New System.Net.Mail.MailMessage(StringTable.LookupString(382293800) & GetTextBox43.Text.Trim & StringTable.LookupString(382293808) & GetTextBox46.Text.Trim, email.Trim, StringTable.LookupString(382304756), subiect)
                     ' An empty or non-numeric port makes Integer.Parse throw, which the last Catch
                     ' reports; RestoreEmptyPortText refills an empty box on leaving it.
-                    Dim mysmtp As New System.Net.Mail.SmtpClient(GetTextBox40.Text.Trim, Integer.Parse(GetTextBox34.Text.Trim))
+                    Using mysmtp As New System.Net.Mail.SmtpClient(GetTextBox40.Text.Trim, Integer.Parse(GetTextBox34.Text.Trim))
                     mysmtp.Credentials = New System.Net.NetworkCredential(GetTextBox38.Text.Trim, GetTextBox36.Text.Trim)
                     mysmtp.Send(mymessage)
+                    End Using
+                    End Using
                     MessageBox.Show(StringTable.LookupString(382304529) & email.Trim & StringTable.LookupString(382304582), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Next

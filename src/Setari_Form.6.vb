@@ -42,7 +42,7 @@ Partial Public Class Setari_Form
 
     ''' <summary>
     ''' Checking VSS-only disables the startup box and GroupBox05/GroupBox09 as a block, and
-    ''' unchecking re-enables all three, whatever the copy mode.
+    ''' unchecking re-enables GroupBox09, and the other two only in the Combinat copy mode.
     ''' </summary>
     Private Sub VssOnlyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.CheckedChanged
         If Me.VssOnlyCheckBox.Checked = True Then
@@ -50,8 +50,8 @@ Partial Public Class Setari_Form
             GroupBox05.Enabled = False
             GroupBox09.Enabled = False
         Else
-            StartupGroupBox.Enabled = True
-            GroupBox05.Enabled = True
+            StartupGroupBox.Enabled = RadioButton02.Checked
+            GroupBox05.Enabled = RadioButton02.Checked
             GroupBox09.Enabled = True
         End If
         If setari_backup_parametrii_initiali.numai_prin_vss <> VssOnlyCheckBox.Checked Then
@@ -387,14 +387,6 @@ Partial Public Class Setari_Form
         End If
     End Sub
     Private Sub TempFolderChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox56.Click, GetTextBox55.Click
-        ' The flag is computed from the checkbox and path as they stand before the folder
-        ' dialog below runs. A folder picked in that dialog is not part of this comparison.
-        If setari_backup_parametrii_initiali.parametrii_zip.implicit_cale_fisier_temp = GetCheckBox56.Checked And setari_backup_parametrii_initiali.parametrii_zip.cale_fisier_temp = GetTextBox55.Text Then
-            _changedControls(Me.GetCheckBox56.GetHashCode) = False
-        Else
-            _changedControls(Me.GetCheckBox56.GetHashCode) = True
-        End If
-
         ' Checked means the default temp folder is used, so the custom path is hidden and
         ' emptied.
         If GetCheckBox56.Checked = True Then
@@ -411,11 +403,18 @@ Partial Public Class Setari_Form
                 GetTextBox55.Visible = True
             Else
                 ' Cancelling the dialog falls back to the default folder and returns before
-                ' RefreshApplyButton.
+                ' the flag and RefreshApplyButton.
                 GetCheckBox56.Checked = True
                 GetTextBox55.Text = String.Empty
                 Exit Sub
             End If
+        End If
+        ' The flag is computed from the checkbox and path as they stand after the folder
+        ' dialog above, so a folder picked in that dialog is part of this comparison.
+        If setari_backup_parametrii_initiali.parametrii_zip.implicit_cale_fisier_temp = GetCheckBox56.Checked And setari_backup_parametrii_initiali.parametrii_zip.cale_fisier_temp = GetTextBox55.Text Then
+            _changedControls(Me.GetCheckBox56.GetHashCode) = False
+        Else
+            _changedControls(Me.GetCheckBox56.GetHashCode) = True
         End If
         RefreshApplyButton()
     End Sub
@@ -630,13 +629,13 @@ Partial Public Class Setari_Form
             FtpServerLabel.Enabled = False
             FtpPathLabel.Enabled = False
         End If
-        ' When the retry box matches the saved value, the count and interval slots are cleared
-        ' too, so edits made to them meanwhile stop counting. Otherwise only the checkbox slot
-        ' is set, and those two keep their flags.
+        ' When the retry box matches the saved value, the count and interval slots are
+        ' recomputed from their values, so edits made to them meanwhile still count. Otherwise
+        ' only the checkbox slot is set, and those two keep their flags.
         If setari_backup_parametrii_initiali.parametrii_ftp.reincerca_upload = FtpRetryUploadCheckBox.Checked Then
             _changedControls(FtpRetryUploadCheckBox.GetHashCode) = False
-            _changedControls(FtpRetryCountNumeric.GetHashCode) = False
-            _changedControls(FtpRetryIntervalNumeric.GetHashCode) = False
+            _changedControls(FtpRetryCountNumeric.GetHashCode) = setari_backup_parametrii_initiali.parametrii_ftp.nr_reincercari_upload <> FtpRetryCountNumeric.Value
+            _changedControls(FtpRetryIntervalNumeric.GetHashCode) = setari_backup_parametrii_initiali.parametrii_ftp.interval_astepare_reincercare_upload <> FtpRetryIntervalNumeric.Value
         Else
             _changedControls(FtpRetryUploadCheckBox.GetHashCode) = True
         End If

@@ -29,7 +29,7 @@ Public Class seteaza_parola_zip_Form
             Me.parola_arhiva_TextBox.UseSystemPasswordChar = False
             parola_arhiva_TextBox.Refresh()
             ' While the password is shown, the confirmation box is disabled but keeps its text,
-            ' and OK still compares against it.
+            ' and OK skips the comparison with it.
             Me.reintroduceti_parola_arhiva_TextBox.Enabled = False
             Me.reintroduceti_parola_arhiva_Label.Enabled = False
         Else
@@ -47,7 +47,7 @@ Public Class seteaza_parola_zip_Form
     Private Sub Acceptare_Button_Click(sender As Object, e As System.EventArgs) Handles Acceptare_Button.Click
         ' Both values are trimmed, so surrounding spaces neither cause a mismatch nor reach the
         ' stored password.
-        If parola_arhiva_TextBox.Text.Trim = reintroduceti_parola_arhiva_TextBox.Text.Trim Then
+        If Afiseaza_parola_CheckBox.Checked OrElse parola_arhiva_TextBox.Text.Trim = reintroduceti_parola_arhiva_TextBox.Text.Trim Then
             My.Forms.Form1.parola_zip_noua = parola_arhiva_TextBox.Text.Trim
             Me.Close()
         Else
