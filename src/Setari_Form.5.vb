@@ -377,13 +377,13 @@ Partial Public Class Setari_Form
             Label01.Enabled = False
         End If
 
-        ' Returning the checkbox to its starting state also clears the days flag, so days changed
-        ' while it was on no longer count as a change.
+        ' Returning the checkbox to its starting state also recomputes the days flag, so days
+        ' changed while it was on still count as a change.
         If setari_backup_parametrii_initiali.sterge_automat <> CheckBox02.Checked Then
             _changedControls(CheckBox02.GetHashCode) = True
         Else
             _changedControls(CheckBox02.GetHashCode) = False
-            _changedControls(NumericUpDown01.GetHashCode) = False
+            _changedControls(NumericUpDown01.GetHashCode) = setari_backup_parametrii_initiali.zile_stergere <> NumericUpDown01.Value
         End If
         RefreshApplyButton()
     End Sub

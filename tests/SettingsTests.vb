@@ -380,6 +380,18 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub DeleteOldBackups_DaysChanged_StillSavedAfterTheTabIsSelectedAgain()
+        Fresh()
+        Dim d As Setari_Form = Open(New Backup.Parametrii With {.sterge_automat = True})
+        Tab(d, "TabPage02")
+        C(Of NumericUpDown)(d, "NumericUpDown01").Value = 12
+        Tab(d, "TabPage03")
+        Tab(d, "TabPage02")
+        Ok(d)
+        Assert.Equal(12D, d.setari_backup_buffer.zile_stergere)
+    End Sub
+
+    <Fact>
     Public Sub JobLog_WriteUploadMailAndSystemInfo_GoToTheBuffer()
         Fresh()
         Form1.setari_backup_general.parametrii_ftp.server_ftp = "ftp.example.ro"
