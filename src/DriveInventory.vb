@@ -2,8 +2,8 @@ Imports System.IO
 Imports System.Text
 
 ''' <summary>
-''' Collects ready drives and per-type byte totals. LoadDrives never clears Drives or Totals, so
-''' each call adds to what earlier calls collected.
+''' Collects ready drives and per-type byte totals. LoadDrives clears Drives and Totals first, so
+''' each call holds one fresh scan.
 ''' </summary>
 Friend NotInheritable Class DriveInventory
     Public Drives As List(Of DriveEntry) = New List(Of DriveEntry)()
@@ -12,6 +12,8 @@ Friend NotInheritable Class DriveInventory
     Public Sub LoadDrives()
         Dim allDrives As DriveInfo() = DriveInfo.GetDrives()
         Dim entry As DriveEntry
+        Drives.Clear()
+        Totals = New DriveTotals()
 
         For Each drive As DriveInfo In allDrives
             entry = New DriveEntry()
@@ -74,7 +76,7 @@ Friend NotInheritable Class DriveInventory
     End Sub
 
     Public Overrides Function ToString() As String
-        ' Scans before printing, so every call adds a fresh scan to the collected data.
+        ' Scans before printing, so every call reports a fresh scan.
         LoadDrives()
         Dim report As String = String.Empty
         Dim sb As StringBuilder

@@ -43,7 +43,7 @@ Friend NotInheritable Class SystemReports
             sb.AppendLine()
             sb.Append(nic.NetworkInterfaceType.ToString & StringTable.LookupString(382212379) & nic.Name & vbNewLine)
             sb.AppendLine()
-            sb.Append(StringTable.LookupString(382212395) & nic.Description & StringTable.LookupString(382212420) & WindowsApplication1.directoare.FormatSize(nic.Speed))
+            sb.Append(StringTable.LookupString(382212395) & nic.Description & StringTable.LookupString(382212420) & WindowsApplication1.directoare.FormatSize(nic.Speed / 8) & "/s")
 
             '-----------------[MAC Address]
             Dim info_mac As PhysicalAddress = nic.GetPhysicalAddress
@@ -71,14 +71,14 @@ Friend NotInheritable Class SystemReports
                     sb.AppendLine()
                     sb.Append(StringTable.LookupString(382212749) & info_gateway.Address.ToString)
                 End If
-                '------[Adrese DNS]
-                If i_dns.Count > 0 And nic.Speed <> 0 Then
-                    For Each info_dns As IPAddress In i_dns
-                        sb.AppendLine()
-                        sb.Append(StringTable.LookupString(382212764) & info_dns.ToString)
-                    Next
-                End If
             Next
+            '------[Adrese DNS]
+            If i_dns.Count > 0 And nic.Speed <> 0 Then
+                For Each info_dns As IPAddress In i_dns
+                    sb.AppendLine()
+                    sb.Append(StringTable.LookupString(382212764) & info_dns.ToString)
+                Next
+            End If
 
         Next
         mystring = sb.ToString
@@ -160,6 +160,11 @@ Friend NotInheritable Class SystemReports
             sb.AppendLine()
             sb.AppendLine()
         End With
+        _System.Close()
+        partKey.Close()
+        _ActiveKey.Close()
+        joinK.Close()
+        _Key.Close()
 
         myString = sb.ToString
         Return myString

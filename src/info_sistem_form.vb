@@ -34,8 +34,12 @@ Public Class info_sistem_form
         myinfo = Nothing ' necesar
 
         ' Invoke runs the update on the UI thread and blocks this thread until the text boxes are
-        ' filled, because controls may only be touched from the thread that created them.
-        Invoke(New ScanReportCallback(AddressOf actualizeaza_interfata), obtine_info)
+        ' filled, because controls may only be touched from the thread that created them. A window
+        ' closed meanwhile has no handle left, and its reports are dropped.
+        Try
+            Invoke(New ScanReportCallback(AddressOf actualizeaza_interfata), obtine_info)
+        Catch ex As InvalidOperationException When Me.IsDisposed Or Not Me.IsHandleCreated
+        End Try
     End Sub
     Private Sub actualizeaza_interfata(ByVal informatii As SettingsHolder)
 
@@ -60,7 +64,10 @@ Public Class info_sistem_form
         hidden_updates = data
         Dim programe_instalate As System.Collections.Generic.List(Of RegistryEntry)
         programe_instalate = RegistryEntry.ListFromRemoteMachine(hidden_updates.ProcessName, hidden_updates.IncludeHidden)
-        Invoke(New ProgramListCallback(AddressOf actualizeaza_program_interfata), programe_instalate)
+        Try
+            Invoke(New ProgramListCallback(AddressOf actualizeaza_program_interfata), programe_instalate)
+        Catch ex As InvalidOperationException When Me.IsDisposed Or Not Me.IsHandleCreated
+        End Try
     End Sub
 
     Private Sub actualizeaza_program_interfata(ByVal programe_instalate As System.Collections.Generic.List(Of RegistryEntry))

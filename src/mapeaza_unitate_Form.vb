@@ -110,16 +110,18 @@ Public Class mapeaza_unitate_Form
     Private Sub Mapeaza_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MapButton.Click
         Try
             'mapare - procedura:
-            Dim nume_director As String = """" & DirectoryTextBox.Text.Trim & """"
+            Dim nume_director As String = QuoteArgument(DirectoryTextBox.Text.Trim)
 
 
             Dim _hmp As New unitatate_retea 'handle mapare
             Dim mp_proc As New Process 'process mapare
             mp_proc.StartInfo.FileName = "net"
-            ' Credentials are added only when a user name is present. The password is only ever
-            ' passed after the user.
+            ' The user is added only when a user name is present. A password without a user follows
+            ' the share path and is checked for the current user.
             If (UserTextBox.Text = String.Empty) And (PasswordTextBox.Text = String.Empty) Then
                 mp_proc.StartInfo.Arguments = "use " & CStr(IIf(PersistentCheckBox.Checked, "/persistent:yes ", "/persistent:no ")) & " " & UnitComboBox.SelectedItem.ToString & " " & nume_director
+            ElseIf (UserTextBox.Text = String.Empty) And (PasswordTextBox.Text <> String.Empty) Then
+                mp_proc.StartInfo.Arguments = "use " & CStr(IIf(PersistentCheckBox.Checked, "/persistent:yes ", "/persistent:no ")) & " " & UnitComboBox.SelectedItem.ToString & " " & nume_director & " " & QuoteArgument(PasswordTextBox.Text.Trim)
             ElseIf (UserTextBox.Text <> String.Empty) And (PasswordTextBox.Text = String.Empty) Then
                 mp_proc.StartInfo.Arguments = "use " & CStr(IIf(PersistentCheckBox.Checked, "/persistent:yes ", "/persistent:no ")) & " " & UnitComboBox.SelectedItem.ToString & " " & nume_director & " /user:" & QuoteArgument(UserTextBox.Text.Trim)
             ElseIf (UserTextBox.Text <> String.Empty) And (PasswordTextBox.Text <> String.Empty) Then

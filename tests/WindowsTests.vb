@@ -341,6 +341,26 @@ Public Class WindowsTests
         Assert.Equal({"sistem", "", "retea", "", "unitati"}, File.ReadAllLines(fisier).Skip(3))
     End Sub
 
+    <Fact>
+    Public Sub SystemInfo_NetworkReport_ListsTheDnsServersOfAnAdapterWithoutAGateway()
+        Dim placi As NetworkInformation.NetworkInterface() = NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+        Dim i As Integer = Array.FindIndex(placi, Function(n) n.GetIPProperties().GatewayAddresses.Count = 0 AndAlso n.GetIPProperties().DnsAddresses.Count > 0 AndAlso n.Speed <> 0)
+        Assert.NotEqual(-1, i)
+
+        ' Each adapter's part starts with its type and name on one line (the label between them is hidden).
+        Dim parti As String() = SystemReports.BuildNetworkReport().Split(placi.Select(Function(n) Environment.NewLine & n.NetworkInterfaceType.ToString() & n.Name & vbNewLine).ToArray(), StringSplitOptions.None)
+
+        Assert.Contains(Environment.NewLine & placi(i).GetIPProperties().DnsAddresses(0).ToString(), parti(i + 1))
+    End Sub
+
+    <Fact>
+    Public Sub SystemInfo_DiskReport_BuiltTwice_ListsEachDriveOnce()
+        Dim inventar As New DriveInventory
+        Dim primul As String = inventar.ToString()
+
+        Assert.Equal(primul.Split(CChar(vbLf)).Length, inventar.ToString().Split(CChar(vbLf)).Length)
+    End Sub
+
 #End Region
 
 #Region "registration and computer code"
