@@ -356,11 +356,12 @@ Partial Public Class Form1
             ' formClosing_se_declanseaza_programatic is set, whatever the other flags hold.
             ' Otherwise the list is saved only when no backup is active, start-up finished, no
             ' shutdown is in progress, no operation is running and no system update is running.
+            ' In both cases the files are written only once the saved list has been loaded.
             If Not _isRunning = True And aplicatie_start = True And Not service_se_inchide = True And Not operatie_in_curs = True And Not serviciu_pornit_actualizare_sistem = True Or _closeRequested = True Then
 
 
                 Me.UseWaitCursor = True
-                salveaza_lista_si_parametrii()
+                If lista_incarcata Then salveaza_lista_si_parametrii()
 
             ElseIf Not _isRunning = True And Not aplicatie_start = True And Not service_se_inchide = True Then
 

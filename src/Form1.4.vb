@@ -57,6 +57,11 @@ Partial Public Class Form1
         End If
 
     End Sub
+    ''' <summary>
+    ''' Set once LoadBackupState has read the saved files. A window closed before that, by the
+    ''' start-up checks, has nothing of its own to save and leaves the saved files as they are.
+    ''' </summary>
+    Private lista_incarcata As Boolean
     Private Sub LoadBackupState()
 
         'Citeste setari
@@ -134,6 +139,7 @@ Partial Public Class Form1
                 End If
             End Try
         End If
+        lista_incarcata = True
     End Sub
     Private Sub PopulateBackupList(ByVal e As Object)
         For Each backup_in_lista As Backup In e

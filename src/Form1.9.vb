@@ -386,15 +386,16 @@ Partial Public Class Form1
                 rezultatul_bloc_cmd = New Process()
                 rezultatul_bloc_cmd.StartInfo.FileName = StringTable.LookupString(382299989)
 
-                ' Only three user/password combinations set Arguments. An empty user with a
-                ' non-empty password matches no branch, and the process then starts with no
-                ' arguments.
+                ' Each user/password combination sets Arguments. A password without a user
+                ' follows the share path and is checked for the current user.
                 If p0.GetUser() = String.Empty And p0.GetPassword() = String.Empty Then
                     ' The drive name is cut to its first two characters, so "Z:\" becomes "Z:".
                     ' The path is wrapped in double quotes so a share path with spaces stays one
                     ' argument.
                     rezultatul_bloc_cmd.StartInfo.Arguments = StringTable.LookupString(382299999) & CStr(IIf(p0.IsPersistent(), StringTable.LookupString(382300000), StringTable.LookupString(382300023))) & Chr(32) & p0.GetDrive().Name.Substring(0, 2) & Chr(32) & cale_fisier
 
+                ElseIf p0.GetUser() = String.Empty And p0.GetPassword() <> String.Empty Then
+                    rezultatul_bloc_cmd.StartInfo.Arguments = StringTable.LookupString(382299999) & CStr(IIf(p0.IsPersistent(), StringTable.LookupString(382300000), StringTable.LookupString(382300023))) & Chr(32) & p0.GetDrive().Name.Substring(0, 2) & Chr(32) & cale_fisier & Chr(32) & p0.GetPassword()
                 ElseIf p0.GetUser() <> String.Empty And p0.GetPassword() = String.Empty Then
                     rezultatul_bloc_cmd.StartInfo.Arguments = StringTable.LookupString(382299999) & CStr(IIf(p0.IsPersistent(), StringTable.LookupString(382300000), StringTable.LookupString(382300023))) & Chr(32) & p0.GetDrive().Name.Substring(0, 2) & Chr(32) & cale_fisier & StringTable.LookupString(382300027) & p0.GetUser()
                 ElseIf p0.GetUser() <> String.Empty And p0.GetPassword() <> String.Empty Then

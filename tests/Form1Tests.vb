@@ -219,8 +219,9 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub StartUpCheck_WithoutTheProtectedFile_WarnsAndClosesTheWindow()
+    Public Sub StartUpCheck_WithoutTheProtectedFile_WarnsAndClosesTheWindow_KeepingTheSavedList()
         Dim root As String = NewRoot()
+        SaveListFile(root, Entry(root, "sursa"))
         Dim f As TestForm1 = CreateMainForm(root)
         _forms.Add(f)
         Using a As New DialogAnswerer()
@@ -230,6 +231,7 @@ Public Class Form1Tests
         End Using
         Assert.True(f.IsDisposed)
         Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").Items.Count)
+        Assert.Equal(1, SavedList(f).Count)
     End Sub
 
     <Fact>
@@ -445,7 +447,7 @@ Public Class Form1Tests
         End Using
         Settle(g)
         Assert.Equal(0, Lista(g).Items.Count)
-        Assert.Empty(SavedList(g))
+        Assert.False(File.Exists(ListFile(g)))
     End Sub
 
     <Fact>
