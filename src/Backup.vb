@@ -1342,16 +1342,16 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                         ' The three SettingsHolder fields carry the system report, the drive
                         ' inventory and the network report. They are written as one line joined by
                         ' backslashes.
-                        info_sistem.locatie = SystemReports.BuildSystemReport()
+                        info_sistem.sistem_info = SystemReports.BuildSystemReport()
 
-                        info_sistem.nume_calcul = inventar_unitati.ToString
+                        info_sistem.info_disk = inventar_unitati.ToString
 
-                        info_sistem.nume_utilizator = SystemReports.BuildNetworkReport()
+                        info_sistem.network_info = SystemReports.BuildNetworkReport()
 
                         log.WriteLine()
                         log.WriteLine("LOCATIE CALCULATOR")
                         log.WriteLine("-------------------------------------------")
-                        log.WriteLine(info_sistem.locatie & "\" & info_sistem.nume_calcul & "\" & info_sistem.nume_utilizator)
+                        log.WriteLine(info_sistem.sistem_info & "\" & info_sistem.info_disk & "\" & info_sistem.network_info)
 
                     Catch ex As Exception
                         log.WriteLine()

@@ -2,61 +2,61 @@
 ''' Sealed holder of three private string fields.
 ''' </summary>
 Friend NotInheritable Class SettingsHolder
-    Private _firstValue As String
-    Private _secondValue As String
-    Private _thirdValue As String
+    Private _sistem_info As String
+    Private _info_disk As String
+    Private _network_info As String
 
     ' Raportul sistemului (info_sistem_form il scrie si il citeste prin pereche, Backup prin proprietate).
-    Public Property locatie() As String
+    Public Property sistem_info() As String
         Get
-            Return _firstValue
+            Return _sistem_info
         End Get
         Set(ByVal value As String)
-            _firstValue = value
+            _sistem_info = value
         End Set
     End Property
 
     ' Inventarul unitatilor.
-    Public Property nume_calcul() As String
+    Public Property info_disk() As String
         Get
-            Return _secondValue
+            Return _info_disk
         End Get
         Set(ByVal value As String)
-            _secondValue = value
+            _info_disk = value
         End Set
     End Property
 
     ' Raportul de retea.
-    Public Property nume_utilizator() As String
+    Public Property network_info() As String
         Get
-            Return _thirdValue
+            Return _network_info
         End Get
         Set(ByVal value As String)
-            _thirdValue = value
+            _network_info = value
         End Set
     End Property
 
     Public Sub je_sistem_info(ByVal valoare As String)
-        _firstValue = valoare
+        _sistem_info = valoare
     End Sub
 
     Public Function je_sistem_info() As String
-        Return _firstValue
+        Return _sistem_info
     End Function
 
     Public Sub je_info_disk(ByVal valoare As String)
-        _secondValue = valoare
+        _info_disk = valoare
     End Sub
 
     Public Function je_info_disk() As String
-        Return _secondValue
+        Return _info_disk
     End Function
 
     Public Sub je_network_info(ByVal valoare As String)
-        _thirdValue = valoare
+        _network_info = valoare
     End Sub
 
     Public Function je_network_info() As String
-        Return _thirdValue
+        Return _network_info
     End Function
 End Class
