@@ -1,27 +1,27 @@
 ''' <summary>
-''' One program entry read by info_sistem_form (name, command, whether it is enabled).
+''' One program entry read by info_sistem_form (name, version, whether it is a system update).
 ''' </summary>
 Public NotInheritable Class RegistryEntry
     Private _nume As String
-    Private _comanda As String
-    Private _activ As Boolean
+    Private _versiune As String
+    Private _actualizare As Boolean
 
-    Public Sub New(ByVal nume As String, ByVal comanda As String, ByVal activ As Boolean)
+    Public Sub New(ByVal nume As String, ByVal versiune As String, ByVal actualizare As Boolean)
         _nume = nume
-        _comanda = comanda
-        _activ = activ
+        _versiune = versiune
+        _actualizare = actualizare
     End Sub
 
     Public Function GetName() As String
         Return _nume
     End Function
 
-    Public Function GetCommand() As String
-        Return _comanda
+    Public Function GetVersion() As String
+        Return _versiune
     End Function
 
-    Public Function GetIsEnabled() As Boolean
-        Return _activ
+    Public Function GetIsUpdate() As Boolean
+        Return _actualizare
     End Function
 
     ''' <summary>

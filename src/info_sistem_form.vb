@@ -60,10 +60,10 @@ Public Class info_sistem_form
     ''' always be a ScanRequest.
     ''' </summary>
     Private Sub aplicatii(ByVal data As Object)
-        Dim hidden_updates As ScanRequest
-        hidden_updates = data
+        Dim cerere As ScanRequest
+        cerere = data
         Dim programe_instalate As System.Collections.Generic.List(Of RegistryEntry)
-        programe_instalate = RegistryEntry.ListFromRemoteMachine(hidden_updates.ProcessName, hidden_updates.IncludeHidden)
+        programe_instalate = RegistryEntry.ListFromRemoteMachine(cerere.MachineName, cerere.IncludeHidden)
         Try
             Invoke(New ProgramListCallback(AddressOf actualizeaza_program_interfata), programe_instalate)
         Catch ex As InvalidOperationException When Me.IsDisposed Or Not Me.IsHandleCreated
@@ -79,12 +79,12 @@ Public Class info_sistem_form
 
                 '::::::::::::::::Adauganad in Listview
                 Dim item_nou As New ListViewItem(programe_instalate(contor_aplicatii).GetName()) 'adauga un item
-                item_nou.SubItems.Add(New ListViewItem.ListViewSubItem(item_nou, programe_instalate(contor_aplicatii).GetCommand())) ' la row1 adauga un item
+                item_nou.SubItems.Add(New ListViewItem.ListViewSubItem(item_nou, programe_instalate(contor_aplicatii).GetVersion())) ' la row1 adauga un item
 
-                ' Enabled entries are listed as system updates only when either box is checked;
+                ' Update entries are listed as system updates only when either box is checked;
                 ' the others only while MasterCheckBox is clear. With Master checked, Dependent is
                 ' forced on, so only updates appear.
-                If programe_instalate(contor_aplicatii).GetIsEnabled() = True Then
+                If programe_instalate(contor_aplicatii).GetIsUpdate() = True Then
                     If MasterCheckBox.Checked = True Or DependentCheckBox.Checked = True Then
                         item_nou.SubItems.Add(New ListViewItem.ListViewSubItem(item_nou, "SYSTEM updates")) 'la row1 adauga un item la li 3=2
                         ProgramsListView.Items.Add(item_nou) 'adauga rowu 1 ca este format din 3 1 de LIE
@@ -115,7 +115,7 @@ Public Class info_sistem_form
     End Sub
 
     Private Structure ScanRequest
-        Dim ProcessName As String
+        Dim MachineName As String
         Dim IncludeHidden As Boolean
     End Structure
 
@@ -128,14 +128,14 @@ Public Class info_sistem_form
         ProgressBar.Style = ProgressBarStyle.Continuous
         ProgramsListView.Items.Clear()
 
-        Dim hidden_updates As ScanRequest
-        hidden_updates = Nothing
-        hidden_updates.ProcessName = My.Computer.Name
-        hidden_updates.IncludeHidden = DependentCheckBox.Checked
+        Dim cerere As ScanRequest
+        cerere = Nothing
+        cerere.MachineName = My.Computer.Name
+        cerere.IncludeHidden = DependentCheckBox.Checked
 
         Dim thread_aplicatii As New Thread(AddressOf aplicatii)
         thread_aplicatii.IsBackground = True
-        thread_aplicatii.Start(hidden_updates)
+        thread_aplicatii.Start(cerere)
         Me.ExportButton.Enabled = True
 
 
