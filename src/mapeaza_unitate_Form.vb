@@ -14,7 +14,7 @@ Public Class mapeaza_unitate_Form
     ''' Builds the free-letter list, preselects a default letter, fills the list of mapped drives
     ''' and locks the options until a network path is chosen.
     ''' </summary>
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub mapeaza_unitate_Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim x As Integer
         Me.Text = "Mapează unitate de rețea"
 
@@ -240,26 +240,26 @@ Public Class mapeaza_unitate_Form
     ''' <summary>
     ''' This handler is wired to PersistentCheckBox.Enter, not to the user box.
     ''' </summary>
-    Private Sub Utilizator_TextBox_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PersistentCheckBox.Enter
+    Private Sub Persistent_CheckBox_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PersistentCheckBox.Enter
         Me.HelpTextBox.TextAlign = HorizontalAlignment.Center
         Me.HelpTextBox.Text = "Alegeți opțiunea persistentă dacă doriți să setați unitatea mapată ca persistentă."
     End Sub
-    Private Sub Utilizator_TextBox_Enter_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DirectoryTextBox.Enter
+    Private Sub Director_TextBox_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DirectoryTextBox.Enter
         Me.HelpTextBox.TextAlign = HorizontalAlignment.Center
         Me.HelpTextBox.Text = "Pentru a mapa o unitate de rețea, rășfoiți în dialogul de rășfoire pentru a gasi unitatea"
     End Sub
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForceMappingCheckBox.CheckedChanged
+    Private Sub forteaza_mapare_CheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForceMappingCheckBox.CheckedChanged
         Me.HelpTextBox.TextAlign = HorizontalAlignment.Left
         Me.HelpTextBox.Text = "Opțiunea 'Forțează maparea' permite remaparea literelor deja mapate și întreruperea compromisului din momentul " _
         & "demarării procedurii de mapare." & vbNewLine & _
         "Este o metoda iresponsabilă de a administra resursele rețelei dacă se dovedește o intervenție neadecvată."
     End Sub
-    Private Sub Utilizator_TextBox_Enter_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserTextBox.Enter
+    Private Sub Utilizator_TextBox_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserTextBox.Enter
         Me.HelpTextBox.TextAlign = HorizontalAlignment.Center
         Me.HelpTextBox.Text = "Dacă unitatea de rețea este protejată cu nume și parolă, atunci acestea trebuie specificate; " & _
         "dacă autentificarea nu reușește atunci întreaga încercare va eșua."
     End Sub
-    Private Sub Utilizator_TextBox_Enter_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PasswordTextBox.Enter
+    Private Sub parola_TextBox_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PasswordTextBox.Enter
         Me.HelpTextBox.TextAlign = HorizontalAlignment.Center
         Me.HelpTextBox.Text = "Dacă autentificarea reușește atunci rețeaua este mapată, dacă parola / numele de utilizator pe care l-ai " & _
         "introdus pentru a deschide sesiunea ca utilizator curent sunt diferite față de cele transmise de Sistemul de operare."
