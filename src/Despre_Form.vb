@@ -17,7 +17,7 @@ Public Class Despre_Form
 
     End Sub
 
-    Private Sub Despre_Form_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLinkLabel.LinkClicked
+    Private Sub WebsiteLinkLabel_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLinkLabel.LinkClicked
         Try
             ' Both links open this same address.
             Process.Start("http://www.softwarehouse.example")
@@ -29,7 +29,7 @@ Public Class Despre_Form
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ProjectLinkLabel.LinkClicked
+    Private Sub ProjectLinkLabel_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ProjectLinkLabel.LinkClicked
 
         Try
             Process.Start("http://www.softwarehouse.example")
