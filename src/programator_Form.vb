@@ -17,7 +17,7 @@ Public Class programator_Form
     Dim XMLRead As New Decryptor
 
     ' Activeaza setarile doar cand backup-ul este automat.
-    Private Sub Panel()
+    Private Sub activeaza_setari_automate()
 
         ' ConditionsGroupBox itself is never disabled here, so the shutdown settings stay usable
         ' in both modes; only the schedule and the wake option depend on the mode.
@@ -207,14 +207,14 @@ Public Class programator_Form
         Dim Input_Scheduler As New Microsoft.Win32.TaskScheduler.TaskService
         Dim g_TaskName As String = My.Application.Info.AssemblyName
         Dim runDateTime As DateTime
-        Dim StrDataStart As String  'facem aceste variabile pentru a lua separat ziua, luna si anul 
+        Dim StrAnStart As String  'facem aceste variabile pentru a lua separat ziua, luna si anul 
         Dim StrLunaStart As String
         Dim StrZiStart As String
         Dim StrCommand As String   ' variabila care o folosim pentru a lansa programul
 
         If Not is_manual Then
             ' iau luna separat
-            StrDataStart = StartDatePicker.Value.Year.ToString
+            StrAnStart = StartDatePicker.Value.Year.ToString
             StrLunaStart = StartDatePicker.Value.Month.ToString
             StrZiStart = StartDatePicker.Value.Day.ToString
             ' The command is the assembly's own executable in the application folder. For example,
@@ -224,7 +224,7 @@ Public Class programator_Form
             ' Builds "year/month/day hour:minute:00" from the two pickers without zero padding;
             ' for example 9:07 gives "9:7:00". The date comes only from StartDatePicker and the
             ' time only from StartTimePicker, and the seconds are always zero.
-            runDateTime = DateTime.Parse(StrDataStart & "/" & StrLunaStart & "/" & StrZiStart & " " & StartTimePicker.Value.Hour.ToString & ":" & StartTimePicker.Value.Minute & ":00")
+            runDateTime = DateTime.Parse(StrAnStart & "/" & StrLunaStart & "/" & StrZiStart & " " & StartTimePicker.Value.Hour.ToString & ":" & StartTimePicker.Value.Minute & ":00")
 
             ' cu metoda asta preluam utilizatorul curent
             Input_Scheduler.UserName = String.Empty
@@ -301,10 +301,10 @@ Public Class programator_Form
                     Case 2 ' La logare
 
                         ' Declaram un trigger la logare
-                        Dim aux_daily As Microsoft.Win32.TaskScheduler.LogonTrigger = New Microsoft.Win32.TaskScheduler.LogonTrigger
+                        Dim aux_logon As Microsoft.Win32.TaskScheduler.LogonTrigger = New Microsoft.Win32.TaskScheduler.LogonTrigger
 
                         ' Adaugam in scheduler trigger-ul declarat mai sus 
-                        task.Triggers.Add(aux_daily)
+                        task.Triggers.Add(aux_logon)
                 End Select
 
                 ' definim actiunea
@@ -417,7 +417,7 @@ Public Class programator_Form
         ' here.
         CloseComputerNumericUpDown.Value = My.Settings.interval_inchidere
 
-        Panel()
+        activeaza_setari_automate()
 
         ' Called again after the day boxes are loaded. Setting SelectedIndex above already ran it,
         ' but before the days were assigned, so this second call is what clears the stored days
@@ -556,7 +556,7 @@ Public Class programator_Form
     Private Sub Manual_RadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManualRadioButton.CheckedChanged
         ' Returns early if the event fires before SettingsGroupBox is assigned.
         If SettingsGroupBox Is Nothing Then Exit Sub
-        Panel()
+        activeaza_setari_automate()
         If ManualRadioButton.Checked Then
             If My.Settings.backup_manual Then
                 schimbari_valori(ManualRadioButton.GetHashCode()) = False
@@ -840,7 +840,7 @@ Public Class programator_Form
     ''' <summary>
     ''' Handles CancelButton, which is enabled only while CloseComputerCheckBox is checked.
     ''' </summary>
-    Private Sub PictureInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
+    Private Sub Anuleaza_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
         Dim sHelpPath As String = "http://support.example"
         Dim prProcess As New Process
         prProcess.StartInfo.FileName = sHelpPath
