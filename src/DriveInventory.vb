@@ -78,7 +78,6 @@ Friend NotInheritable Class DriveInventory
     Public Overrides Function ToString() As String
         ' Scans before printing, so every call reports a fresh scan.
         LoadDrives()
-        Dim report As String = String.Empty
         Dim sb As StringBuilder
         Dim sep As String = "--------------------------------------------------------------------------------------------"
         sb = New StringBuilder()
@@ -132,8 +131,7 @@ Friend NotInheritable Class DriveInventory
             sb.AppendLine(sep)
         End If
 
-        report = sb.ToString()
-        Return report
+        Return sb.ToString()
     End Function
 
     ''' <summary>

@@ -10,7 +10,6 @@ Friend NotInheritable Class SystemReports
     ''' </summary>
     Public Shared Function BuildNetworkReport() As String
         Dim sb As StringBuilder
-        Dim mystring As String
         Dim HostName As String
         Dim info_adaptoare_retea As NetworkInterface()
         Dim properties As IPInterfaceProperties
@@ -81,8 +80,7 @@ Friend NotInheritable Class SystemReports
             End If
 
         Next
-        mystring = sb.ToString
-        Return mystring
+        Return sb.ToString
     End Function
 
 
@@ -90,7 +88,6 @@ Friend NotInheritable Class SystemReports
     ''' <para>Citeste informatii despre sistem.</para>
     ''' </summary>
     Public Shared Function BuildSystemReport() As String
-        Dim myString As String
         Dim _Key As RegistryKey
         ' OpenSubKey returns Nothing for a missing key, and the next call in the chain would then
         ' throw. All five levels must exist.
@@ -114,7 +111,6 @@ Friend NotInheritable Class SystemReports
 
         '---Create Log
         sb = New StringBuilder()
-        myString = String.Empty
 
         ' Inside this block .Name and .Info refer to My.Computer. My.User is read separately.
         With My.Computer
@@ -166,8 +162,7 @@ Friend NotInheritable Class SystemReports
         joinK.Close()
         _Key.Close()
 
-        myString = sb.ToString
-        Return myString
+        Return sb.ToString
     End Function
 
     ''' <summary>

@@ -632,10 +632,8 @@ Public Class programator_Form
     ''' </summary>
     Private Sub la_ora_DateTimePicker_ValueChanged(sender As System.Object, e As System.EventArgs) Handles StartTimePicker.ValueChanged
         ' Se retine in hashtable daca ora difera de cea salvata
-        Dim date_picker_afisat_catre_utilizator As DateTime
         ' sunt doar orele si minutele dar la data actuala
-        date_picker_afisat_catre_utilizator = My.Settings.ora_start
-        If date_picker_afisat_catre_utilizator.Hour <> StartTimePicker.Value.Hour Or _
+        If My.Settings.ora_start.Hour <> StartTimePicker.Value.Hour Or _
             My.Settings.ora_start.Minute <> StartTimePicker.Value.Minute Or _
             My.Settings.ora_start.Second <> StartTimePicker.Value.Second Then
             schimbari_valori(StartTimePicker.GetHashCode()) = True
@@ -786,10 +784,7 @@ Public Class programator_Form
 
         ' Se retine in hashtable daca data difera de cea salvata
 
-        Dim date_picker_afisat_catre_utilizator As DateTime
-
-        date_picker_afisat_catre_utilizator = My.Settings.Data_start
-        If date_picker_afisat_catre_utilizator.Day <> StartDatePicker.Value.Day Or _
+        If My.Settings.Data_start.Day <> StartDatePicker.Value.Day Or _
             My.Settings.Data_start.Month <> StartDatePicker.Value.Month Or _
             My.Settings.Data_start.Year <> StartDatePicker.Value.Year Then
             schimbari_valori(StartDatePicker.GetHashCode()) = True
