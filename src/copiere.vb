@@ -298,7 +298,7 @@ Public NotInheritable Class Copiere
         ' path, not from director_sursa, so every nested folder keeps the root folder's own name
         ' plus its relative part. With a cut index of 8, each path below the root is placed under
         ' the destination from character 8 on.
-        director_destinatie = IO.Path.Combine(Me._destinatie.FullName, CType(director_sursa.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1), String))
+        director_destinatie = IO.Path.Combine(Me._destinatie.FullName, director_sursa.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1))
         Try
 
             'cream director
@@ -318,7 +318,7 @@ Public NotInheritable Class Copiere
                 ' length off the total, so it must be set before that call.
                 _fisier_sursa = New IO.FileInfo(fisier)
                 Try
-                    _fisier_destinatie = New IO.FileInfo(IO.Path.Combine(Me._destinatie.FullName, CType(_fisier_sursa.FullName.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1), String)))
+                    _fisier_destinatie = New IO.FileInfo(IO.Path.Combine(Me._destinatie.FullName, _fisier_sursa.FullName.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1)))
                     atribut_fisier = _fisier_sursa.Attributes
                     copiere_fisiere(_fisier_sursa.FullName, _fisier_destinatie.FullName)
                 Catch exc_tread As Threading.ThreadAbortException
@@ -366,7 +366,7 @@ Public NotInheritable Class Copiere
     ''' caught per file.
     ''' </summary>
     Private Sub copiere_directoare_cu_VSS(ByVal director_sursa As String, ByVal director_destinatie As String)
-        director_destinatie = IO.Path.Combine(Me._destinatie.FullName, CType(director_sursa.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1), String))
+        director_destinatie = IO.Path.Combine(Me._destinatie.FullName, director_sursa.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1))
         Try
 
             'cream director
@@ -707,16 +707,15 @@ Public NotInheritable Class Copiere
         Public Sub MountVssSnapshot(ByVal info_director_sursa As IO.DirectoryInfo)
             RaiseEvent montare_sau_demontare_vss(True)
 
-            Dim inf_dir As IO.DirectoryInfo = info_director_sursa
             Try
                 RaiseEvent info(StringTable.LookupString(382281192) + Now.ToLongTimeString + StringTable.LookupString(382334530))
 
                 'Load VSS Managed wrapper assembly
-                Dim oWMI As Alphaleonis.Win32.Vss.IVssImplementation = Alphaleonis.Win32.Vss.VssUtils.LoadImplementation()
+                Dim oVssImplementation As Alphaleonis.Win32.Vss.IVssImplementation = Alphaleonis.Win32.Vss.VssUtils.LoadImplementation()
                 ' The mounted flag is set before components exist. The Catch clears it.
                 SetVssMounted(True)
                 'Create VSS Class 
-                oVSS = oWMI.CreateVssBackupComponents()
+                oVSS = oVssImplementation.CreateVssBackupComponents()
                 oVSS.InitializeForBackup(Nothing)
                 oVSS.SetBackupState(False, True, Alphaleonis.Win32.Vss.VssBackupType.Full, False)
                 Using t As Alphaleonis.Win32.Vss.IVssAsync = oVSS.GatherWriterMetadata() : t.Wait() : End Using
@@ -725,7 +724,7 @@ Public NotInheritable Class Copiere
                 'snapshot set
                 gSnapshotSet = oVSS.StartSnapshotSet()
                 'add volume 
-                sVolume = inf_dir.Root.Name
+                sVolume = info_director_sursa.Root.Name
                 gsnapshot = oVSS.AddToSnapshotSet(sVolume, Guid.Empty)
                 'prepare for backup
                 Using t As Alphaleonis.Win32.Vss.IVssAsync = oVSS.PrepareForBackup() : t.Wait() : End Using
