@@ -1749,18 +1749,18 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                             lista_fisiere_incercate_ftp.Add(Me.ftp_nou.adresa_fisier_ftp)
                         End If
 
-                        ' ProbeAddresses is called only when a failed attempt began uploading. The upload
+                        ' DeleteRemoteFiles is called only when a failed attempt began uploading. The upload
                         ' that ended Ok is taken off first, as retries often reuse its remote name.
                         If Me.GetFtpUploadStatus <> Backup.tip_status.Eroare Then lista_fisiere_incercate_ftp.RemoveAll(Function(adresa) adresa = Me.ftp_nou.adresa_fisier_ftp)
                         If lista_fisiere_incercate_ftp.Count <> 0 Then
-                            Me.ftp_nou.ProbeAddresses(lista_fisiere_incercate_ftp)
+                            Me.ftp_nou.DeleteRemoteFiles(lista_fisiere_incercate_ftp)
                         End If
 
                     ElseIf Me.GetFtpUploadStatus = Backup.tip_status.Eroare And Me.ftp_nou.a_inceput_uploadul Then
                         ' Without retries, the single failed attempt is probed directly, again
                         ' only if it began uploading.
                         lista_fisiere_incercate_ftp.Add(Me.ftp_nou.adresa_fisier_ftp)
-                        Me.ftp_nou.ProbeAddresses(lista_fisiere_incercate_ftp)
+                        Me.ftp_nou.DeleteRemoteFiles(lista_fisiere_incercate_ftp)
                     End If
 
                     ' incarca_arhiva_ftp overwrites info_destinatie_fisier_arhivare_ftp on every

@@ -82,9 +82,9 @@ Public NotInheritable Class FTP
     Public valoare_crc32_destinatie_Ftp As Int32 = 0
 #End Region
 #Region "Constructor"
-    Public Sub New(ByVal info_arhiva_sursa As System.IO.FileInfo, ByVal p_drv_ftp As Parametrii)
+    Public Sub New(ByVal info_arhiva_sursa As System.IO.FileInfo, ByVal parametri_ftp As Parametrii)
         Me.SourceFile(info_arhiva_sursa)
-        param_ftp = p_drv_ftp
+        param_ftp = parametri_ftp
         'daca nu am dimensiune inseamna ca upload-ul de s-a iterat arhiva tn a fost creat in reincercare
         '(adica valeireadimensiune sunt egale cu 0) ->> sa punem dimensiunea arhivei ca aceste valori (tot nu stim valoarea reala a dimensiunii arhivei tn pana in acest moment)
         If param_ftp.info_sursa.dimensiune = 0 Then param_ftp.info_sursa.dimensiune = Me._fisier_sursa.Length
@@ -97,15 +97,15 @@ Public NotInheritable Class FTP
             ' The upload runs inside the constructor. Failures are reported through events rather
             ' than thrown, and adresa_fisier_ftp is set here for the later calls to
             ' VerifyUploadedFile.
-            Me.upload_ftp(_fisier_sursa.FullName, p_drv_ftp)
+            Me.upload_ftp(_fisier_sursa.FullName, parametri_ftp)
         Catch tae As Threading.ThreadAbortException
             RaiseEvent atentionari("Upload: Thread fortat sa se termine datorita sosire termen limita bkp- ora: " & Now.ToLongDateString & " " & Now.ToLongTimeString)
         Catch fnf_ As IO.FileNotFoundException
             RaiseEvent atentionari(directoare.exceptii.mesaje.FormatLabeledMessage(_fisier_sursa.FullName, fnf_.Message))
         Catch uae_ As UnauthorizedAccessException
             RaiseEvent atentionari(directoare.exceptii.mesaje.FormatSimpleMessage(uae_.Message))
-        Catch dnf_ As IO.PathTooLongException
-            RaiseEvent atentionari(directoare.exceptii.mesaje.FormatPairMessage(_fisier_sursa.FullName, dnf_.Message))
+        Catch ptl_ As IO.PathTooLongException
+            RaiseEvent atentionari(directoare.exceptii.mesaje.FormatPairMessage(_fisier_sursa.FullName, ptl_.Message))
         Catch ex As Exception
             RaiseEvent atentionari(directoare.exceptii.mesaje.FormatAlertMessage(_fisier_sursa.FullName, ex.Message))
         Finally
@@ -173,7 +173,7 @@ Public NotInheritable Class FTP
         End Try
     End Sub
 #End Region
-    Public Sub ProbeAddresses(ByVal lista_fisiere_upld As List(Of String))
+    Public Sub DeleteRemoteFiles(ByVal lista_fisiere_upld As List(Of String))
         RaiseEvent info("Upload-ul s-a terminat.Se curata anumite fisiere urmand ca fisierele ramase sa fie uploadate pe ftp")
         For Each fisier_vechi As String In lista_fisiere_upld
             Try
@@ -205,8 +205,8 @@ Public NotInheritable Class FTP
     Public Sub VerifyUploadedFile(ByVal param_ftp As Parametrii)
         Dim response_ftp As FtpWebResponse = Nothing
         Dim request_ftp As FtpWebRequest
-        Dim fisier_sters As FtpWebResponse = Nothing
-        Dim fisierul_sters As FtpWebRequest
+        Dim response_descarcare As FtpWebResponse = Nothing
+        Dim request_descarcare As FtpWebRequest
         Try
             ' If the upload never built the remote address, this request fails and the handler
             ' below reports size 0.
@@ -217,17 +217,15 @@ Public NotInheritable Class FTP
             response_ftp = request_ftp.GetResponse()
             RaiseEvent info(My.Computer.Clock.LocalTime.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.GetCultureInfo("en")) & " Dimensiunea arhivei pe server este de: " & response_ftp.ContentLength)
             If param_ftp.VerifyCrc32 Then
-                fisierul_sters = WebRequest.Create(adresa_fisier_ftp)
-                fisierul_sters.Credentials = New NetworkCredential(param_ftp.utilizator, decriptare_noua.Decript_3DES_cu_parola_de_criptare(param_ftp.parola))
-                fisierul_sters.EnableSsl = param_ftp.UseSsl
-                fisierul_sters.Method = WebRequestMethods.Ftp.DownloadFile
-                fisierul_sters.Timeout = param_ftp.timeout * 1000
-                fisier_sters = fisierul_sters.GetResponse()
-                Dim dimnsiune_fisier_pe_Ftp_sters As Stream
-                dimnsiune_fisier_pe_Ftp_sters = fisier_sters.GetResponseStream()
+                request_descarcare = WebRequest.Create(adresa_fisier_ftp)
+                request_descarcare.Credentials = New NetworkCredential(param_ftp.utilizator, decriptare_noua.Decript_3DES_cu_parola_de_criptare(param_ftp.parola))
+                request_descarcare.EnableSsl = param_ftp.UseSsl
+                request_descarcare.Method = WebRequestMethods.Ftp.DownloadFile
+                request_descarcare.Timeout = param_ftp.timeout * 1000
+                response_descarcare = request_descarcare.GetResponse()
                 ' The CRC is taken over the whole download stream, so this check downloads the
                 ' full archive again within the timeout set above.
-                Me.valoare_crc32_destinatie_Ftp = Me.scoate_crc32.ComputeChecksum(dimnsiune_fisier_pe_Ftp_sters)
+                Me.valoare_crc32_destinatie_Ftp = Me.scoate_crc32.ComputeChecksum(response_descarcare.GetResponseStream())
                 RaiseEvent info(My.Computer.Clock.LocalTime.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.GetCultureInfo("en")) & _
                                        " Crc32 Ftp " & String.Format("0x{0:X}", valoare_Crc32_sursa))
                 RaiseEvent info(My.Computer.Clock.LocalTime.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.GetCultureInfo("en")) _
@@ -247,7 +245,7 @@ Public NotInheritable Class FTP
             RaiseEvent erori(My.Computer.Clock.LocalTime.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.GetCultureInfo("en")) & " Problema la verificarea fisierului pe serverul ftp: " & ex.Message)
         Finally
             ' Closing each response also closes its stream and frees its connection.
-            If fisier_sters IsNot Nothing Then fisier_sters.Close()
+            If response_descarcare IsNot Nothing Then response_descarcare.Close()
             If response_ftp IsNot Nothing Then response_ftp.Close()
         End Try
     End Sub
