@@ -1157,8 +1157,8 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
                 Dim raport_final As String = String.Empty
                 Dim operatii_executate As String = String.Empty
-                Dim mesaj_verificare_calc_cintec As String = String.Empty
-                Dim nr_ora As String = String.Empty
+                Dim mesaj_status As String = String.Empty
+                Dim mesaj_fara_operatii As String = String.Empty
 
                 Dim info_date As DataTimp = New DataTimp
                 ' The interval covers the whole executa_backup call: the before action, the
@@ -1183,7 +1183,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                             'nu au fost modificari care trebuie facute, se considera backup Ok
                             Me.SetStatus(Backup.tip_status.Ok)
                             Me.SetPerformedDate(My.Computer.Clock.LocalTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.GetCultureInfo("en-US")))
-                            nr_ora = "Nu au fost operatii de executat"
+                            mesaj_fara_operatii = "Nu au fost operatii de executat"
                         Else
 
                             ' The real sync must have run and the destination drive must still be
@@ -1247,19 +1247,19 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                                     Select Case Me.GetStatus
 
                                         Case Backup.tip_status.Ok
-                                            mesaj_verificare_calc_cintec = "Ore: " & interval.Hours & vbCrLf & "Minute: " & interval.minute & vbCrLf & "Secunde: " & interval.secunde & vbCrLf & "Terminat cu status: " & Backup.tip_status.Ok.ToString & vbCrLf
+                                            mesaj_status = "Ore: " & interval.Hours & vbCrLf & "Minute: " & interval.minute & vbCrLf & "Secunde: " & interval.secunde & vbCrLf & "Terminat cu status: " & Backup.tip_status.Ok.ToString & vbCrLf
 
                                         Case Backup.tip_status.Atentionari
 
                                         Case Backup.tip_status.Eroare
-                                            mesaj_verificare_calc_cintec = vbCrLf & "Terminat cu status: " & Backup.tip_status.Eroare.ToString & vbCrLf
+                                            mesaj_status = vbCrLf & "Terminat cu status: " & Backup.tip_status.Eroare.ToString & vbCrLf
 
                                     End Select
                                 Else
                                     Me.SetStatus(Backup.tip_status.Eroare)
                                     Me.SetPerformedDate(My.Computer.Clock.LocalTime.ToString("dd/MM/yyyy HH:mm:ss", CultureInfo.GetCultureInfo("en-US")))
 
-                                    mesaj_verificare_calc_cintec = vbCrLf & "Terminat cu status: " & Backup.tip_status.Eroare.ToString & vbCrLf
+                                    mesaj_status = vbCrLf & "Terminat cu status: " & Backup.tip_status.Eroare.ToString & vbCrLf
 
                                 End If
 
@@ -1280,20 +1280,20 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
                                    Me.GetBackupType.ToString & " catre " & Me._destinatie.FullName & "_Guid_" & Me.param_backup.parametrii_sincronizare.guid_destinatie & " data: " &
                                    My.Computer.Clock.LocalTime.ToLongDateString & " ora_start: " & DateTime.Now.ToString("HH:mm:ss", CultureInfo.GetCultureInfo("en-US")) & " ora_inceput: " & data_inceput & " ora_sfarsit: " & data_end & ": " & vbCrLf & vbCrLf
 
-                        mesaj_verificare_calc_cintec = vbCrLf & "Terminat cu status: " & Backup.tip_status.Eroare.ToString & vbCrLf
+                        mesaj_status = vbCrLf & "Terminat cu status: " & Backup.tip_status.Eroare.ToString & vbCrLf
 
                         Me.scrie_mesaj_in_log(raport_final &
                                    operatii_executate &
-                                    mesaj_verificare_calc_cintec &
-                                    nr_ora)
+                                    mesaj_status &
+                                    mesaj_fara_operatii)
 
                         ' On this path the report is raised and the method exits, so
                         ' raport_final_backup fires only once and the empty final message is never
                         ' sent.
                         RaiseEvent raport_final_backup(raport_final &
                                    operatii_executate &
-                                    mesaj_verificare_calc_cintec &
-                                    nr_ora)
+                                    mesaj_status &
+                                    mesaj_fara_operatii)
 
                         Exit Sub
                     End If
@@ -1305,15 +1305,15 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
                     Me.scrie_mesaj_in_log(raport_final &
                                    operatii_executate &
-                                    mesaj_verificare_calc_cintec &
-                                    nr_ora)
+                                    mesaj_status &
+                                    mesaj_fara_operatii)
 
                     ' Sync runs continue after this report to the common code below, which raises
                     ' raport_final_backup a second time.
                     RaiseEvent raport_final_backup(raport_final &
                                    operatii_executate &
-                                    mesaj_verificare_calc_cintec &
-                                    nr_ora)
+                                    mesaj_status &
+                                    mesaj_fara_operatii)
 
                 Else
                     Me.SetStatus(Backup.tip_status.Eroare)
@@ -1327,7 +1327,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
             ' Text is built only when the current language is Ro; any other language gives an
             ' empty message in the log and in raport_final_backup. For Sincronizare the result is
             ' always empty, since the sync report was already written above.
-            Dim mesaj_final As String = Me.AfiseazaMesajeLogFisier(limba.GetCurrentLanguage())
+            Dim mesaj_final As String = Me.ConstruiesteMesajFinal(limba.GetCurrentLanguage())
 
             If Me.param_backup.scrie_log Then
                 log.WriteLine(mesaj_final)
@@ -1464,7 +1464,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
     End Sub
 
     Public Sub SimulateBackup(ByVal tip_backup As BackupType)
-        Dim corectare_data_Math_Round As New DataTimp
+        Dim timer_simulare As New DataTimp
         Dim parametrii_simulare_zip As New ZIP.Parametrii
         Dim parametrii_simulare_copiere As New Copiere.parametrii
 
@@ -1522,7 +1522,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
                 ' The simulation time is measured between the two source scans, so it includes the
                 ' whole Simulare run.
-                interval = corectare_data_Math_Round.GetInterval(Me.info_sursa_inceput.Timestamp, Me.info_sursa_sfarsit.Timestamp)
+                interval = timer_simulare.GetInterval(Me.info_sursa_inceput.Timestamp, Me.info_sursa_sfarsit.Timestamp)
 
                 log_simulare.Append("Simularea a durat: " & interval.Hours & " ore, " & interval.minute & " minute, " & interval.secunde & " secunde.")
 
@@ -1849,7 +1849,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
 
         Me.ftp_nou.VerifyUploadedFile(Me.param_backup.parametrii_ftp)
         ' This summary is taken after the remote file was verified. Its timestamp ends the upload
-        ' interval printed by AfiseazaMesajeLogFisier, and a retry replaces it.
+        ' interval printed by ConstruiesteMesajFinal, and a retry replaces it.
         Me.info_Destinatie_fisier_ftp = directoare.GetFileSummary(Me.DestinationFile.FullName)
     End Sub
 
@@ -1905,7 +1905,7 @@ Public NotInheritable Class Backup : Inherits parametrii_generali
     ''' parts are joined in a fixed order at the end, and aditional_info and locatia always stay
     ''' empty.
     ''' </summary>
-    Private Function AfiseazaMesajeLogFisier(ByVal limba_selectata As limba.limbi_disponibile) As String
+    Private Function ConstruiesteMesajFinal(ByVal limba_selectata As limba.limbi_disponibile) As String
         Dim bld As New StringBuilder
         Dim timer_backup As New DataTimp
 
