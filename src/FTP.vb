@@ -38,10 +38,10 @@ Public NotInheritable Class FTP
         Public Property interval_astepare_reincercare_upload() As Integer = 5
 #End Region
     End Class
-    Public Delegate Sub ErrorHandler(ByVal p0 As String)
-    Public Delegate Sub WarningHandler(ByVal p0 As String)
-    Public Delegate Sub InfoHandler(ByVal p0 As String)
-    Public Delegate Sub SizeHandler(ByVal p0 As Double)
+    Public Delegate Sub ErrorHandler(ByVal mesaj As String)
+    Public Delegate Sub WarningHandler(ByVal mesaj As String)
+    Public Delegate Sub InfoHandler(ByVal mesaj As String)
+    Public Delegate Sub SizeHandler(ByVal dimensiune_pe_server As Double)
     Public Shared Event erori As ErrorHandler
     Public Shared Event atentionari As WarningHandler
     Public Shared Event info As InfoHandler

@@ -8,9 +8,9 @@ Imports System.IO
 Public NotInheritable Class Simulare
     Inherits parametrii_generali
 
-    Public Delegate Sub ErrorHandler(ByVal p0 As String)
-    Public Delegate Sub WarningHandler(ByVal p0 As String)
-    Public Delegate Sub InfoHandler(ByVal p0 As String, ByVal p1 As String, ByVal p2 As MessageBoxButtons, ByVal p3 As MessageBoxIcon, ByVal p4 As Boolean)
+    Public Delegate Sub ErrorHandler(ByVal mesaj As String)
+    Public Delegate Sub WarningHandler(ByVal mesaj As String)
+    Public Delegate Sub InfoHandler(ByVal text As String, ByVal caption As String, ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon, ByVal defaultButton As Boolean)
     Public Shared Event erori As ErrorHandler
     Public Shared Event atentionari As WarningHandler
     Public Shared Event info As InfoHandler

@@ -203,9 +203,9 @@ Imports System.IO
 
     End Class
 
-    Public Delegate Sub ErrorNotifier(ByVal p0 As String)
-    Public Delegate Sub WarningNotifier(ByVal p0 As String)
-    Public Delegate Sub InfoNotifier(ByVal p0 As String)
-    Public Delegate Sub ProgressNotifier(ByVal p0 As Object, ByVal p1 As streamuri.ProgressBar_EventArgs)
+    Public Delegate Sub ErrorNotifier(ByVal mesaj As String)
+    Public Delegate Sub WarningNotifier(ByVal mesaj As String)
+    Public Delegate Sub InfoNotifier(ByVal mesaj As String)
+    Public Delegate Sub ProgressNotifier(ByVal sender As Object, ByVal e As streamuri.ProgressBar_EventArgs)
 
 End Class

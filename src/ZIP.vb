@@ -298,10 +298,10 @@ Public NotInheritable Class ZIP
         RemoveHandler arhivare_fisier_temp_Vss, value
     End Sub
 
-    Public Delegate Sub ErrorHandler(ByVal p0 As String)
-    Public Delegate Sub WarningHandler(ByVal p0 As String)
-    Public Delegate Sub InfoHandler(ByVal p0 As String)
-    Public Delegate Sub TempArchiveHandler(ByVal p0 As Boolean)
+    Public Delegate Sub ErrorHandler(ByVal mesaj As String)
+    Public Delegate Sub WarningHandler(ByVal mesaj As String)
+    Public Delegate Sub InfoHandler(ByVal mesaj As String)
+    Public Delegate Sub TempArchiveHandler(ByVal arhivare_in_curs As Boolean)
 
 
     <Serializable()> _

@@ -202,8 +202,8 @@ Imports System.IO
 
     End Class
 
-    Public Delegate Sub StreamErrorNotifier(ByVal p0 As String)
-    Public Delegate Sub StreamWarningNotifier(ByVal p0 As String)
-    Public Delegate Sub StreamInfoNotifier(ByVal p0 As String)
-    Public Delegate Sub StreamProgressNotifier(ByVal p0 As Object, ByVal p1 As ProgressBar_EventArgs)
+    Public Delegate Sub StreamErrorNotifier(ByVal mesaj As String)
+    Public Delegate Sub StreamWarningNotifier(ByVal mesaj As String)
+    Public Delegate Sub StreamInfoNotifier(ByVal mesaj As String)
+    Public Delegate Sub StreamProgressNotifier(ByVal sender As Object, ByVal e As ProgressBar_EventArgs)
 End Class
