@@ -74,7 +74,7 @@ Public NotInheritable Class Simulare
         End If
 
         Try
-            copiereDirectoare(directorSursa.FullName, directorDestinatie.FullName)
+            simuleazaCopiereDirector(directorSursa.FullName, directorDestinatie.FullName)
             ' Success needs all six counters at zero. Missing files or folders are only warned
             ' about and never block it.
             If exceptii.GetFileInUseCount() = 0 And exceptii.GetPathTooLongFileCount() = 0 And exceptii.GetPathTooLongDirectoryCount() = 0 And exceptii.GetUnauthorizedFileCount() = 0 And exceptii.GetUnauthorizedDirectoryCount() = 0 And exceptii.GetGeneralExceptionCount() = 0 Then
@@ -97,13 +97,13 @@ Public NotInheritable Class Simulare
     ''' counted once and all its files are skipped. Each nested call has its own Try, so sibling
     ''' folders still run.
     ''' </summary>
-    Private Sub copiereDirectoare(ByVal folderSursa As String, ByVal folderDestinatie As String)
+    Private Sub simuleazaCopiereDirector(ByVal folderSursa As String, ByVal folderDestinatie As String)
 
         Try
             variabila_temp = New System.IO.DirectoryInfo(System.IO.Path.Combine(_destinatie.FullName, folderSursa.Substring(_sursa.FullName.LastIndexOf("\") + 1)))
             Dim director As String
             For Each director In System.IO.Directory.GetDirectories(folderSursa)
-                copiereDirectoare(director, folderDestinatie)
+                simuleazaCopiereDirector(director, folderDestinatie)
             Next
             Dim fisier As String
             For Each fisier In System.IO.Directory.GetFiles(folderSursa)
@@ -122,7 +122,7 @@ Public NotInheritable Class Simulare
                     Continue For
                 End Try
                 ' Only the source file is opened; the destination path is never touched.
-                copiereFisere(_fisier_sursa.FullName, _fisier_destinatie.FullName)
+                simuleazaCopiereFisier(_fisier_sursa.FullName, _fisier_destinatie.FullName)
             Next
         Catch ex As System.IO.DirectoryNotFoundException
             RaiseEvent atentionari(directoare.exceptii.mesaje.FormatNoticeMessage(folderSursa, ex.Message))
@@ -157,7 +157,7 @@ Public NotInheritable Class Simulare
     ''' Opening with the configured access, share and buffer settings, then closing at once, shows
     ''' whether a real copy could read the file.
     ''' </summary>
-    Private Sub copiereFisere(ByVal FisierSursa As String, ByVal FisierDestinatie As String)
+    Private Sub simuleazaCopiereFisier(ByVal FisierSursa As String, ByVal FisierDestinatie As String)
 
         Try
             'Simulare creare fisier

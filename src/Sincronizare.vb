@@ -102,7 +102,7 @@ Imports System.IO
         Dim guid_sursa As Guid = New System.Guid(Me.param_sincronizare.guid_sursa)
         Dim guid_destinatie = New System.Guid(Me.param_sincronizare.guid_destinatie)
         param_sincronizare.optiune_foloseste_vss = foloseste_vss
-        Dim foloseste_fisier_ascunse As Boolean = param_sincronizare.exclude_fisiere_ascunse
+        Dim exclude_fisiere_ascunse As Boolean = param_sincronizare.exclude_fisiere_ascunse
         Dim exclude_fisiere_sistem As Boolean = Me.param_sincronizare.exclude_fisiere_sistem
         Dim exclude_fisiere_readonly As Boolean = Me.param_sincronizare.exclude_fisiere_readonly
 

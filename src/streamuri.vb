@@ -2,7 +2,7 @@ Imports WindowsApplication1.directoare
 Imports System.IO
 <Serializable()> Public NotInheritable Class streamuri : Implements IDisposable
 
-#Region "NameSpace"
+#Region "Campuri"
 
     Private lungime As Integer
     Private buffer_memorie() As Byte
@@ -140,7 +140,7 @@ Imports System.IO
 #End Region
 
 
-    Protected Sub Dispose2(ByVal disposing As Boolean)
+    Protected Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
         End If
         Me.disposedValue = True
@@ -148,7 +148,7 @@ Imports System.IO
 
 #Region " IDisposable Support "
     Public Sub Dispose() Implements IDisposable.Dispose
-        Dispose2(True)
+        Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub
 #End Region
