@@ -32,16 +32,16 @@ Public NotInheritable Class Copiere
     Public nr_fisiere_succes_vss As Integer = 0
     Public nr_fisiere_fail_vss As Integer = 0
     'folderul se copiaza integral
-    Sub New(ByVal info_director_sursa As IO.DirectoryInfo, ByVal info_director_destinatie As IO.DirectoryInfo, ByVal parametri_copiere As parametrii, ByVal se_va_folosi_VSS As Boolean, ByVal verificare_privilegii_VSS As Boolean)
+    Sub New(ByVal info_director_sursa As IO.DirectoryInfo, ByVal info_director_destinatie As IO.DirectoryInfo, ByVal parametri_copiere As parametrii, ByVal se_va_folosi_VSS As Boolean, ByVal numai_prin_vss As Boolean)
 
         'setam _sursa si destinatie
         If parametri_copiere.tip_copiere <> parametrii.TransferMode.Windows Then
-            ' Windows mode is never changed. Without VSS, Normal is forced. With VSS and verified
-            ' privileges, VSS is forced. Otherwise the passed mode is kept, Combinat by default.
+            ' Windows mode is never changed. Without VSS, Normal is forced. With VSS and
+            ' numai_prin_vss, VSS is forced. Otherwise the passed mode is kept, Combinat by default.
             ' The caller's parametrii object is modified in place.
             If se_va_folosi_VSS = False Then
                 parametri_copiere.tip_copiere = parametrii.TransferMode.Normal
-            ElseIf verificare_privilegii_VSS Then
+            ElseIf numai_prin_vss Then
                 parametri_copiere.tip_copiere = parametrii.TransferMode.VSS
             End If
         End If
@@ -170,7 +170,7 @@ Public NotInheritable Class Copiere
         End If
     End Sub
     ''' <summary>
-    ''' This constructor copies a single file. Unlike the folder constructor, it takes no privilege
+    ''' This constructor copies a single file. Unlike the folder constructor, it takes no VSS-only
     ''' flag, so with VSS allowed the passed mode is kept as is.
     ''' </summary>
     Sub New(ByVal info_fisier_sursa As IO.FileInfo, ByVal info_director_destinatie As IO.DirectoryInfo, ByVal parametri_copiere As parametrii, ByVal se_va_folosi_VSS As Boolean)
