@@ -74,7 +74,6 @@ Imports ICSharpCode.SharpZipLib
             Dim p As Integer = 1
             Dim s As Double
             Dim simbol As String = String.Empty
-            Dim val As String
 
             ' Divides by 1024 until the rounded value drops below 1024, and l counts the divisions
             ' to pick the unit symbol. Example: 1,048,576 gives 1024 after the first pass (p = 1),
@@ -102,8 +101,7 @@ Imports ICSharpCode.SharpZipLib
                 End Select
             End While
 
-            val = Math.Round(lngByte, 2).ToString + StringTable.LookupString(382272132) + simbol
-            Return val
+            Return Math.Round(lngByte, 2).ToString + StringTable.LookupString(382272132) + simbol
         Else
             Return StringTable.LookupString(382212329)
         End If
@@ -122,9 +120,7 @@ Imports ICSharpCode.SharpZipLib
         ' For a drive root, the tree is not walked; the size is the drive's used space, total
         ' minus free.
         If strDirPath = New DirectoryInfo(strDirPath).Root.ToString Then
-            Dim strDirInfo1 As New DirectoryInfo(strDirPath)
-            Dim strDriveInfo As New DriveInfo(strDirInfo1.Root.ToString)
-            lngDirSize = strDriveInfo.TotalSize - New DriveInfo(New DirectoryInfo(strDirPath).Root.ToString).TotalFreeSpace
+            lngDirSize = New DriveInfo(New DirectoryInfo(strDirPath).Root.ToString).TotalSize - New DriveInfo(New DirectoryInfo(strDirPath).Root.ToString).TotalFreeSpace
             Return lngDirSize
         End If
         ' On an error, the sum counted so far at this level is returned. A subfolder that fails
