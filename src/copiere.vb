@@ -32,16 +32,16 @@ Public NotInheritable Class Copiere
     Public nr_fisiere_succes_vss As Integer = 0
     Public nr_fisiere_fail_vss As Integer = 0
     'folderul se copiaza integral
-    Sub New(ByVal info_director_sursa As IO.DirectoryInfo, ByVal info_director_destinatie As IO.DirectoryInfo, ByVal parametri_copiere As parametrii, ByVal se_va_folosi_VSS As Boolean, ByVal verificare_privilegii_VSS As Boolean)
+    Sub New(ByVal info_director_sursa As IO.DirectoryInfo, ByVal info_director_destinatie As IO.DirectoryInfo, ByVal parametri_copiere As parametrii, ByVal se_va_folosi_VSS As Boolean, ByVal numai_prin_vss As Boolean)
 
         'setam _sursa si destinatie
         If parametri_copiere.tip_copiere <> parametrii.TransferMode.Windows Then
-            ' Windows mode is never changed. Without VSS, Normal is forced. With VSS and verified
-            ' privileges, VSS is forced. Otherwise the passed mode is kept, Combinat by default.
+            ' Windows mode is never changed. Without VSS, Normal is forced. With VSS and
+            ' numai_prin_vss, VSS is forced. Otherwise the passed mode is kept, Combinat by default.
             ' The caller's parametrii object is modified in place.
             If se_va_folosi_VSS = False Then
                 parametri_copiere.tip_copiere = parametrii.TransferMode.Normal
-            ElseIf verificare_privilegii_VSS Then
+            ElseIf numai_prin_vss Then
                 parametri_copiere.tip_copiere = parametrii.TransferMode.VSS
             End If
         End If
@@ -170,7 +170,7 @@ Public NotInheritable Class Copiere
         End If
     End Sub
     ''' <summary>
-    ''' This constructor copies a single file. Unlike the folder constructor, it takes no privilege
+    ''' This constructor copies a single file. Unlike the folder constructor, it takes no VSS-only
     ''' flag, so with VSS allowed the passed mode is kept as is.
     ''' </summary>
     Sub New(ByVal info_fisier_sursa As IO.FileInfo, ByVal info_director_destinatie As IO.DirectoryInfo, ByVal parametri_copiere As parametrii, ByVal se_va_folosi_VSS As Boolean)
@@ -298,7 +298,7 @@ Public NotInheritable Class Copiere
         ' path, not from director_sursa, so every nested folder keeps the root folder's own name
         ' plus its relative part. With a cut index of 8, each path below the root is placed under
         ' the destination from character 8 on.
-        director_destinatie = IO.Path.Combine(Me._destinatie.FullName, CType(director_sursa.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1), String))
+        director_destinatie = IO.Path.Combine(Me._destinatie.FullName, director_sursa.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1))
         Try
 
             'cream director
@@ -318,7 +318,7 @@ Public NotInheritable Class Copiere
                 ' length off the total, so it must be set before that call.
                 _fisier_sursa = New IO.FileInfo(fisier)
                 Try
-                    _fisier_destinatie = New IO.FileInfo(IO.Path.Combine(Me._destinatie.FullName, CType(_fisier_sursa.FullName.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1), String)))
+                    _fisier_destinatie = New IO.FileInfo(IO.Path.Combine(Me._destinatie.FullName, _fisier_sursa.FullName.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1)))
                     atribut_fisier = _fisier_sursa.Attributes
                     copiere_fisiere(_fisier_sursa.FullName, _fisier_destinatie.FullName)
                 Catch exc_tread As Threading.ThreadAbortException
@@ -366,7 +366,7 @@ Public NotInheritable Class Copiere
     ''' caught per file.
     ''' </summary>
     Private Sub copiere_directoare_cu_VSS(ByVal director_sursa As String, ByVal director_destinatie As String)
-        director_destinatie = IO.Path.Combine(Me._destinatie.FullName, CType(director_sursa.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1), String))
+        director_destinatie = IO.Path.Combine(Me._destinatie.FullName, director_sursa.Substring(_sursa.FullName.LastIndexOf(StringTable.LookupString(382281184)) + 1))
         Try
 
             'cream director
@@ -707,16 +707,15 @@ Public NotInheritable Class Copiere
         Public Sub MountVssSnapshot(ByVal info_director_sursa As IO.DirectoryInfo)
             RaiseEvent montare_sau_demontare_vss(True)
 
-            Dim inf_dir As IO.DirectoryInfo = info_director_sursa
             Try
                 RaiseEvent info(StringTable.LookupString(382281192) + Now.ToLongTimeString + StringTable.LookupString(382334530))
 
                 'Load VSS Managed wrapper assembly
-                Dim oWMI As Alphaleonis.Win32.Vss.IVssImplementation = Alphaleonis.Win32.Vss.VssUtils.LoadImplementation()
+                Dim oVssImplementation As Alphaleonis.Win32.Vss.IVssImplementation = Alphaleonis.Win32.Vss.VssUtils.LoadImplementation()
                 ' The mounted flag is set before components exist. The Catch clears it.
                 SetVssMounted(True)
                 'Create VSS Class 
-                oVSS = oWMI.CreateVssBackupComponents()
+                oVSS = oVssImplementation.CreateVssBackupComponents()
                 oVSS.InitializeForBackup(Nothing)
                 oVSS.SetBackupState(False, True, Alphaleonis.Win32.Vss.VssBackupType.Full, False)
                 Using t As Alphaleonis.Win32.Vss.IVssAsync = oVSS.GatherWriterMetadata() : t.Wait() : End Using
@@ -725,7 +724,7 @@ Public NotInheritable Class Copiere
                 'snapshot set
                 gSnapshotSet = oVSS.StartSnapshotSet()
                 'add volume 
-                sVolume = inf_dir.Root.Name
+                sVolume = info_director_sursa.Root.Name
                 gsnapshot = oVSS.AddToSnapshotSet(sVolume, Guid.Empty)
                 'prepare for backup
                 Using t As Alphaleonis.Win32.Vss.IVssAsync = oVSS.PrepareForBackup() : t.Wait() : End Using
