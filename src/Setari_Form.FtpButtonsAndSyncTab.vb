@@ -11,7 +11,7 @@ Partial Public Class Setari_Form
     ''' <summary>
     ''' A Yes answer clears every field of the FTP login. A No answer leaves everything as it was.
     ''' </summary>
-    Private Sub ClearFtpPassword(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton4.Click
+    Private Sub ClearFtpLogin(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton4.Click
 
         If MessageBox.Show("Esti sigur ca vrei sa stergi parola serverului FTP?", "Zalrerel Backup", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Me.status_parola_ftp(False)
@@ -38,7 +38,7 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub BrowseFolderOrFile(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton6.Click
+    Private Sub OpenFtpConnection(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton6.Click
 
         Form1.salt_la_Folder_sau_Fisier("file://" + Me.TextBox02.Text.Trim + "\" + Me.TextBox04.Text.Trim)
 
@@ -198,7 +198,7 @@ Partial Public Class Setari_Form
 
     End Sub
 
-    Private Sub MarginChanged(ByVal sender As Object, ByVal e As KeyEventArgs) Handles SyncMarginTextBox.KeyUp
+    Private Sub SyncMarginKeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles SyncMarginTextBox.KeyUp
 
         ' The comparison is done as text, between the baseline number's ToString and the trimmed
         ' box. Typing "0200" against a baseline of 200 counts as a change.

@@ -4,7 +4,7 @@ Imports System.IO
 Partial Public Class Setari_Form
     Inherits Form
 
-    Private Sub RunBeforeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.CheckedChanged
+    Private Sub RunBeforeWaitCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.CheckedChanged
         ' This flag tracks only the wait-for-exit option of the program run before the backup.
         If setari_backup_parametrii_initiali.ruleaza_inainte_WaitForExit <> RunBeforeWaitCheckBox.Checked Then
             _changedControls(RunBeforeWaitCheckBox.GetHashCode) = True
@@ -14,7 +14,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub RunAfterCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.CheckedChanged
+    Private Sub RunAtEndWaitCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.CheckedChanged
         If setari_backup_parametrii_initiali.ruleza_la_final_WaitForExit <> RunAtEndWaitCheckBox.Checked Then
             _changedControls(RunAtEndWaitCheckBox.GetHashCode) = True
         Else
@@ -208,7 +208,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub CopyDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox05.Validating
+    Private Sub RestoreEmptyCopyMargin(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox05.Validating
         ' Leaving the box empty puts back a fixed string-table text, so the field is never
         ' left blank after losing focus.
         If TextBox05.Text = String.Empty Then
@@ -429,7 +429,7 @@ Partial Public Class Setari_Form
         End If
         RefreshApplyButton()
     End Sub
-    Private Sub ZipDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox06.Validating
+    Private Sub RestoreEmptyZipMargin(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox06.Validating
         If TextBox06.Text = String.Empty Then
             TextBox06.Text = StringTable.LookupString(382298173)
         End If
@@ -490,7 +490,7 @@ Partial Public Class Setari_Form
     ''' The password dialog is modal, so PasswordModeChanged runs only after it closes and sees
     ''' the new parola_zip_noua.
     ''' </summary>
-    Private Sub OpenArchiveOptions(ByVal e As Object, ByVal [as] As EventArgs) Handles Button03.Click
+    Private Sub OpenZipPasswordDialog(ByVal e As Object, ByVal [as] As EventArgs) Handles Button03.Click
         My.Forms.seteaza_parola_zip_Form.ShowDialog()
         PasswordModeChanged(e, [as])
     End Sub

@@ -1,17 +1,17 @@
 Partial Public Class Setari_Form
     Inherits System.Windows.Forms.Form
 
-    Private Sub CenterHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs) Handles LogSendMailCheckBox.Enter
+    Private Sub ShowMailLogHelp(ByVal e As Object, ByVal s As EventArgs) Handles LogSendMailCheckBox.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382305356)
     End Sub
 
-    Private Sub LeftHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs) Handles GetTextBox24.Enter
+    Private Sub ShowDescriptionHelp(ByVal e As Object, ByVal s As EventArgs) Handles GetTextBox24.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382305691)
     End Sub
 
-    Private Sub LeftHeaderLabelTwo(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox11.Enter
+    Private Sub ShowLogFolderHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox11.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382305642)
     End Sub
@@ -20,7 +20,7 @@ Partial Public Class Setari_Form
     ''' The four mail radio buttons are exclusive, so each handler flags only its own button against
     ''' its stored setting and clears the other three; at most one of the four is ever flagged.
     ''' </summary>
-    Private Sub OnSendMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.CheckedChanged
+    Private Sub OnNoMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.CheckedChanged
         If GetRadioButton51.Checked Then
             DisableMailFields()
         ElseIf GetRadioButton53.Checked Or RadioButton06.Checked Or GetRadioButton48.Checked Then
@@ -40,7 +40,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnSendMailAddressChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.CheckedChanged
+    Private Sub OnSendMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.CheckedChanged
         If My.Settings.mail_trimite <> GetRadioButton53.Checked Then
             _changedControls(GetRadioButton53.GetHashCode) = True
         Else
@@ -400,7 +400,7 @@ Partial Public Class Setari_Form
     Private Sub OnBlankEventHandled(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Private Sub OnWriteLogChanged2(ByVal sender As Object, ByVal e As EventArgs) Handles GetCheckBox19.CheckedChanged
+    Private Sub OnJobWriteLogChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GetCheckBox19.CheckedChanged
         If GetCheckBox19.Checked Then
             CheckBox03.Enabled = True
             GetCheckBox22.Enabled = True

@@ -225,11 +225,11 @@ Partial Public Class Setari_Form
     End Sub
 
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' The copy and zip destination leave handlers run first, before the form decides whether
+        ' The copy and zip margin handlers run first, before the form decides whether
         ' to prompt about unsaved changes.
-        CopyDestinationLeave(sender, e)
+        RestoreEmptyCopyMargin(sender, e)
 
-        ZipDestinationLeave(sender, e)
+        RestoreEmptyZipMargin(sender, e)
 
         If Me._closeWithoutPrompt = False Then
             ' The form prompts only when some control is still flagged as changed, which is what
@@ -328,7 +328,7 @@ Partial Public Class Setari_Form
         Me.RefreshApplyButton()
     End Sub
 
-    Private Sub OnManualBackupCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox01.Click
+    Private Sub OnAutoStartClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox01.Click
         ' If auto-start is turned off and manual backup is not allowed, the user is warned and the
         ' box is checked again.
         If Not Me.CheckBox01.Checked And Not My.Settings.backup_manual Then
