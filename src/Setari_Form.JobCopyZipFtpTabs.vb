@@ -62,88 +62,88 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
     ''' <summary>
-    ''' Each ShowHelpHint handler puts one fixed string-table hint into the shared TextBox03,
+    ''' Each Show...Help handler puts one fixed string-table hint into the shared TextBox03,
     ''' replacing the previous one. Some hints are centred and the rest are left aligned.
     ''' </summary>
-    Private Sub ShowHelpHint01(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox02.Enter
+    Private Sub ShowDeleteAutomaticHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox02.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382311337)
 
     End Sub
-    Private Sub ShowHelpHint02(ByVal e As Object, ByVal [as] As EventArgs) Handles NumericUpDown01.Enter
+    Private Sub ShowDeleteDaysHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles NumericUpDown01.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309509)
 
     End Sub
-    Private Sub ShowHelpHint03(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox19.Enter
+    Private Sub ShowJobWriteLogHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox19.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309503)
 
     End Sub
-    Private Sub ShowHelpHint04(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox03.Enter
+    Private Sub ShowUploadLogFtpHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox03.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382310098)
 
     End Sub
-    Private Sub ShowHelpHint05(ByVal e As Object, ByVal [as] As EventArgs) Handles LogMailCheckBox.Enter
+    Private Sub ShowSendLogMailHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles LogMailCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382310389)
 
     End Sub
-    Private Sub ShowHelpHint06(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox22.Enter
+    Private Sub ShowIncludeSystemInfoHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox22.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382308514)
 
     End Sub
-    Private Sub ShowHelpHint07(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox16.Enter
+    Private Sub ShowWarningsHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox16.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308737)
 
     End Sub
-    Private Sub ShowHelpHint08(ByVal e As Object, ByVal [as] As EventArgs) Handles ShowErrorMessageCheckBox.Enter
+    Private Sub ShowErrorMessageHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ShowErrorMessageCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308713)
 
     End Sub
-    Private Sub ShowHelpHint09(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeCheckBox.Enter
+    Private Sub ShowRunBeforeHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308915)
 
     End Sub
-    Private Sub ShowHelpHint10(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndCheckBox.Enter
+    Private Sub ShowRunAtEndHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309364)
 
     End Sub
-    Private Sub ShowHelpHint11(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.Enter
+    Private Sub ShowRunBeforeWaitHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309195)
 
     End Sub
-    Private Sub ShowHelpHint12(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.Enter
+    Private Sub ShowRunAtEndWaitHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315522)
 
     End Sub
-    Private Sub ShowHelpHint13(ByVal e As Object, ByVal [as] As EventArgs) Handles UseVssCheckBox.Enter
+    Private Sub ShowUseVssHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles UseVssCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315617)
 
     End Sub
-    Private Sub ShowHelpHint14(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.Enter
+    Private Sub ShowVssOnlyHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315811)
@@ -275,27 +275,27 @@ Partial Public Class Setari_Form
         End Select
         RefreshApplyButton()
     End Sub
-    Private Sub ShowHelpHint15(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton02.Enter
+    Private Sub ShowCombinedCopyHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton02.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382316268)
     End Sub
-    Private Sub ShowHelpHint16(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton01.Enter
+    Private Sub ShowWindowsCopyHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382316348)
     End Sub
-    Private Sub ShowHelpHint17(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox05.Enter
+    Private Sub ShowCopyMarginHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox05.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314507)
     End Sub
-    Private Sub ShowHelpHint18(ByVal e As Object, ByVal [as] As EventArgs) Handles CopyCrcCheckBox.Enter
+    Private Sub ShowCopyCrcHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles CopyCrcCheckBox.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314809)
     End Sub
-    Private Sub ShowHelpHint19(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox02.Enter
+    Private Sub ShowCopyAccessHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox02.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382315402)
     End Sub
-    Private Sub ShowHelpHint20(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox01.Enter
+    Private Sub ShowCopyShareHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382315503)
     End Sub
@@ -494,31 +494,31 @@ Partial Public Class Setari_Form
         My.Forms.seteaza_parola_zip_Form.ShowDialog()
         PasswordModeChanged(e, [as])
     End Sub
-    Private Sub ShowHelpHint21(ByVal e As Object, ByVal [as] As EventArgs) Handles TrackBar01.Enter
+    Private Sub ShowCompressionLevelHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles TrackBar01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382313661)
     End Sub
-    Private Sub ShowHelpHint22(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton03.Enter
+    Private Sub ShowNoPasswordHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton03.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382313704)
     End Sub
-    Private Sub ShowHelpHint23(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton07.Enter
+    Private Sub ShowWithPasswordHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton07.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382313911)
     End Sub
-    Private Sub ShowHelpHint24(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox56.Enter
+    Private Sub ShowDefaultTempFolderHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox56.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314175)
     End Sub
-    Private Sub ShowHelpHint25(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox06.Enter
+    Private Sub ShowZipMarginHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox06.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314272)
     End Sub
-    Private Sub ShowHelpHint26(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox04.Enter
+    Private Sub ShowZipAccessHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox04.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312518)
     End Sub
-    Private Sub ShowHelpHint27(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox03.Enter
+    Private Sub ShowZipShareHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox03.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312858)
     End Sub

@@ -309,59 +309,59 @@ Partial Public Class Setari_Form
     End Sub
 
     ''' <summary>
-    ''' Each caption handler only sets the text and alignment of TextBox03.
+    ''' Each help-text handler only sets the text and alignment of TextBox03.
     ''' </summary>
-    Private Sub CenterCaptionOne(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.Enter
+    Private Sub ShowNoMailHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382304999)
     End Sub
 
-    Private Sub CenterCaptionTwo(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.Enter
+    Private Sub ShowSendMailHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382304816)
     End Sub
 
-    Private Sub CenterCaptionThree(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton06.Enter
+    Private Sub ShowErrorMailHelp(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton06.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382305066)
     End Sub
 
-    Private Sub CenterCaptionFour(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton48.Enter
+    Private Sub ShowAttentionMailHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton48.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311449)
     End Sub
 
-    Private Sub CenterCaptionFive(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox43.Enter
+    Private Sub ShowMailLocationHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox43.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311733)
     End Sub
 
-    Private Sub CenterCaptionSix(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox40.Enter
+    Private Sub ShowMailServerHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox40.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312167)
     End Sub
 
-    Private Sub CenterCaptionSeven(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox34.Enter
+    Private Sub ShowMailPortHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox34.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311960)
     End Sub
 
-    Private Sub CenterCaptionEight(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox38.Enter
+    Private Sub ShowMailUserHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox38.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312020)
     End Sub
 
-    Private Sub CenterCaptionNine(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox36.Enter
+    Private Sub ShowMailPasswordHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox36.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312319)
     End Sub
 
-    Private Sub CenterCaptionTen(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox31.Enter
+    Private Sub ShowRecipientHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox31.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382310636)
     End Sub
 
-    Private Sub CenterCaptionEleven(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox46.Enter
+    Private Sub ShowSenderHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox46.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382310477)
     End Sub

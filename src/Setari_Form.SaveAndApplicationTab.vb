@@ -493,37 +493,37 @@ Partial Public Class Setari_Form
         End If
     End Sub
 
-    Private Sub SetHelpTextLeftOne(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox01.Enter
+    Private Sub ShowAutoStartHelp(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox01.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Left
         Me.TextBox03.Text = StringTable.LookupString(382306386)
     End Sub
 
-    Private Sub SetHelpTextLeftTwo(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDown02.Enter
+    Private Sub ShowAutoStartSecondsHelp(ByVal sender As Object, ByVal e As System.EventArgs) Handles NumericUpDown02.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Left
         Me.TextBox03.Text = StringTable.LookupString(382306767)
     End Sub
 
-    Private Sub SetHelpTextCenterOne(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetRadioButton2.Enter
+    Private Sub ShowFullScreenHelp(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetRadioButton2.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Center
         Me.TextBox03.Text = StringTable.LookupString(382306963)
     End Sub
 
-    Private Sub SetHelpTextCenterTwo(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton04.Enter
+    Private Sub ShowNormalScreenHelp(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton04.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Center
         Me.TextBox03.Text = StringTable.LookupString(382307055)
     End Sub
 
-    Private Sub SetHelpTextCenterThree(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton05.Enter
+    Private Sub ShowMinimizedHelp(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton05.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Center
         Me.TextBox03.Text = StringTable.LookupString(382306887)
     End Sub
 
-    Private Sub SetHelpTextLeftThree(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetRadioButton3.Enter
+    Private Sub ShowToolbarModeHelp(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetRadioButton3.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Left
         Me.TextBox03.Text = StringTable.LookupString(382307216)
     End Sub
 
-    Private Sub SetHelpTextLeftFour(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetCheckBox12.Enter
+    Private Sub ShowWriteLogHelp(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetCheckBox12.Enter
         Me.TextBox03.TextAlign = HorizontalAlignment.Left
         Me.TextBox03.Text = StringTable.LookupString(382307118)
     End Sub
