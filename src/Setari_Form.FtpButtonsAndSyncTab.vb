@@ -15,7 +15,7 @@ Partial Public Class Setari_Form
 
         If MessageBox.Show("Esti sigur ca vrei sa stergi parola serverului FTP?", "Zalrerel Backup", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Me.status_parola_ftp(False)
-            ' The pending password is held on MainForm rather than in a text box, so it is cleared
+            ' The pending password is held on Form1 rather than in a text box, so it is cleared
             ' there. UpdateButtonStates reads it from there.
             Form1.parola_ftp_noua = String.Empty
             Me.TextBox04.Text = String.Empty

@@ -308,7 +308,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
     ''' <summary>
-    ''' RadioButton03 is the no-password choice, and Cu_Parola_Optiuni_Arhivare_CheckBox is the
+    ''' RadioButton03 is the no-password choice, and RadioButton07 is the
     ''' with-password one. Label17 always follows whether parola_zip_noua is empty.
     ''' </summary>
     Public Sub Fara_parola_RadioButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton03.Click

@@ -108,7 +108,7 @@ Partial Public Class Setari_Form
         End If
 
         TrackBar01.Value = e.parametrii_zip.nivel_compresie
-        ' The zip password is kept on Main_Form, not in a control on this form.
+        ' The zip password is kept on Form1, not in a control on this form.
         Form1.parola_zip_noua = e.parametrii_zip.parola_zip
 
         ' Runs after the compression level and zip password are loaded and before the temp-path
@@ -138,7 +138,7 @@ Partial Public Class Setari_Form
 
         TextBox04.Text = e.parametrii_ftp.server_ftp
         TextBox02.Text = e.parametrii_ftp.utilizator
-        ' The FTP password is held in a Main_Form field after passing through _passwordCipher.cs.
+        ' The FTP password is held in a Form1 field after passing through _passwordCipher.cs.
         ' It is not shown in a text box.
         Form1.parola_ftp_noua = _passwordCipher.cs(e.parametrii_ftp.parola)
 

@@ -287,14 +287,14 @@ Partial Public Class Setari_Form
 
     Private Sub UpdateMailButtonStates()
         If GetRadioButton51.Checked = False Then
-            ' Uses untrimmed text, so a field holding only spaces counts as filled. Button49 needs
+            ' Uses untrimmed text, so a field holding only spaces counts as filled. GetButton49 needs
             ' any one of the six fields filled.
             If GetTextBox40.Text = String.Empty And GetTextBox43.Text = String.Empty And GetTextBox38.Text = String.Empty And GetTextBox36.Text = String.Empty And GetTextBox31.Text = String.Empty And GetTextBox46.Text = String.Empty Then
                 GetButton49.Enabled = False
             ElseIf GetTextBox40.Text <> String.Empty Or GetTextBox43.Text <> String.Empty Or GetTextBox38.Text <> String.Empty Or GetTextBox36.Text <> String.Empty Or GetTextBox31.Text <> String.Empty Or GetTextBox46.Text <> String.Empty Then
                 GetButton49.Enabled = True
             End If
-            ' Button50 needs the server, recipients and sender all filled; the port and account
+            ' GetButton50 needs the server, recipients and sender all filled; the port and account
             ' are not checked.
             If GetTextBox40.Text = String.Empty Or GetTextBox31.Text = String.Empty Or GetTextBox46.Text = String.Empty Then
                 GetButton50.Enabled = False

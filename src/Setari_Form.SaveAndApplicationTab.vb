@@ -96,7 +96,7 @@ Partial Public Class Setari_Form
 
         Me.setari_backup_buffer.parametrii_zip.nivel_compresie = Me.TrackBar01.Value
         ' When RadioButton03 is checked, the zip has no password, and both the pending password
-        ' and the stored password are cleared. Otherwise the pending password held on MainForm is
+        ' and the stored password are cleared. Otherwise the pending password held on Form1 is
         ' used.
         If Me.RadioButton03.Checked = True Then
             Form1.parola_zip_noua = String.Empty
@@ -124,7 +124,7 @@ Partial Public Class Setari_Form
         End If
         Me.setari_backup_buffer.parametrii_ftp.server_ftp = Me.TextBox04.Text.Trim
         Me.setari_backup_buffer.parametrii_ftp.utilizator = Me.TextBox02.Text.Trim
-        ' The FTP password comes from the pending value on MainForm, not from a box on this form,
+        ' The FTP password comes from the pending value on Form1, not from a box on this form,
         ' and is encrypted before it is stored.
         Me.setari_backup_buffer.parametrii_ftp.parola = Me._passwordCipher.Encrypt(Form1.parola_ftp_noua)
         Me.setari_backup_buffer.parametrii_ftp.eticheta_identificare = Me.TextBox01.Text.Trim
@@ -149,7 +149,7 @@ Partial Public Class Setari_Form
         ' The snapshot has to follow Clear, so every key goes back to False and the form counts as
         ' unchanged after a save.
         TakeControlSnapshot()
-        ' The settings are persisted only after every field above has been copied into AppConfigs
+        ' The settings are persisted only after every field above has been copied into My.Settings
         ' and the buffer.
         Form1.salveaza_lista_si_parametrii()
 
@@ -193,7 +193,7 @@ Partial Public Class Setari_Form
     Private Sub ReleaseSensitiveData(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Clear the list when the Form is closing.
         Me._changedControls.Clear()
-        ' The pending zip and FTP passwords on MainForm are dropped when the form closes, so they
+        ' The pending zip and FTP passwords on Form1 are dropped when the form closes, so they
         ' do not outlive it.
         If Not Form1.parola_zip_noua Is Nothing Then
             Form1.parola_zip_noua = Nothing
@@ -289,7 +289,7 @@ Partial Public Class Setari_Form
     Private Sub OkButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button01.Click
         SaveSettings()
         Me.Button01.Enabled = False
-        ' The MainForm menu cms_ns is shown only when auto-start is on in the settings just saved.
+        ' Form1's hint label is shown only when auto-start is on in the settings just saved.
         If My.Settings.aplicatie_porneste_Automat = True Then
             Form1.GetHintLabel.Visible = True
         Else
@@ -457,7 +457,7 @@ Partial Public Class Setari_Form
 
     Private Sub OnOpenLogFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetButton13.Click
         ' The log file path is the folder from the box combined with the log file name held on
-        ' MainForm.
+        ' Form1.
         If IO.File.Exists(IO.Path.Combine(Me.GetTextBox11.Text, Form1.nume_fisier_log_aplicatie)) Then
             Process.Start(StringTable.LookupString(382281695), IO.Path.Combine(Me.GetTextBox11.Text, Form1.nume_fisier_log_aplicatie))
         Else

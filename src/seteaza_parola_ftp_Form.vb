@@ -1,5 +1,5 @@
 ''' <summary>
-''' Asks for a new FTP password twice. Accepting stores it in MainForm.parola_ftp_noua and closes
+''' Asks for a new FTP password twice. Accepting stores it in Form1.parola_ftp_noua and closes
 ''' the dialog, while Revocare closes it without storing anything.
 ''' </summary>
 Public Class seteaza_parola_ftp_Form

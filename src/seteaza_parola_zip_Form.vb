@@ -57,7 +57,7 @@ Public Class seteaza_parola_zip_Form
     End Sub
 
     Private Sub Revocare_button_Click(sender As System.Object, e As System.EventArgs) Handles Revocare_button.Click
-        ' Closing without OK leaves globale.parola_zip_noua unchanged.
+        ' Closing without OK leaves Form1.parola_zip_noua unchanged.
         Me.Close()
     End Sub
 End Class
