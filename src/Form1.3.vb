@@ -137,14 +137,14 @@ Partial Public Class Form1
                 Case 0
                     formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage04)
                     formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage05)
-                    formular_setari.TabControl01.Controls.Remove(formular_setari.GeneralTabPage)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.SyncTabPage)
                 Case 1
                     formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage03)
                     formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage05)
-                    formular_setari.TabControl01.Controls.Remove(formular_setari.GeneralTabPage)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.SyncTabPage)
                 Case 2
                     formular_setari.TabControl01.Controls.Remove(formular_setari.TabPage03)
-                    formular_setari.TabControl01.Controls.Remove(formular_setari.GeneralTabPage)
+                    formular_setari.TabControl01.Controls.Remove(formular_setari.SyncTabPage)
                 Case 3
                     formular_setari.CheckBox02.Enabled = False
                     formular_setari.NumericUpDown01.Enabled = False

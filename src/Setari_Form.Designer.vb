@@ -86,7 +86,7 @@ Partial Class Setari_Form
         Me.RadioButton06 = New System.Windows.Forms.RadioButton
         Me.GetRadioButton53 = New System.Windows.Forms.RadioButton
         Me.TabPage03 = New System.Windows.Forms.TabPage
-        Me.StartupGroupBox = New System.Windows.Forms.GroupBox
+        Me.CopyCrcGroupBox = New System.Windows.Forms.GroupBox
         Me.CopyCrcCheckBox = New System.Windows.Forms.CheckBox
         Me.GroupBox04 = New System.Windows.Forms.GroupBox
         Me.TextBox05 = New System.Windows.Forms.TextBox
@@ -125,9 +125,9 @@ Partial Class Setari_Form
         Me.Label12 = New System.Windows.Forms.Label
         Me.TabPage05 = New System.Windows.Forms.TabPage
         Me.SyncGroupBox = New System.Windows.Forms.GroupBox
-        Me.FtpPathLabel = New System.Windows.Forms.Label
-        Me.FtpServerLabel = New System.Windows.Forms.Label
-        Me.FtpUserLabel = New System.Windows.Forms.Label
+        Me.FtpRetryMinutesLabel = New System.Windows.Forms.Label
+        Me.FtpRetryIntervalLabel = New System.Windows.Forms.Label
+        Me.FtpRetryCountLabel = New System.Windows.Forms.Label
         Me.FtpRetryCountNumeric = New System.Windows.Forms.NumericUpDown
         Me.FtpRetryIntervalNumeric = New System.Windows.Forms.NumericUpDown
         Me.FtpRetryUploadCheckBox = New System.Windows.Forms.CheckBox
@@ -152,7 +152,7 @@ Partial Class Setari_Form
         Me.Label14 = New System.Windows.Forms.Label
         Me.Label22 = New System.Windows.Forms.Label
         Me.TextBox02 = New System.Windows.Forms.TextBox
-        Me.GeneralTabPage = New System.Windows.Forms.TabPage
+        Me.SyncTabPage = New System.Windows.Forms.TabPage
         Me.FtpOptionsGroupBox = New System.Windows.Forms.GroupBox
         Me.SyncMarginTextBox = New System.Windows.Forms.TextBox
         Me.FtpIdentityLabel = New System.Windows.Forms.Label
@@ -184,7 +184,7 @@ Partial Class Setari_Form
         Me.GetGroupBox41.SuspendLayout()
         Me.GetGroupBox47.SuspendLayout()
         Me.TabPage03.SuspendLayout()
-        Me.StartupGroupBox.SuspendLayout()
+        Me.CopyCrcGroupBox.SuspendLayout()
         Me.GroupBox04.SuspendLayout()
         Me.GroupBox05.SuspendLayout()
         Me.GroupBox06.SuspendLayout()
@@ -204,7 +204,7 @@ Partial Class Setari_Form
         Me.GroupBox16.SuspendLayout()
         Me.GroupBox11.SuspendLayout()
         Me.GroupBox12.SuspendLayout()
-        Me.GeneralTabPage.SuspendLayout()
+        Me.SyncTabPage.SuspendLayout()
         Me.FtpOptionsGroupBox.SuspendLayout()
         Me.LogGroupBox.SuspendLayout()
         Me.SuspendLayout()
@@ -775,7 +775,7 @@ Partial Class Setari_Form
         Me.TabControl01.Controls.Add(Me.TabPage03)
         Me.TabControl01.Controls.Add(Me.TabPage04)
         Me.TabControl01.Controls.Add(Me.TabPage05)
-        Me.TabControl01.Controls.Add(Me.GeneralTabPage)
+        Me.TabControl01.Controls.Add(Me.SyncTabPage)
         Me.TabControl01.Location = New System.Drawing.Point(0, 0)
         Me.TabControl01.Name = StringTable.LookupString(382276288)
         Me.TabControl01.SelectedIndex = 0
@@ -1031,7 +1031,7 @@ Partial Class Setari_Form
         'TabPage03
         '
         Me.TabPage03.BackColor = System.Drawing.SystemColors.Window
-        Me.TabPage03.Controls.Add(Me.StartupGroupBox)
+        Me.TabPage03.Controls.Add(Me.CopyCrcGroupBox)
         Me.TabPage03.Controls.Add(Me.GroupBox04)
         Me.TabPage03.Controls.Add(Me.GroupBox05)
         Me.TabPage03.Controls.Add(Me.GroupBox06)
@@ -1042,15 +1042,15 @@ Partial Class Setari_Form
         Me.TabPage03.TabIndex = 4
         Me.TabPage03.Text = StringTable.LookupString(382275004)
         '
-        'StartupGroupBox
+        'CopyCrcGroupBox
         '
-        Me.StartupGroupBox.Controls.Add(Me.CopyCrcCheckBox)
-        Me.StartupGroupBox.Location = New System.Drawing.Point(8, 203)
-        Me.StartupGroupBox.Name = StringTable.LookupString(382303490)
-        Me.StartupGroupBox.Size = New System.Drawing.Size(378, 47)
-        Me.StartupGroupBox.TabIndex = 23
-        Me.StartupGroupBox.TabStop = False
-        Me.StartupGroupBox.Text = StringTable.LookupString(382303532)
+        Me.CopyCrcGroupBox.Controls.Add(Me.CopyCrcCheckBox)
+        Me.CopyCrcGroupBox.Location = New System.Drawing.Point(8, 203)
+        Me.CopyCrcGroupBox.Name = StringTable.LookupString(382303490)
+        Me.CopyCrcGroupBox.Size = New System.Drawing.Size(378, 47)
+        Me.CopyCrcGroupBox.TabIndex = 23
+        Me.CopyCrcGroupBox.TabStop = False
+        Me.CopyCrcGroupBox.Text = StringTable.LookupString(382303532)
         '
         'CopyCrcCheckBox
         '
@@ -1438,9 +1438,9 @@ Partial Class Setari_Form
         '
         'SyncGroupBox
         '
-        Me.SyncGroupBox.Controls.Add(Me.FtpPathLabel)
-        Me.SyncGroupBox.Controls.Add(Me.FtpServerLabel)
-        Me.SyncGroupBox.Controls.Add(Me.FtpUserLabel)
+        Me.SyncGroupBox.Controls.Add(Me.FtpRetryMinutesLabel)
+        Me.SyncGroupBox.Controls.Add(Me.FtpRetryIntervalLabel)
+        Me.SyncGroupBox.Controls.Add(Me.FtpRetryCountLabel)
         Me.SyncGroupBox.Controls.Add(Me.FtpRetryCountNumeric)
         Me.SyncGroupBox.Controls.Add(Me.FtpRetryIntervalNumeric)
         Me.SyncGroupBox.Controls.Add(Me.FtpRetryUploadCheckBox)
@@ -1451,32 +1451,32 @@ Partial Class Setari_Form
         Me.SyncGroupBox.TabStop = False
         Me.SyncGroupBox.Text = StringTable.LookupString(382303122)
         '
-        'FtpPathLabel
+        'FtpRetryMinutesLabel
         '
-        Me.FtpPathLabel.AutoSize = True
-        Me.FtpPathLabel.Location = New System.Drawing.Point(335, 36)
-        Me.FtpPathLabel.Name = StringTable.LookupString(382303146)
-        Me.FtpPathLabel.Size = New System.Drawing.Size(38, 13)
-        Me.FtpPathLabel.TabIndex = 33
-        Me.FtpPathLabel.Text = StringTable.LookupString(382303189)
+        Me.FtpRetryMinutesLabel.AutoSize = True
+        Me.FtpRetryMinutesLabel.Location = New System.Drawing.Point(335, 36)
+        Me.FtpRetryMinutesLabel.Name = StringTable.LookupString(382303146)
+        Me.FtpRetryMinutesLabel.Size = New System.Drawing.Size(38, 13)
+        Me.FtpRetryMinutesLabel.TabIndex = 33
+        Me.FtpRetryMinutesLabel.Text = StringTable.LookupString(382303189)
         '
-        'FtpServerLabel
+        'FtpRetryIntervalLabel
         '
-        Me.FtpServerLabel.AutoSize = True
-        Me.FtpServerLabel.Location = New System.Drawing.Point(202, 36)
-        Me.FtpServerLabel.Name = StringTable.LookupString(382303192)
-        Me.FtpServerLabel.Size = New System.Drawing.Size(89, 13)
-        Me.FtpServerLabel.TabIndex = 32
-        Me.FtpServerLabel.Text = StringTable.LookupString(382303225)
+        Me.FtpRetryIntervalLabel.AutoSize = True
+        Me.FtpRetryIntervalLabel.Location = New System.Drawing.Point(202, 36)
+        Me.FtpRetryIntervalLabel.Name = StringTable.LookupString(382303192)
+        Me.FtpRetryIntervalLabel.Size = New System.Drawing.Size(89, 13)
+        Me.FtpRetryIntervalLabel.TabIndex = 32
+        Me.FtpRetryIntervalLabel.Text = StringTable.LookupString(382303225)
         '
-        'FtpUserLabel
+        'FtpRetryCountLabel
         '
-        Me.FtpUserLabel.AutoSize = True
-        Me.FtpUserLabel.Location = New System.Drawing.Point(2, 36)
-        Me.FtpUserLabel.Name = StringTable.LookupString(382302992)
-        Me.FtpUserLabel.Size = New System.Drawing.Size(82, 13)
-        Me.FtpUserLabel.TabIndex = 31
-        Me.FtpUserLabel.Text = StringTable.LookupString(382303028)
+        Me.FtpRetryCountLabel.AutoSize = True
+        Me.FtpRetryCountLabel.Location = New System.Drawing.Point(2, 36)
+        Me.FtpRetryCountLabel.Name = StringTable.LookupString(382302992)
+        Me.FtpRetryCountLabel.Size = New System.Drawing.Size(82, 13)
+        Me.FtpRetryCountLabel.TabIndex = 31
+        Me.FtpRetryCountLabel.Text = StringTable.LookupString(382303028)
         '
         'FtpRetryCountNumeric
         '
@@ -1718,16 +1718,16 @@ Partial Class Setari_Form
         Me.TextBox02.Size = New System.Drawing.Size(184, 20)
         Me.TextBox02.TabIndex = 2
         '
-        'GeneralTabPage
+        'SyncTabPage
         '
-        Me.GeneralTabPage.BackColor = System.Drawing.SystemColors.Window
-        Me.GeneralTabPage.Controls.Add(Me.FtpOptionsGroupBox)
-        Me.GeneralTabPage.Controls.Add(Me.LogGroupBox)
-        Me.GeneralTabPage.Location = New System.Drawing.Point(4, 22)
-        Me.GeneralTabPage.Name = StringTable.LookupString(382302089)
-        Me.GeneralTabPage.Size = New System.Drawing.Size(394, 363)
-        Me.GeneralTabPage.TabIndex = 8
-        Me.GeneralTabPage.Text = StringTable.LookupString(382275038)
+        Me.SyncTabPage.BackColor = System.Drawing.SystemColors.Window
+        Me.SyncTabPage.Controls.Add(Me.FtpOptionsGroupBox)
+        Me.SyncTabPage.Controls.Add(Me.LogGroupBox)
+        Me.SyncTabPage.Location = New System.Drawing.Point(4, 22)
+        Me.SyncTabPage.Name = StringTable.LookupString(382302089)
+        Me.SyncTabPage.Size = New System.Drawing.Size(394, 363)
+        Me.SyncTabPage.TabIndex = 8
+        Me.SyncTabPage.Text = StringTable.LookupString(382275038)
         '
         'FtpOptionsGroupBox
         '
@@ -1863,8 +1863,8 @@ Partial Class Setari_Form
         Me.GetGroupBox47.ResumeLayout(False)
         Me.GetGroupBox47.PerformLayout()
         Me.TabPage03.ResumeLayout(False)
-        Me.StartupGroupBox.ResumeLayout(False)
-        Me.StartupGroupBox.PerformLayout()
+        Me.CopyCrcGroupBox.ResumeLayout(False)
+        Me.CopyCrcGroupBox.PerformLayout()
         Me.GroupBox04.ResumeLayout(False)
         Me.GroupBox04.PerformLayout()
         Me.GroupBox05.ResumeLayout(False)
@@ -1897,7 +1897,7 @@ Partial Class Setari_Form
         Me.GroupBox11.PerformLayout()
         Me.GroupBox12.ResumeLayout(False)
         Me.GroupBox12.PerformLayout()
-        Me.GeneralTabPage.ResumeLayout(False)
+        Me.SyncTabPage.ResumeLayout(False)
         Me.FtpOptionsGroupBox.ResumeLayout(False)
         Me.FtpOptionsGroupBox.PerformLayout()
         Me.LogGroupBox.ResumeLayout(False)
@@ -1984,7 +1984,7 @@ Partial Class Setari_Form
     Friend WithEvents RadioButton06 As System.Windows.Forms.RadioButton
     Friend WithEvents GetRadioButton53 As System.Windows.Forms.RadioButton
     Friend WithEvents TabPage03 As System.Windows.Forms.TabPage
-    Friend WithEvents StartupGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents CopyCrcGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents CopyCrcCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox04 As System.Windows.Forms.GroupBox
     Friend WithEvents TextBox05 As System.Windows.Forms.TextBox
@@ -2023,9 +2023,9 @@ Partial Class Setari_Form
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents TabPage05 As System.Windows.Forms.TabPage
     Friend WithEvents SyncGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents FtpPathLabel As System.Windows.Forms.Label
-    Friend WithEvents FtpServerLabel As System.Windows.Forms.Label
-    Friend WithEvents FtpUserLabel As System.Windows.Forms.Label
+    Friend WithEvents FtpRetryMinutesLabel As System.Windows.Forms.Label
+    Friend WithEvents FtpRetryIntervalLabel As System.Windows.Forms.Label
+    Friend WithEvents FtpRetryCountLabel As System.Windows.Forms.Label
     Friend WithEvents FtpRetryCountNumeric As System.Windows.Forms.NumericUpDown
     Friend WithEvents FtpRetryIntervalNumeric As System.Windows.Forms.NumericUpDown
     Friend WithEvents FtpRetryUploadCheckBox As System.Windows.Forms.CheckBox
@@ -2050,7 +2050,7 @@ Partial Class Setari_Form
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents TextBox02 As System.Windows.Forms.TextBox
-    Friend WithEvents GeneralTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents SyncTabPage As System.Windows.Forms.TabPage
     Friend WithEvents FtpOptionsGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents SyncMarginTextBox As System.Windows.Forms.TextBox
     Friend WithEvents FtpIdentityLabel As System.Windows.Forms.Label

@@ -41,16 +41,16 @@ Partial Public Class Setari_Form
     End Sub
 
     ''' <summary>
-    ''' Checking VSS-only disables the startup box and GroupBox05/GroupBox09 as a block, and
+    ''' Checking VSS-only disables the copy CRC box and GroupBox05/GroupBox09 as a block, and
     ''' unchecking re-enables GroupBox09, and the other two only in the Combinat copy mode.
     ''' </summary>
     Private Sub VssOnlyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.CheckedChanged
         If Me.VssOnlyCheckBox.Checked = True Then
-            StartupGroupBox.Enabled = False
+            CopyCrcGroupBox.Enabled = False
             GroupBox05.Enabled = False
             GroupBox09.Enabled = False
         Else
-            StartupGroupBox.Enabled = RadioButton02.Checked
+            CopyCrcGroupBox.Enabled = RadioButton02.Checked
             GroupBox05.Enabled = RadioButton02.Checked
             GroupBox09.Enabled = True
         End If
@@ -158,7 +158,7 @@ Partial Public Class Setari_Form
     Private Sub CopyModeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton02.CheckedChanged, RadioButton01.CheckedChanged
         If RadioButton02.Checked = True Then
             GroupBox05.Enabled = True
-            StartupGroupBox.Enabled = True
+            CopyCrcGroupBox.Enabled = True
             If setari_backup_parametrii_initiali.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Combinat Then
                 _changedControls(RadioButton02.GetHashCode) = False
                 _changedControls(RadioButton01.GetHashCode) = False
@@ -170,7 +170,7 @@ Partial Public Class Setari_Form
             ' These two boxes are also toggled by VssOnlyCheckChanged, so their state reflects
             ' whichever of the two handlers ran last.
             GroupBox05.Enabled = False
-            StartupGroupBox.Enabled = False
+            CopyCrcGroupBox.Enabled = False
             If setari_backup_parametrii_initiali.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows Then
                 _changedControls(RadioButton01.GetHashCode) = False
                 _changedControls(RadioButton02.GetHashCode) = False
@@ -612,22 +612,22 @@ Partial Public Class Setari_Form
     End Sub
 
     ''' <summary>
-    ''' The retry count and interval inputs, along with the three FTP labels, are enabled only
+    ''' The retry count and interval inputs, along with their three labels, are enabled only
     ''' while upload retry is on.
     ''' </summary>
     Private Sub FtpRetryUploadChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles FtpRetryUploadCheckBox.CheckedChanged
         If FtpRetryUploadCheckBox.Checked = True Then
             FtpRetryCountNumeric.Enabled = True
             FtpRetryIntervalNumeric.Enabled = True
-            FtpUserLabel.Enabled = True
-            FtpServerLabel.Enabled = True
-            FtpPathLabel.Enabled = True
+            FtpRetryCountLabel.Enabled = True
+            FtpRetryIntervalLabel.Enabled = True
+            FtpRetryMinutesLabel.Enabled = True
         Else
             FtpRetryCountNumeric.Enabled = False
             FtpRetryIntervalNumeric.Enabled = False
-            FtpUserLabel.Enabled = False
-            FtpServerLabel.Enabled = False
-            FtpPathLabel.Enabled = False
+            FtpRetryCountLabel.Enabled = False
+            FtpRetryIntervalLabel.Enabled = False
+            FtpRetryMinutesLabel.Enabled = False
         End If
         ' When the retry box matches the saved value, the count and interval slots are
         ' recomputed from their values, so edits made to them meanwhile still count. Otherwise

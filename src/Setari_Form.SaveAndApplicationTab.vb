@@ -280,7 +280,7 @@ Partial Public Class Setari_Form
             Me.TextBox04.Focus()
             Me.TextBox03.TextAlign = HorizontalAlignment.Center
             Me.TextBox03.Text = StringTable.LookupString(382307416)
-        ElseIf Me.TabControl01.SelectedTab Is Me.GeneralTabPage Then
+        ElseIf Me.TabControl01.SelectedTab Is Me.SyncTabPage Then
             Me.TextBox03.TextAlign = HorizontalAlignment.Center
             Me.TextBox03.Text = StringTable.LookupString(382307706)
         End If
