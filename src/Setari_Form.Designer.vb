@@ -14,10 +14,10 @@ Partial Class Setari_Form
         Me.TextBox03 = New System.Windows.Forms.TextBox
         Me.PictureBox01 = New System.Windows.Forms.PictureBox
         Me.TabPage02 = New System.Windows.Forms.TabPage
-        Me.MailGroupBox = New System.Windows.Forms.GroupBox
+        Me.VssGroupBox = New System.Windows.Forms.GroupBox
         Me.VssOnlyCheckBox = New System.Windows.Forms.CheckBox
         Me.UseVssCheckBox = New System.Windows.Forms.CheckBox
-        Me.FtpGroupBox = New System.Windows.Forms.GroupBox
+        Me.RunActionsGroupBox = New System.Windows.Forms.GroupBox
         Me.RunAtEndWaitCheckBox = New System.Windows.Forms.CheckBox
         Me.RunBeforeWaitCheckBox = New System.Windows.Forms.CheckBox
         Me.RunAtEndCheckBox = New System.Windows.Forms.CheckBox
@@ -124,7 +124,7 @@ Partial Class Setari_Form
         Me.Label11 = New System.Windows.Forms.Label
         Me.Label12 = New System.Windows.Forms.Label
         Me.TabPage05 = New System.Windows.Forms.TabPage
-        Me.SyncGroupBox = New System.Windows.Forms.GroupBox
+        Me.FtpRetryGroupBox = New System.Windows.Forms.GroupBox
         Me.FtpRetryMinutesLabel = New System.Windows.Forms.Label
         Me.FtpRetryIntervalLabel = New System.Windows.Forms.Label
         Me.FtpRetryCountLabel = New System.Windows.Forms.Label
@@ -157,7 +157,7 @@ Partial Class Setari_Form
         Me.SyncMarginTextBox = New System.Windows.Forms.TextBox
         Me.FtpIdentityLabel = New System.Windows.Forms.Label
         Me.MailLabel = New System.Windows.Forms.Label
-        Me.LogGroupBox = New System.Windows.Forms.GroupBox
+        Me.SyncExcludeGroupBox = New System.Windows.Forms.GroupBox
         Me.SyncExcludeReadOnlyCheckBox = New System.Windows.Forms.CheckBox
         Me.SyncExcludeSystemCheckBox = New System.Windows.Forms.CheckBox
         Me.SyncExcludeHiddenCheckBox = New System.Windows.Forms.CheckBox
@@ -165,8 +165,8 @@ Partial Class Setari_Form
         Me.Panel01.SuspendLayout()
         CType(Me.PictureBox01, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabPage02.SuspendLayout()
-        Me.MailGroupBox.SuspendLayout()
-        Me.FtpGroupBox.SuspendLayout()
+        Me.VssGroupBox.SuspendLayout()
+        Me.RunActionsGroupBox.SuspendLayout()
         Me.GroupBox08.SuspendLayout()
         Me.GetGroupBox17.SuspendLayout()
         Me.GroupBox03.SuspendLayout()
@@ -196,7 +196,7 @@ Partial Class Setari_Form
         Me.GroupBox10.SuspendLayout()
         CType(Me.TrackBar01, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabPage05.SuspendLayout()
-        Me.SyncGroupBox.SuspendLayout()
+        Me.FtpRetryGroupBox.SuspendLayout()
         CType(Me.FtpRetryCountNumeric, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.FtpRetryIntervalNumeric, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GetGroupBox21.SuspendLayout()
@@ -206,7 +206,7 @@ Partial Class Setari_Form
         Me.GroupBox12.SuspendLayout()
         Me.SyncTabPage.SuspendLayout()
         Me.FtpOptionsGroupBox.SuspendLayout()
-        Me.LogGroupBox.SuspendLayout()
+        Me.SyncExcludeGroupBox.SuspendLayout()
         Me.SuspendLayout()
         '
         'Button01
@@ -278,8 +278,8 @@ Partial Class Setari_Form
         'TabPage02
         '
         Me.TabPage02.BackColor = System.Drawing.SystemColors.Window
-        Me.TabPage02.Controls.Add(Me.MailGroupBox)
-        Me.TabPage02.Controls.Add(Me.FtpGroupBox)
+        Me.TabPage02.Controls.Add(Me.VssGroupBox)
+        Me.TabPage02.Controls.Add(Me.RunActionsGroupBox)
         Me.TabPage02.Controls.Add(Me.GroupBox08)
         Me.TabPage02.Controls.Add(Me.GetGroupBox17)
         Me.TabPage02.Controls.Add(Me.GroupBox03)
@@ -290,16 +290,16 @@ Partial Class Setari_Form
         Me.TabPage02.TabIndex = 1
         Me.TabPage02.Text = StringTable.LookupString(382298611)
         '
-        'MailGroupBox
+        'VssGroupBox
         '
-        Me.MailGroupBox.Controls.Add(Me.VssOnlyCheckBox)
-        Me.MailGroupBox.Controls.Add(Me.UseVssCheckBox)
-        Me.MailGroupBox.Location = New System.Drawing.Point(8, 317)
-        Me.MailGroupBox.Name = StringTable.LookupString(382298374)
-        Me.MailGroupBox.Size = New System.Drawing.Size(378, 43)
-        Me.MailGroupBox.TabIndex = 4
-        Me.MailGroupBox.TabStop = False
-        Me.MailGroupBox.Text = StringTable.LookupString(382298387)
+        Me.VssGroupBox.Controls.Add(Me.VssOnlyCheckBox)
+        Me.VssGroupBox.Controls.Add(Me.UseVssCheckBox)
+        Me.VssGroupBox.Location = New System.Drawing.Point(8, 317)
+        Me.VssGroupBox.Name = StringTable.LookupString(382298374)
+        Me.VssGroupBox.Size = New System.Drawing.Size(378, 43)
+        Me.VssGroupBox.TabIndex = 4
+        Me.VssGroupBox.TabStop = False
+        Me.VssGroupBox.Text = StringTable.LookupString(382298387)
         '
         'VssOnlyCheckBox
         '
@@ -321,22 +321,22 @@ Partial Class Setari_Form
         Me.UseVssCheckBox.Text = StringTable.LookupString(382298753)
         Me.UseVssCheckBox.UseVisualStyleBackColor = True
         '
-        'FtpGroupBox
+        'RunActionsGroupBox
         '
-        Me.FtpGroupBox.Controls.Add(Me.RunAtEndWaitCheckBox)
-        Me.FtpGroupBox.Controls.Add(Me.RunBeforeWaitCheckBox)
-        Me.FtpGroupBox.Controls.Add(Me.RunAtEndCheckBox)
-        Me.FtpGroupBox.Controls.Add(Me.RunBeforeCheckBox)
-        Me.FtpGroupBox.Controls.Add(Me.BrowseButton)
-        Me.FtpGroupBox.Controls.Add(Me.AfterActionTextBox)
-        Me.FtpGroupBox.Controls.Add(Me.ExternalActionButton)
-        Me.FtpGroupBox.Controls.Add(Me.BeforeActionTextBox)
-        Me.FtpGroupBox.Location = New System.Drawing.Point(8, 198)
-        Me.FtpGroupBox.Name = StringTable.LookupString(382298794)
-        Me.FtpGroupBox.Size = New System.Drawing.Size(378, 112)
-        Me.FtpGroupBox.TabIndex = 3
-        Me.FtpGroupBox.TabStop = False
-        Me.FtpGroupBox.Text = StringTable.LookupString(382298819)
+        Me.RunActionsGroupBox.Controls.Add(Me.RunAtEndWaitCheckBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.RunBeforeWaitCheckBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.RunAtEndCheckBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.RunBeforeCheckBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.BrowseButton)
+        Me.RunActionsGroupBox.Controls.Add(Me.AfterActionTextBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.ExternalActionButton)
+        Me.RunActionsGroupBox.Controls.Add(Me.BeforeActionTextBox)
+        Me.RunActionsGroupBox.Location = New System.Drawing.Point(8, 198)
+        Me.RunActionsGroupBox.Name = StringTable.LookupString(382298794)
+        Me.RunActionsGroupBox.Size = New System.Drawing.Size(378, 112)
+        Me.RunActionsGroupBox.TabIndex = 3
+        Me.RunActionsGroupBox.TabStop = False
+        Me.RunActionsGroupBox.Text = StringTable.LookupString(382298819)
         '
         'RunAtEndWaitCheckBox
         '
@@ -1423,7 +1423,7 @@ Partial Class Setari_Form
         'TabPage05
         '
         Me.TabPage05.BackColor = System.Drawing.SystemColors.Window
-        Me.TabPage05.Controls.Add(Me.SyncGroupBox)
+        Me.TabPage05.Controls.Add(Me.FtpRetryGroupBox)
         Me.TabPage05.Controls.Add(Me.GetGroupBox21)
         Me.TabPage05.Controls.Add(Me.GroupBox16)
         Me.TabPage05.Controls.Add(Me.GetButton6)
@@ -1436,20 +1436,20 @@ Partial Class Setari_Form
         Me.TabPage05.TabIndex = 6
         Me.TabPage05.Text = StringTable.LookupString(382275028)
         '
-        'SyncGroupBox
+        'FtpRetryGroupBox
         '
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryMinutesLabel)
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryIntervalLabel)
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryCountLabel)
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryCountNumeric)
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryIntervalNumeric)
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryUploadCheckBox)
-        Me.SyncGroupBox.Location = New System.Drawing.Point(8, 227)
-        Me.SyncGroupBox.Name = StringTable.LookupString(382303107)
-        Me.SyncGroupBox.Size = New System.Drawing.Size(378, 59)
-        Me.SyncGroupBox.TabIndex = 22
-        Me.SyncGroupBox.TabStop = False
-        Me.SyncGroupBox.Text = StringTable.LookupString(382303122)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryMinutesLabel)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryIntervalLabel)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryCountLabel)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryCountNumeric)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryIntervalNumeric)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryUploadCheckBox)
+        Me.FtpRetryGroupBox.Location = New System.Drawing.Point(8, 227)
+        Me.FtpRetryGroupBox.Name = StringTable.LookupString(382303107)
+        Me.FtpRetryGroupBox.Size = New System.Drawing.Size(378, 59)
+        Me.FtpRetryGroupBox.TabIndex = 22
+        Me.FtpRetryGroupBox.TabStop = False
+        Me.FtpRetryGroupBox.Text = StringTable.LookupString(382303122)
         '
         'FtpRetryMinutesLabel
         '
@@ -1722,7 +1722,7 @@ Partial Class Setari_Form
         '
         Me.SyncTabPage.BackColor = System.Drawing.SystemColors.Window
         Me.SyncTabPage.Controls.Add(Me.FtpOptionsGroupBox)
-        Me.SyncTabPage.Controls.Add(Me.LogGroupBox)
+        Me.SyncTabPage.Controls.Add(Me.SyncExcludeGroupBox)
         Me.SyncTabPage.Location = New System.Drawing.Point(4, 22)
         Me.SyncTabPage.Name = StringTable.LookupString(382302089)
         Me.SyncTabPage.Size = New System.Drawing.Size(394, 363)
@@ -1766,17 +1766,17 @@ Partial Class Setari_Form
         Me.MailLabel.TabIndex = 0
         Me.MailLabel.Text = StringTable.LookupString(382303946)
         '
-        'LogGroupBox
+        'SyncExcludeGroupBox
         '
-        Me.LogGroupBox.Controls.Add(Me.SyncExcludeReadOnlyCheckBox)
-        Me.LogGroupBox.Controls.Add(Me.SyncExcludeSystemCheckBox)
-        Me.LogGroupBox.Controls.Add(Me.SyncExcludeHiddenCheckBox)
-        Me.LogGroupBox.Location = New System.Drawing.Point(8, 14)
-        Me.LogGroupBox.Name = StringTable.LookupString(382302185)
-        Me.LogGroupBox.Size = New System.Drawing.Size(378, 102)
-        Me.LogGroupBox.TabIndex = 5
-        Me.LogGroupBox.TabStop = False
-        Me.LogGroupBox.Text = StringTable.LookupString(382302201)
+        Me.SyncExcludeGroupBox.Controls.Add(Me.SyncExcludeReadOnlyCheckBox)
+        Me.SyncExcludeGroupBox.Controls.Add(Me.SyncExcludeSystemCheckBox)
+        Me.SyncExcludeGroupBox.Controls.Add(Me.SyncExcludeHiddenCheckBox)
+        Me.SyncExcludeGroupBox.Location = New System.Drawing.Point(8, 14)
+        Me.SyncExcludeGroupBox.Name = StringTable.LookupString(382302185)
+        Me.SyncExcludeGroupBox.Size = New System.Drawing.Size(378, 102)
+        Me.SyncExcludeGroupBox.TabIndex = 5
+        Me.SyncExcludeGroupBox.TabStop = False
+        Me.SyncExcludeGroupBox.Text = StringTable.LookupString(382302201)
         '
         'SyncExcludeReadOnlyCheckBox
         '
@@ -1831,10 +1831,10 @@ Partial Class Setari_Form
         Me.Panel01.PerformLayout()
         CType(Me.PictureBox01, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TabPage02.ResumeLayout(False)
-        Me.MailGroupBox.ResumeLayout(False)
-        Me.MailGroupBox.PerformLayout()
-        Me.FtpGroupBox.ResumeLayout(False)
-        Me.FtpGroupBox.PerformLayout()
+        Me.VssGroupBox.ResumeLayout(False)
+        Me.VssGroupBox.PerformLayout()
+        Me.RunActionsGroupBox.ResumeLayout(False)
+        Me.RunActionsGroupBox.PerformLayout()
         Me.GroupBox08.ResumeLayout(False)
         Me.GroupBox08.PerformLayout()
         Me.GetGroupBox17.ResumeLayout(False)
@@ -1884,8 +1884,8 @@ Partial Class Setari_Form
         Me.GroupBox10.PerformLayout()
         CType(Me.TrackBar01, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TabPage05.ResumeLayout(False)
-        Me.SyncGroupBox.ResumeLayout(False)
-        Me.SyncGroupBox.PerformLayout()
+        Me.FtpRetryGroupBox.ResumeLayout(False)
+        Me.FtpRetryGroupBox.PerformLayout()
         CType(Me.FtpRetryCountNumeric, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.FtpRetryIntervalNumeric, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GetGroupBox21.ResumeLayout(False)
@@ -1900,8 +1900,8 @@ Partial Class Setari_Form
         Me.SyncTabPage.ResumeLayout(False)
         Me.FtpOptionsGroupBox.ResumeLayout(False)
         Me.FtpOptionsGroupBox.PerformLayout()
-        Me.LogGroupBox.ResumeLayout(False)
-        Me.LogGroupBox.PerformLayout()
+        Me.SyncExcludeGroupBox.ResumeLayout(False)
+        Me.SyncExcludeGroupBox.PerformLayout()
         Me.ResumeLayout(False)
 
     End Sub
@@ -1912,10 +1912,10 @@ Partial Class Setari_Form
     Friend WithEvents TextBox03 As System.Windows.Forms.TextBox
     Friend WithEvents PictureBox01 As System.Windows.Forms.PictureBox
     Friend WithEvents TabPage02 As System.Windows.Forms.TabPage
-    Friend WithEvents MailGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents VssGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents VssOnlyCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents UseVssCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents FtpGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents RunActionsGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents RunAtEndWaitCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents RunBeforeWaitCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents RunAtEndCheckBox As System.Windows.Forms.CheckBox
@@ -2022,7 +2022,7 @@ Partial Class Setari_Form
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents TabPage05 As System.Windows.Forms.TabPage
-    Friend WithEvents SyncGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents FtpRetryGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents FtpRetryMinutesLabel As System.Windows.Forms.Label
     Friend WithEvents FtpRetryIntervalLabel As System.Windows.Forms.Label
     Friend WithEvents FtpRetryCountLabel As System.Windows.Forms.Label
@@ -2055,7 +2055,7 @@ Partial Class Setari_Form
     Friend WithEvents SyncMarginTextBox As System.Windows.Forms.TextBox
     Friend WithEvents FtpIdentityLabel As System.Windows.Forms.Label
     Friend WithEvents MailLabel As System.Windows.Forms.Label
-    Friend WithEvents LogGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents SyncExcludeGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents SyncExcludeReadOnlyCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents SyncExcludeSystemCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents SyncExcludeHiddenCheckBox As System.Windows.Forms.CheckBox
