@@ -29,7 +29,7 @@ Partial Class seteaza_parola_ftp_Form
         Me.Acceptare_Button = New System.Windows.Forms.Button()
         Me.Afiseaza_parola_CheckBox = New System.Windows.Forms.CheckBox()
         Me.reintroduceti_parola_ftp_Label = New System.Windows.Forms.Label()
-        Me.parola_arhiva_Label = New System.Windows.Forms.Label()
+        Me.parola_ftp_Label = New System.Windows.Forms.Label()
         Me.parola_ftp_TextBox = New System.Windows.Forms.TextBox()
         Me.reintroduceti_parola_ftp_TextBox = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
@@ -73,14 +73,14 @@ Partial Class seteaza_parola_ftp_Form
         Me.reintroduceti_parola_ftp_Label.TabIndex = 39
         Me.reintroduceti_parola_ftp_Label.Text = "Reintroduceti parola"
         '
-        'parola_arhiva_Label
+        'parola_ftp_Label
         '
-        Me.parola_arhiva_Label.AutoSize = True
-        Me.parola_arhiva_Label.Location = New System.Drawing.Point(6, 8)
-        Me.parola_arhiva_Label.Name = "parola_arhiva_Label"
-        Me.parola_arhiva_Label.Size = New System.Drawing.Size(98, 13)
-        Me.parola_arhiva_Label.TabIndex = 38
-        Me.parola_arhiva_Label.Text = "Introduceti parola"
+        Me.parola_ftp_Label.AutoSize = True
+        Me.parola_ftp_Label.Location = New System.Drawing.Point(6, 8)
+        Me.parola_ftp_Label.Name = "parola_ftp_Label"
+        Me.parola_ftp_Label.Size = New System.Drawing.Size(98, 13)
+        Me.parola_ftp_Label.TabIndex = 38
+        Me.parola_ftp_Label.Text = "Introduceti parola"
         '
         'parola_ftp_TextBox
         '
@@ -108,7 +108,7 @@ Partial Class seteaza_parola_ftp_Form
         Me.Controls.Add(Me.Acceptare_Button)
         Me.Controls.Add(Me.Afiseaza_parola_CheckBox)
         Me.Controls.Add(Me.reintroduceti_parola_ftp_Label)
-        Me.Controls.Add(Me.parola_arhiva_Label)
+        Me.Controls.Add(Me.parola_ftp_Label)
         Me.Controls.Add(Me.parola_ftp_TextBox)
         Me.Controls.Add(Me.reintroduceti_parola_ftp_TextBox)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
@@ -126,7 +126,7 @@ Partial Class seteaza_parola_ftp_Form
     Friend WithEvents Acceptare_Button As System.Windows.Forms.Button
     Friend WithEvents Afiseaza_parola_CheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents reintroduceti_parola_ftp_Label As System.Windows.Forms.Label
-    Friend WithEvents parola_arhiva_Label As System.Windows.Forms.Label
+    Friend WithEvents parola_ftp_Label As System.Windows.Forms.Label
     Friend WithEvents parola_ftp_TextBox As System.Windows.Forms.TextBox
     Friend WithEvents reintroduceti_parola_ftp_TextBox As System.Windows.Forms.TextBox
 End Class
