@@ -397,8 +397,7 @@ Partial Public Class Setari_Form
             ' Show the FolderBrowserDialog.
 
             folderBrowser.Description = StringTable.LookupString(382315385)
-            Dim DialogResult_folderBrowser As DialogResult = folderBrowser.ShowDialog()
-            If DialogResult_folderBrowser = Windows.Forms.DialogResult.OK Then
+            If folderBrowser.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 GetTextBox55.Text = folderBrowser.SelectedPath
                 GetTextBox55.Visible = True
             Else

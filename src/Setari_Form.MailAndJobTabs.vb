@@ -215,8 +215,7 @@ Partial Public Class Setari_Form
     End Sub
 
     Private Sub ResetMailSettings(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton49.Click
-        Dim raspunsmessagebox As DialogResult = MessageBox.Show(StringTable.LookupString(382306268), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If raspunsmessagebox = Windows.Forms.DialogResult.Yes Then
+        If MessageBox.Show(StringTable.LookupString(382306268), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             GetRadioButton51.Checked = True
             GetTextBox43.Text = String.Empty
             GetTextBox40.Text = String.Empty
