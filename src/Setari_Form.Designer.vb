@@ -14,10 +14,10 @@ Partial Class Setari_Form
         Me.TextBox03 = New System.Windows.Forms.TextBox
         Me.PictureBox01 = New System.Windows.Forms.PictureBox
         Me.TabPage02 = New System.Windows.Forms.TabPage
-        Me.MailGroupBox = New System.Windows.Forms.GroupBox
+        Me.VssGroupBox = New System.Windows.Forms.GroupBox
         Me.VssOnlyCheckBox = New System.Windows.Forms.CheckBox
         Me.UseVssCheckBox = New System.Windows.Forms.CheckBox
-        Me.FtpGroupBox = New System.Windows.Forms.GroupBox
+        Me.RunActionsGroupBox = New System.Windows.Forms.GroupBox
         Me.RunAtEndWaitCheckBox = New System.Windows.Forms.CheckBox
         Me.RunBeforeWaitCheckBox = New System.Windows.Forms.CheckBox
         Me.RunAtEndCheckBox = New System.Windows.Forms.CheckBox
@@ -86,7 +86,7 @@ Partial Class Setari_Form
         Me.RadioButton06 = New System.Windows.Forms.RadioButton
         Me.GetRadioButton53 = New System.Windows.Forms.RadioButton
         Me.TabPage03 = New System.Windows.Forms.TabPage
-        Me.StartupGroupBox = New System.Windows.Forms.GroupBox
+        Me.CopyCrcGroupBox = New System.Windows.Forms.GroupBox
         Me.CopyCrcCheckBox = New System.Windows.Forms.CheckBox
         Me.GroupBox04 = New System.Windows.Forms.GroupBox
         Me.TextBox05 = New System.Windows.Forms.TextBox
@@ -124,10 +124,10 @@ Partial Class Setari_Form
         Me.Label11 = New System.Windows.Forms.Label
         Me.Label12 = New System.Windows.Forms.Label
         Me.TabPage05 = New System.Windows.Forms.TabPage
-        Me.SyncGroupBox = New System.Windows.Forms.GroupBox
-        Me.FtpPathLabel = New System.Windows.Forms.Label
-        Me.FtpServerLabel = New System.Windows.Forms.Label
-        Me.FtpUserLabel = New System.Windows.Forms.Label
+        Me.FtpRetryGroupBox = New System.Windows.Forms.GroupBox
+        Me.FtpRetryMinutesLabel = New System.Windows.Forms.Label
+        Me.FtpRetryIntervalLabel = New System.Windows.Forms.Label
+        Me.FtpRetryCountLabel = New System.Windows.Forms.Label
         Me.FtpRetryCountNumeric = New System.Windows.Forms.NumericUpDown
         Me.FtpRetryIntervalNumeric = New System.Windows.Forms.NumericUpDown
         Me.FtpRetryUploadCheckBox = New System.Windows.Forms.CheckBox
@@ -152,12 +152,12 @@ Partial Class Setari_Form
         Me.Label14 = New System.Windows.Forms.Label
         Me.Label22 = New System.Windows.Forms.Label
         Me.TextBox02 = New System.Windows.Forms.TextBox
-        Me.GeneralTabPage = New System.Windows.Forms.TabPage
+        Me.SyncTabPage = New System.Windows.Forms.TabPage
         Me.FtpOptionsGroupBox = New System.Windows.Forms.GroupBox
         Me.SyncMarginTextBox = New System.Windows.Forms.TextBox
         Me.FtpIdentityLabel = New System.Windows.Forms.Label
         Me.MailLabel = New System.Windows.Forms.Label
-        Me.LogGroupBox = New System.Windows.Forms.GroupBox
+        Me.SyncExcludeGroupBox = New System.Windows.Forms.GroupBox
         Me.SyncExcludeReadOnlyCheckBox = New System.Windows.Forms.CheckBox
         Me.SyncExcludeSystemCheckBox = New System.Windows.Forms.CheckBox
         Me.SyncExcludeHiddenCheckBox = New System.Windows.Forms.CheckBox
@@ -165,8 +165,8 @@ Partial Class Setari_Form
         Me.Panel01.SuspendLayout()
         CType(Me.PictureBox01, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabPage02.SuspendLayout()
-        Me.MailGroupBox.SuspendLayout()
-        Me.FtpGroupBox.SuspendLayout()
+        Me.VssGroupBox.SuspendLayout()
+        Me.RunActionsGroupBox.SuspendLayout()
         Me.GroupBox08.SuspendLayout()
         Me.GetGroupBox17.SuspendLayout()
         Me.GroupBox03.SuspendLayout()
@@ -184,7 +184,7 @@ Partial Class Setari_Form
         Me.GetGroupBox41.SuspendLayout()
         Me.GetGroupBox47.SuspendLayout()
         Me.TabPage03.SuspendLayout()
-        Me.StartupGroupBox.SuspendLayout()
+        Me.CopyCrcGroupBox.SuspendLayout()
         Me.GroupBox04.SuspendLayout()
         Me.GroupBox05.SuspendLayout()
         Me.GroupBox06.SuspendLayout()
@@ -196,7 +196,7 @@ Partial Class Setari_Form
         Me.GroupBox10.SuspendLayout()
         CType(Me.TrackBar01, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabPage05.SuspendLayout()
-        Me.SyncGroupBox.SuspendLayout()
+        Me.FtpRetryGroupBox.SuspendLayout()
         CType(Me.FtpRetryCountNumeric, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.FtpRetryIntervalNumeric, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GetGroupBox21.SuspendLayout()
@@ -204,9 +204,9 @@ Partial Class Setari_Form
         Me.GroupBox16.SuspendLayout()
         Me.GroupBox11.SuspendLayout()
         Me.GroupBox12.SuspendLayout()
-        Me.GeneralTabPage.SuspendLayout()
+        Me.SyncTabPage.SuspendLayout()
         Me.FtpOptionsGroupBox.SuspendLayout()
-        Me.LogGroupBox.SuspendLayout()
+        Me.SyncExcludeGroupBox.SuspendLayout()
         Me.SuspendLayout()
         '
         'Button01
@@ -278,8 +278,8 @@ Partial Class Setari_Form
         'TabPage02
         '
         Me.TabPage02.BackColor = System.Drawing.SystemColors.Window
-        Me.TabPage02.Controls.Add(Me.MailGroupBox)
-        Me.TabPage02.Controls.Add(Me.FtpGroupBox)
+        Me.TabPage02.Controls.Add(Me.VssGroupBox)
+        Me.TabPage02.Controls.Add(Me.RunActionsGroupBox)
         Me.TabPage02.Controls.Add(Me.GroupBox08)
         Me.TabPage02.Controls.Add(Me.GetGroupBox17)
         Me.TabPage02.Controls.Add(Me.GroupBox03)
@@ -290,16 +290,16 @@ Partial Class Setari_Form
         Me.TabPage02.TabIndex = 1
         Me.TabPage02.Text = StringTable.LookupString(382298611)
         '
-        'MailGroupBox
+        'VssGroupBox
         '
-        Me.MailGroupBox.Controls.Add(Me.VssOnlyCheckBox)
-        Me.MailGroupBox.Controls.Add(Me.UseVssCheckBox)
-        Me.MailGroupBox.Location = New System.Drawing.Point(8, 317)
-        Me.MailGroupBox.Name = StringTable.LookupString(382298374)
-        Me.MailGroupBox.Size = New System.Drawing.Size(378, 43)
-        Me.MailGroupBox.TabIndex = 4
-        Me.MailGroupBox.TabStop = False
-        Me.MailGroupBox.Text = StringTable.LookupString(382298387)
+        Me.VssGroupBox.Controls.Add(Me.VssOnlyCheckBox)
+        Me.VssGroupBox.Controls.Add(Me.UseVssCheckBox)
+        Me.VssGroupBox.Location = New System.Drawing.Point(8, 317)
+        Me.VssGroupBox.Name = StringTable.LookupString(382298374)
+        Me.VssGroupBox.Size = New System.Drawing.Size(378, 43)
+        Me.VssGroupBox.TabIndex = 4
+        Me.VssGroupBox.TabStop = False
+        Me.VssGroupBox.Text = StringTable.LookupString(382298387)
         '
         'VssOnlyCheckBox
         '
@@ -321,22 +321,22 @@ Partial Class Setari_Form
         Me.UseVssCheckBox.Text = StringTable.LookupString(382298753)
         Me.UseVssCheckBox.UseVisualStyleBackColor = True
         '
-        'FtpGroupBox
+        'RunActionsGroupBox
         '
-        Me.FtpGroupBox.Controls.Add(Me.RunAtEndWaitCheckBox)
-        Me.FtpGroupBox.Controls.Add(Me.RunBeforeWaitCheckBox)
-        Me.FtpGroupBox.Controls.Add(Me.RunAtEndCheckBox)
-        Me.FtpGroupBox.Controls.Add(Me.RunBeforeCheckBox)
-        Me.FtpGroupBox.Controls.Add(Me.BrowseButton)
-        Me.FtpGroupBox.Controls.Add(Me.AfterActionTextBox)
-        Me.FtpGroupBox.Controls.Add(Me.ExternalActionButton)
-        Me.FtpGroupBox.Controls.Add(Me.BeforeActionTextBox)
-        Me.FtpGroupBox.Location = New System.Drawing.Point(8, 198)
-        Me.FtpGroupBox.Name = StringTable.LookupString(382298794)
-        Me.FtpGroupBox.Size = New System.Drawing.Size(378, 112)
-        Me.FtpGroupBox.TabIndex = 3
-        Me.FtpGroupBox.TabStop = False
-        Me.FtpGroupBox.Text = StringTable.LookupString(382298819)
+        Me.RunActionsGroupBox.Controls.Add(Me.RunAtEndWaitCheckBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.RunBeforeWaitCheckBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.RunAtEndCheckBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.RunBeforeCheckBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.BrowseButton)
+        Me.RunActionsGroupBox.Controls.Add(Me.AfterActionTextBox)
+        Me.RunActionsGroupBox.Controls.Add(Me.ExternalActionButton)
+        Me.RunActionsGroupBox.Controls.Add(Me.BeforeActionTextBox)
+        Me.RunActionsGroupBox.Location = New System.Drawing.Point(8, 198)
+        Me.RunActionsGroupBox.Name = StringTable.LookupString(382298794)
+        Me.RunActionsGroupBox.Size = New System.Drawing.Size(378, 112)
+        Me.RunActionsGroupBox.TabIndex = 3
+        Me.RunActionsGroupBox.TabStop = False
+        Me.RunActionsGroupBox.Text = StringTable.LookupString(382298819)
         '
         'RunAtEndWaitCheckBox
         '
@@ -775,7 +775,7 @@ Partial Class Setari_Form
         Me.TabControl01.Controls.Add(Me.TabPage03)
         Me.TabControl01.Controls.Add(Me.TabPage04)
         Me.TabControl01.Controls.Add(Me.TabPage05)
-        Me.TabControl01.Controls.Add(Me.GeneralTabPage)
+        Me.TabControl01.Controls.Add(Me.SyncTabPage)
         Me.TabControl01.Location = New System.Drawing.Point(0, 0)
         Me.TabControl01.Name = StringTable.LookupString(382276288)
         Me.TabControl01.SelectedIndex = 0
@@ -1031,7 +1031,7 @@ Partial Class Setari_Form
         'TabPage03
         '
         Me.TabPage03.BackColor = System.Drawing.SystemColors.Window
-        Me.TabPage03.Controls.Add(Me.StartupGroupBox)
+        Me.TabPage03.Controls.Add(Me.CopyCrcGroupBox)
         Me.TabPage03.Controls.Add(Me.GroupBox04)
         Me.TabPage03.Controls.Add(Me.GroupBox05)
         Me.TabPage03.Controls.Add(Me.GroupBox06)
@@ -1042,15 +1042,15 @@ Partial Class Setari_Form
         Me.TabPage03.TabIndex = 4
         Me.TabPage03.Text = StringTable.LookupString(382275004)
         '
-        'StartupGroupBox
+        'CopyCrcGroupBox
         '
-        Me.StartupGroupBox.Controls.Add(Me.CopyCrcCheckBox)
-        Me.StartupGroupBox.Location = New System.Drawing.Point(8, 203)
-        Me.StartupGroupBox.Name = StringTable.LookupString(382303490)
-        Me.StartupGroupBox.Size = New System.Drawing.Size(378, 47)
-        Me.StartupGroupBox.TabIndex = 23
-        Me.StartupGroupBox.TabStop = False
-        Me.StartupGroupBox.Text = StringTable.LookupString(382303532)
+        Me.CopyCrcGroupBox.Controls.Add(Me.CopyCrcCheckBox)
+        Me.CopyCrcGroupBox.Location = New System.Drawing.Point(8, 203)
+        Me.CopyCrcGroupBox.Name = StringTable.LookupString(382303490)
+        Me.CopyCrcGroupBox.Size = New System.Drawing.Size(378, 47)
+        Me.CopyCrcGroupBox.TabIndex = 23
+        Me.CopyCrcGroupBox.TabStop = False
+        Me.CopyCrcGroupBox.Text = StringTable.LookupString(382303532)
         '
         'CopyCrcCheckBox
         '
@@ -1423,7 +1423,7 @@ Partial Class Setari_Form
         'TabPage05
         '
         Me.TabPage05.BackColor = System.Drawing.SystemColors.Window
-        Me.TabPage05.Controls.Add(Me.SyncGroupBox)
+        Me.TabPage05.Controls.Add(Me.FtpRetryGroupBox)
         Me.TabPage05.Controls.Add(Me.GetGroupBox21)
         Me.TabPage05.Controls.Add(Me.GroupBox16)
         Me.TabPage05.Controls.Add(Me.GetButton6)
@@ -1436,47 +1436,47 @@ Partial Class Setari_Form
         Me.TabPage05.TabIndex = 6
         Me.TabPage05.Text = StringTable.LookupString(382275028)
         '
-        'SyncGroupBox
+        'FtpRetryGroupBox
         '
-        Me.SyncGroupBox.Controls.Add(Me.FtpPathLabel)
-        Me.SyncGroupBox.Controls.Add(Me.FtpServerLabel)
-        Me.SyncGroupBox.Controls.Add(Me.FtpUserLabel)
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryCountNumeric)
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryIntervalNumeric)
-        Me.SyncGroupBox.Controls.Add(Me.FtpRetryUploadCheckBox)
-        Me.SyncGroupBox.Location = New System.Drawing.Point(8, 227)
-        Me.SyncGroupBox.Name = StringTable.LookupString(382303107)
-        Me.SyncGroupBox.Size = New System.Drawing.Size(378, 59)
-        Me.SyncGroupBox.TabIndex = 22
-        Me.SyncGroupBox.TabStop = False
-        Me.SyncGroupBox.Text = StringTable.LookupString(382303122)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryMinutesLabel)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryIntervalLabel)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryCountLabel)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryCountNumeric)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryIntervalNumeric)
+        Me.FtpRetryGroupBox.Controls.Add(Me.FtpRetryUploadCheckBox)
+        Me.FtpRetryGroupBox.Location = New System.Drawing.Point(8, 227)
+        Me.FtpRetryGroupBox.Name = StringTable.LookupString(382303107)
+        Me.FtpRetryGroupBox.Size = New System.Drawing.Size(378, 59)
+        Me.FtpRetryGroupBox.TabIndex = 22
+        Me.FtpRetryGroupBox.TabStop = False
+        Me.FtpRetryGroupBox.Text = StringTable.LookupString(382303122)
         '
-        'FtpPathLabel
+        'FtpRetryMinutesLabel
         '
-        Me.FtpPathLabel.AutoSize = True
-        Me.FtpPathLabel.Location = New System.Drawing.Point(335, 36)
-        Me.FtpPathLabel.Name = StringTable.LookupString(382303146)
-        Me.FtpPathLabel.Size = New System.Drawing.Size(38, 13)
-        Me.FtpPathLabel.TabIndex = 33
-        Me.FtpPathLabel.Text = StringTable.LookupString(382303189)
+        Me.FtpRetryMinutesLabel.AutoSize = True
+        Me.FtpRetryMinutesLabel.Location = New System.Drawing.Point(335, 36)
+        Me.FtpRetryMinutesLabel.Name = StringTable.LookupString(382303146)
+        Me.FtpRetryMinutesLabel.Size = New System.Drawing.Size(38, 13)
+        Me.FtpRetryMinutesLabel.TabIndex = 33
+        Me.FtpRetryMinutesLabel.Text = StringTable.LookupString(382303189)
         '
-        'FtpServerLabel
+        'FtpRetryIntervalLabel
         '
-        Me.FtpServerLabel.AutoSize = True
-        Me.FtpServerLabel.Location = New System.Drawing.Point(202, 36)
-        Me.FtpServerLabel.Name = StringTable.LookupString(382303192)
-        Me.FtpServerLabel.Size = New System.Drawing.Size(89, 13)
-        Me.FtpServerLabel.TabIndex = 32
-        Me.FtpServerLabel.Text = StringTable.LookupString(382303225)
+        Me.FtpRetryIntervalLabel.AutoSize = True
+        Me.FtpRetryIntervalLabel.Location = New System.Drawing.Point(202, 36)
+        Me.FtpRetryIntervalLabel.Name = StringTable.LookupString(382303192)
+        Me.FtpRetryIntervalLabel.Size = New System.Drawing.Size(89, 13)
+        Me.FtpRetryIntervalLabel.TabIndex = 32
+        Me.FtpRetryIntervalLabel.Text = StringTable.LookupString(382303225)
         '
-        'FtpUserLabel
+        'FtpRetryCountLabel
         '
-        Me.FtpUserLabel.AutoSize = True
-        Me.FtpUserLabel.Location = New System.Drawing.Point(2, 36)
-        Me.FtpUserLabel.Name = StringTable.LookupString(382302992)
-        Me.FtpUserLabel.Size = New System.Drawing.Size(82, 13)
-        Me.FtpUserLabel.TabIndex = 31
-        Me.FtpUserLabel.Text = StringTable.LookupString(382303028)
+        Me.FtpRetryCountLabel.AutoSize = True
+        Me.FtpRetryCountLabel.Location = New System.Drawing.Point(2, 36)
+        Me.FtpRetryCountLabel.Name = StringTable.LookupString(382302992)
+        Me.FtpRetryCountLabel.Size = New System.Drawing.Size(82, 13)
+        Me.FtpRetryCountLabel.TabIndex = 31
+        Me.FtpRetryCountLabel.Text = StringTable.LookupString(382303028)
         '
         'FtpRetryCountNumeric
         '
@@ -1718,16 +1718,16 @@ Partial Class Setari_Form
         Me.TextBox02.Size = New System.Drawing.Size(184, 20)
         Me.TextBox02.TabIndex = 2
         '
-        'GeneralTabPage
+        'SyncTabPage
         '
-        Me.GeneralTabPage.BackColor = System.Drawing.SystemColors.Window
-        Me.GeneralTabPage.Controls.Add(Me.FtpOptionsGroupBox)
-        Me.GeneralTabPage.Controls.Add(Me.LogGroupBox)
-        Me.GeneralTabPage.Location = New System.Drawing.Point(4, 22)
-        Me.GeneralTabPage.Name = StringTable.LookupString(382302089)
-        Me.GeneralTabPage.Size = New System.Drawing.Size(394, 363)
-        Me.GeneralTabPage.TabIndex = 8
-        Me.GeneralTabPage.Text = StringTable.LookupString(382275038)
+        Me.SyncTabPage.BackColor = System.Drawing.SystemColors.Window
+        Me.SyncTabPage.Controls.Add(Me.FtpOptionsGroupBox)
+        Me.SyncTabPage.Controls.Add(Me.SyncExcludeGroupBox)
+        Me.SyncTabPage.Location = New System.Drawing.Point(4, 22)
+        Me.SyncTabPage.Name = StringTable.LookupString(382302089)
+        Me.SyncTabPage.Size = New System.Drawing.Size(394, 363)
+        Me.SyncTabPage.TabIndex = 8
+        Me.SyncTabPage.Text = StringTable.LookupString(382275038)
         '
         'FtpOptionsGroupBox
         '
@@ -1766,17 +1766,17 @@ Partial Class Setari_Form
         Me.MailLabel.TabIndex = 0
         Me.MailLabel.Text = StringTable.LookupString(382303946)
         '
-        'LogGroupBox
+        'SyncExcludeGroupBox
         '
-        Me.LogGroupBox.Controls.Add(Me.SyncExcludeReadOnlyCheckBox)
-        Me.LogGroupBox.Controls.Add(Me.SyncExcludeSystemCheckBox)
-        Me.LogGroupBox.Controls.Add(Me.SyncExcludeHiddenCheckBox)
-        Me.LogGroupBox.Location = New System.Drawing.Point(8, 14)
-        Me.LogGroupBox.Name = StringTable.LookupString(382302185)
-        Me.LogGroupBox.Size = New System.Drawing.Size(378, 102)
-        Me.LogGroupBox.TabIndex = 5
-        Me.LogGroupBox.TabStop = False
-        Me.LogGroupBox.Text = StringTable.LookupString(382302201)
+        Me.SyncExcludeGroupBox.Controls.Add(Me.SyncExcludeReadOnlyCheckBox)
+        Me.SyncExcludeGroupBox.Controls.Add(Me.SyncExcludeSystemCheckBox)
+        Me.SyncExcludeGroupBox.Controls.Add(Me.SyncExcludeHiddenCheckBox)
+        Me.SyncExcludeGroupBox.Location = New System.Drawing.Point(8, 14)
+        Me.SyncExcludeGroupBox.Name = StringTable.LookupString(382302185)
+        Me.SyncExcludeGroupBox.Size = New System.Drawing.Size(378, 102)
+        Me.SyncExcludeGroupBox.TabIndex = 5
+        Me.SyncExcludeGroupBox.TabStop = False
+        Me.SyncExcludeGroupBox.Text = StringTable.LookupString(382302201)
         '
         'SyncExcludeReadOnlyCheckBox
         '
@@ -1831,10 +1831,10 @@ Partial Class Setari_Form
         Me.Panel01.PerformLayout()
         CType(Me.PictureBox01, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TabPage02.ResumeLayout(False)
-        Me.MailGroupBox.ResumeLayout(False)
-        Me.MailGroupBox.PerformLayout()
-        Me.FtpGroupBox.ResumeLayout(False)
-        Me.FtpGroupBox.PerformLayout()
+        Me.VssGroupBox.ResumeLayout(False)
+        Me.VssGroupBox.PerformLayout()
+        Me.RunActionsGroupBox.ResumeLayout(False)
+        Me.RunActionsGroupBox.PerformLayout()
         Me.GroupBox08.ResumeLayout(False)
         Me.GroupBox08.PerformLayout()
         Me.GetGroupBox17.ResumeLayout(False)
@@ -1863,8 +1863,8 @@ Partial Class Setari_Form
         Me.GetGroupBox47.ResumeLayout(False)
         Me.GetGroupBox47.PerformLayout()
         Me.TabPage03.ResumeLayout(False)
-        Me.StartupGroupBox.ResumeLayout(False)
-        Me.StartupGroupBox.PerformLayout()
+        Me.CopyCrcGroupBox.ResumeLayout(False)
+        Me.CopyCrcGroupBox.PerformLayout()
         Me.GroupBox04.ResumeLayout(False)
         Me.GroupBox04.PerformLayout()
         Me.GroupBox05.ResumeLayout(False)
@@ -1884,8 +1884,8 @@ Partial Class Setari_Form
         Me.GroupBox10.PerformLayout()
         CType(Me.TrackBar01, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TabPage05.ResumeLayout(False)
-        Me.SyncGroupBox.ResumeLayout(False)
-        Me.SyncGroupBox.PerformLayout()
+        Me.FtpRetryGroupBox.ResumeLayout(False)
+        Me.FtpRetryGroupBox.PerformLayout()
         CType(Me.FtpRetryCountNumeric, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.FtpRetryIntervalNumeric, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GetGroupBox21.ResumeLayout(False)
@@ -1897,11 +1897,11 @@ Partial Class Setari_Form
         Me.GroupBox11.PerformLayout()
         Me.GroupBox12.ResumeLayout(False)
         Me.GroupBox12.PerformLayout()
-        Me.GeneralTabPage.ResumeLayout(False)
+        Me.SyncTabPage.ResumeLayout(False)
         Me.FtpOptionsGroupBox.ResumeLayout(False)
         Me.FtpOptionsGroupBox.PerformLayout()
-        Me.LogGroupBox.ResumeLayout(False)
-        Me.LogGroupBox.PerformLayout()
+        Me.SyncExcludeGroupBox.ResumeLayout(False)
+        Me.SyncExcludeGroupBox.PerformLayout()
         Me.ResumeLayout(False)
 
     End Sub
@@ -1912,10 +1912,10 @@ Partial Class Setari_Form
     Friend WithEvents TextBox03 As System.Windows.Forms.TextBox
     Friend WithEvents PictureBox01 As System.Windows.Forms.PictureBox
     Friend WithEvents TabPage02 As System.Windows.Forms.TabPage
-    Friend WithEvents MailGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents VssGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents VssOnlyCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents UseVssCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents FtpGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents RunActionsGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents RunAtEndWaitCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents RunBeforeWaitCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents RunAtEndCheckBox As System.Windows.Forms.CheckBox
@@ -1984,7 +1984,7 @@ Partial Class Setari_Form
     Friend WithEvents RadioButton06 As System.Windows.Forms.RadioButton
     Friend WithEvents GetRadioButton53 As System.Windows.Forms.RadioButton
     Friend WithEvents TabPage03 As System.Windows.Forms.TabPage
-    Friend WithEvents StartupGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents CopyCrcGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents CopyCrcCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox04 As System.Windows.Forms.GroupBox
     Friend WithEvents TextBox05 As System.Windows.Forms.TextBox
@@ -2022,10 +2022,10 @@ Partial Class Setari_Form
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents TabPage05 As System.Windows.Forms.TabPage
-    Friend WithEvents SyncGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents FtpPathLabel As System.Windows.Forms.Label
-    Friend WithEvents FtpServerLabel As System.Windows.Forms.Label
-    Friend WithEvents FtpUserLabel As System.Windows.Forms.Label
+    Friend WithEvents FtpRetryGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents FtpRetryMinutesLabel As System.Windows.Forms.Label
+    Friend WithEvents FtpRetryIntervalLabel As System.Windows.Forms.Label
+    Friend WithEvents FtpRetryCountLabel As System.Windows.Forms.Label
     Friend WithEvents FtpRetryCountNumeric As System.Windows.Forms.NumericUpDown
     Friend WithEvents FtpRetryIntervalNumeric As System.Windows.Forms.NumericUpDown
     Friend WithEvents FtpRetryUploadCheckBox As System.Windows.Forms.CheckBox
@@ -2050,12 +2050,12 @@ Partial Class Setari_Form
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents TextBox02 As System.Windows.Forms.TextBox
-    Friend WithEvents GeneralTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents SyncTabPage As System.Windows.Forms.TabPage
     Friend WithEvents FtpOptionsGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents SyncMarginTextBox As System.Windows.Forms.TextBox
     Friend WithEvents FtpIdentityLabel As System.Windows.Forms.Label
     Friend WithEvents MailLabel As System.Windows.Forms.Label
-    Friend WithEvents LogGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents SyncExcludeGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents SyncExcludeReadOnlyCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents SyncExcludeSystemCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents SyncExcludeHiddenCheckBox As System.Windows.Forms.CheckBox

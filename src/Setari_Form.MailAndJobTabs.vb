@@ -1,17 +1,17 @@
 Partial Public Class Setari_Form
     Inherits System.Windows.Forms.Form
 
-    Private Sub CenterHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs) Handles LogSendMailCheckBox.Enter
+    Private Sub ShowMailLogHelp(ByVal e As Object, ByVal s As EventArgs) Handles LogSendMailCheckBox.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382305356)
     End Sub
 
-    Private Sub LeftHeaderLabelOne(ByVal e As Object, ByVal s As EventArgs) Handles GetTextBox24.Enter
+    Private Sub ShowDescriptionHelp(ByVal e As Object, ByVal s As EventArgs) Handles GetTextBox24.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382305691)
     End Sub
 
-    Private Sub LeftHeaderLabelTwo(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox11.Enter
+    Private Sub ShowLogFolderHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox11.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382305642)
     End Sub
@@ -20,7 +20,7 @@ Partial Public Class Setari_Form
     ''' The four mail radio buttons are exclusive, so each handler flags only its own button against
     ''' its stored setting and clears the other three; at most one of the four is ever flagged.
     ''' </summary>
-    Private Sub OnSendMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.CheckedChanged
+    Private Sub OnNoMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.CheckedChanged
         If GetRadioButton51.Checked Then
             DisableMailFields()
         ElseIf GetRadioButton53.Checked Or RadioButton06.Checked Or GetRadioButton48.Checked Then
@@ -40,7 +40,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub OnSendMailAddressChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.CheckedChanged
+    Private Sub OnSendMailChecked(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.CheckedChanged
         If My.Settings.mail_trimite <> GetRadioButton53.Checked Then
             _changedControls(GetRadioButton53.GetHashCode) = True
         Else
@@ -215,8 +215,7 @@ Partial Public Class Setari_Form
     End Sub
 
     Private Sub ResetMailSettings(ByVal sender As Object, ByVal e As EventArgs) Handles GetButton49.Click
-        Dim raspunsmessagebox As DialogResult = MessageBox.Show(StringTable.LookupString(382306268), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If raspunsmessagebox = Windows.Forms.DialogResult.Yes Then
+        If MessageBox.Show(StringTable.LookupString(382306268), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             GetRadioButton51.Checked = True
             GetTextBox43.Text = String.Empty
             GetTextBox40.Text = String.Empty
@@ -287,14 +286,14 @@ Partial Public Class Setari_Form
 
     Private Sub UpdateMailButtonStates()
         If GetRadioButton51.Checked = False Then
-            ' Uses untrimmed text, so a field holding only spaces counts as filled. Button49 needs
+            ' Uses untrimmed text, so a field holding only spaces counts as filled. GetButton49 needs
             ' any one of the six fields filled.
             If GetTextBox40.Text = String.Empty And GetTextBox43.Text = String.Empty And GetTextBox38.Text = String.Empty And GetTextBox36.Text = String.Empty And GetTextBox31.Text = String.Empty And GetTextBox46.Text = String.Empty Then
                 GetButton49.Enabled = False
             ElseIf GetTextBox40.Text <> String.Empty Or GetTextBox43.Text <> String.Empty Or GetTextBox38.Text <> String.Empty Or GetTextBox36.Text <> String.Empty Or GetTextBox31.Text <> String.Empty Or GetTextBox46.Text <> String.Empty Then
                 GetButton49.Enabled = True
             End If
-            ' Button50 needs the server, recipients and sender all filled; the port and account
+            ' GetButton50 needs the server, recipients and sender all filled; the port and account
             ' are not checked.
             If GetTextBox40.Text = String.Empty Or GetTextBox31.Text = String.Empty Or GetTextBox46.Text = String.Empty Then
                 GetButton50.Enabled = False
@@ -309,59 +308,59 @@ Partial Public Class Setari_Form
     End Sub
 
     ''' <summary>
-    ''' Each caption handler only sets the text and alignment of TextBox03.
+    ''' Each help-text handler only sets the text and alignment of TextBox03.
     ''' </summary>
-    Private Sub CenterCaptionOne(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.Enter
+    Private Sub ShowNoMailHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton51.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382304999)
     End Sub
 
-    Private Sub CenterCaptionTwo(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.Enter
+    Private Sub ShowSendMailHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton53.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382304816)
     End Sub
 
-    Private Sub CenterCaptionThree(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton06.Enter
+    Private Sub ShowErrorMailHelp(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton06.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382305066)
     End Sub
 
-    Private Sub CenterCaptionFour(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton48.Enter
+    Private Sub ShowAttentionMailHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetRadioButton48.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311449)
     End Sub
 
-    Private Sub CenterCaptionFive(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox43.Enter
+    Private Sub ShowMailLocationHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox43.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311733)
     End Sub
 
-    Private Sub CenterCaptionSix(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox40.Enter
+    Private Sub ShowMailServerHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox40.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312167)
     End Sub
 
-    Private Sub CenterCaptionSeven(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox34.Enter
+    Private Sub ShowMailPortHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox34.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382311960)
     End Sub
 
-    Private Sub CenterCaptionEight(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox38.Enter
+    Private Sub ShowMailUserHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox38.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312020)
     End Sub
 
-    Private Sub CenterCaptionNine(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox36.Enter
+    Private Sub ShowMailPasswordHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox36.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312319)
     End Sub
 
-    Private Sub CenterCaptionTen(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox31.Enter
+    Private Sub ShowRecipientHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox31.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382310636)
     End Sub
 
-    Private Sub CenterCaptionEleven(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox46.Enter
+    Private Sub ShowSenderHelp(ByVal sender As Object, ByVal e As EventArgs) Handles GetTextBox46.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382310477)
     End Sub
@@ -400,7 +399,7 @@ Partial Public Class Setari_Form
     Private Sub OnBlankEventHandled(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Private Sub OnWriteLogChanged2(ByVal sender As Object, ByVal e As EventArgs) Handles GetCheckBox19.CheckedChanged
+    Private Sub OnJobWriteLogChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GetCheckBox19.CheckedChanged
         If GetCheckBox19.Checked Then
             CheckBox03.Enabled = True
             GetCheckBox22.Enabled = True

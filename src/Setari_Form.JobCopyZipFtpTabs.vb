@@ -4,7 +4,7 @@ Imports System.IO
 Partial Public Class Setari_Form
     Inherits Form
 
-    Private Sub RunBeforeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.CheckedChanged
+    Private Sub RunBeforeWaitCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.CheckedChanged
         ' This flag tracks only the wait-for-exit option of the program run before the backup.
         If setari_backup_parametrii_initiali.ruleaza_inainte_WaitForExit <> RunBeforeWaitCheckBox.Checked Then
             _changedControls(RunBeforeWaitCheckBox.GetHashCode) = True
@@ -14,7 +14,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub RunAfterCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.CheckedChanged
+    Private Sub RunAtEndWaitCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.CheckedChanged
         If setari_backup_parametrii_initiali.ruleza_la_final_WaitForExit <> RunAtEndWaitCheckBox.Checked Then
             _changedControls(RunAtEndWaitCheckBox.GetHashCode) = True
         Else
@@ -41,16 +41,16 @@ Partial Public Class Setari_Form
     End Sub
 
     ''' <summary>
-    ''' Checking VSS-only disables the startup box and GroupBox05/GroupBox09 as a block, and
+    ''' Checking VSS-only disables the copy CRC box and GroupBox05/GroupBox09 as a block, and
     ''' unchecking re-enables GroupBox09, and the other two only in the Combinat copy mode.
     ''' </summary>
     Private Sub VssOnlyCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.CheckedChanged
         If Me.VssOnlyCheckBox.Checked = True Then
-            StartupGroupBox.Enabled = False
+            CopyCrcGroupBox.Enabled = False
             GroupBox05.Enabled = False
             GroupBox09.Enabled = False
         Else
-            StartupGroupBox.Enabled = RadioButton02.Checked
+            CopyCrcGroupBox.Enabled = RadioButton02.Checked
             GroupBox05.Enabled = RadioButton02.Checked
             GroupBox09.Enabled = True
         End If
@@ -62,88 +62,88 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
     ''' <summary>
-    ''' Each ShowHelpHint handler puts one fixed string-table hint into the shared TextBox03,
+    ''' Each Show...Help handler puts one fixed string-table hint into the shared TextBox03,
     ''' replacing the previous one. Some hints are centred and the rest are left aligned.
     ''' </summary>
-    Private Sub ShowHelpHint01(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox02.Enter
+    Private Sub ShowDeleteAutomaticHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox02.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382311337)
 
     End Sub
-    Private Sub ShowHelpHint02(ByVal e As Object, ByVal [as] As EventArgs) Handles NumericUpDown01.Enter
+    Private Sub ShowDeleteDaysHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles NumericUpDown01.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309509)
 
     End Sub
-    Private Sub ShowHelpHint03(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox19.Enter
+    Private Sub ShowJobWriteLogHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox19.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309503)
 
     End Sub
-    Private Sub ShowHelpHint04(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox03.Enter
+    Private Sub ShowUploadLogFtpHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles CheckBox03.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382310098)
 
     End Sub
-    Private Sub ShowHelpHint05(ByVal e As Object, ByVal [as] As EventArgs) Handles LogMailCheckBox.Enter
+    Private Sub ShowSendLogMailHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles LogMailCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382310389)
 
     End Sub
-    Private Sub ShowHelpHint06(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox22.Enter
+    Private Sub ShowIncludeSystemInfoHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox22.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382308514)
 
     End Sub
-    Private Sub ShowHelpHint07(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox16.Enter
+    Private Sub ShowWarningsHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox16.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308737)
 
     End Sub
-    Private Sub ShowHelpHint08(ByVal e As Object, ByVal [as] As EventArgs) Handles ShowErrorMessageCheckBox.Enter
+    Private Sub ShowErrorMessageHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ShowErrorMessageCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308713)
 
     End Sub
-    Private Sub ShowHelpHint09(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeCheckBox.Enter
+    Private Sub ShowRunBeforeHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382308915)
 
     End Sub
-    Private Sub ShowHelpHint10(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndCheckBox.Enter
+    Private Sub ShowRunAtEndHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309364)
 
     End Sub
-    Private Sub ShowHelpHint11(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.Enter
+    Private Sub ShowRunBeforeWaitHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RunBeforeWaitCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382309195)
 
     End Sub
-    Private Sub ShowHelpHint12(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.Enter
+    Private Sub ShowRunAtEndWaitHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RunAtEndWaitCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315522)
 
     End Sub
-    Private Sub ShowHelpHint13(ByVal e As Object, ByVal [as] As EventArgs) Handles UseVssCheckBox.Enter
+    Private Sub ShowUseVssHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles UseVssCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315617)
 
     End Sub
-    Private Sub ShowHelpHint14(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.Enter
+    Private Sub ShowVssOnlyHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles VssOnlyCheckBox.Enter
 
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382315811)
@@ -158,7 +158,7 @@ Partial Public Class Setari_Form
     Private Sub CopyModeCheckChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton02.CheckedChanged, RadioButton01.CheckedChanged
         If RadioButton02.Checked = True Then
             GroupBox05.Enabled = True
-            StartupGroupBox.Enabled = True
+            CopyCrcGroupBox.Enabled = True
             If setari_backup_parametrii_initiali.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Combinat Then
                 _changedControls(RadioButton02.GetHashCode) = False
                 _changedControls(RadioButton01.GetHashCode) = False
@@ -170,7 +170,7 @@ Partial Public Class Setari_Form
             ' These two boxes are also toggled by VssOnlyCheckChanged, so their state reflects
             ' whichever of the two handlers ran last.
             GroupBox05.Enabled = False
-            StartupGroupBox.Enabled = False
+            CopyCrcGroupBox.Enabled = False
             If setari_backup_parametrii_initiali.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows Then
                 _changedControls(RadioButton01.GetHashCode) = False
                 _changedControls(RadioButton02.GetHashCode) = False
@@ -208,7 +208,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
 
-    Private Sub CopyDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox05.Validating
+    Private Sub RestoreEmptyCopyMargin(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox05.Validating
         ' Leaving the box empty puts back a fixed string-table text, so the field is never
         ' left blank after losing focus.
         If TextBox05.Text = String.Empty Then
@@ -275,27 +275,27 @@ Partial Public Class Setari_Form
         End Select
         RefreshApplyButton()
     End Sub
-    Private Sub ShowHelpHint15(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton02.Enter
+    Private Sub ShowCombinedCopyHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton02.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382316268)
     End Sub
-    Private Sub ShowHelpHint16(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton01.Enter
+    Private Sub ShowWindowsCopyHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382316348)
     End Sub
-    Private Sub ShowHelpHint17(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox05.Enter
+    Private Sub ShowCopyMarginHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox05.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314507)
     End Sub
-    Private Sub ShowHelpHint18(ByVal e As Object, ByVal [as] As EventArgs) Handles CopyCrcCheckBox.Enter
+    Private Sub ShowCopyCrcHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles CopyCrcCheckBox.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314809)
     End Sub
-    Private Sub ShowHelpHint19(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox02.Enter
+    Private Sub ShowCopyAccessHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox02.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382315402)
     End Sub
-    Private Sub ShowHelpHint20(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox01.Enter
+    Private Sub ShowCopyShareHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382315503)
     End Sub
@@ -308,7 +308,7 @@ Partial Public Class Setari_Form
         RefreshApplyButton()
     End Sub
     ''' <summary>
-    ''' RadioButton03 is the no-password choice, and Cu_Parola_Optiuni_Arhivare_CheckBox is the
+    ''' RadioButton03 is the no-password choice, and RadioButton07 is the
     ''' with-password one. Label17 always follows whether parola_zip_noua is empty.
     ''' </summary>
     Public Sub Fara_parola_RadioButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton03.Click
@@ -397,8 +397,7 @@ Partial Public Class Setari_Form
             ' Show the FolderBrowserDialog.
 
             folderBrowser.Description = StringTable.LookupString(382315385)
-            Dim DialogResult_folderBrowser As DialogResult = folderBrowser.ShowDialog()
-            If DialogResult_folderBrowser = Windows.Forms.DialogResult.OK Then
+            If folderBrowser.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 GetTextBox55.Text = folderBrowser.SelectedPath
                 GetTextBox55.Visible = True
             Else
@@ -429,7 +428,7 @@ Partial Public Class Setari_Form
         End If
         RefreshApplyButton()
     End Sub
-    Private Sub ZipDestinationLeave(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox06.Validating
+    Private Sub RestoreEmptyZipMargin(ByVal e As Object, ByVal [as] As CancelEventArgs) Handles TextBox06.Validating
         If TextBox06.Text = String.Empty Then
             TextBox06.Text = StringTable.LookupString(382298173)
         End If
@@ -490,35 +489,35 @@ Partial Public Class Setari_Form
     ''' The password dialog is modal, so PasswordModeChanged runs only after it closes and sees
     ''' the new parola_zip_noua.
     ''' </summary>
-    Private Sub OpenArchiveOptions(ByVal e As Object, ByVal [as] As EventArgs) Handles Button03.Click
+    Private Sub OpenZipPasswordDialog(ByVal e As Object, ByVal [as] As EventArgs) Handles Button03.Click
         My.Forms.seteaza_parola_zip_Form.ShowDialog()
         PasswordModeChanged(e, [as])
     End Sub
-    Private Sub ShowHelpHint21(ByVal e As Object, ByVal [as] As EventArgs) Handles TrackBar01.Enter
+    Private Sub ShowCompressionLevelHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles TrackBar01.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382313661)
     End Sub
-    Private Sub ShowHelpHint22(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton03.Enter
+    Private Sub ShowNoPasswordHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton03.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382313704)
     End Sub
-    Private Sub ShowHelpHint23(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton07.Enter
+    Private Sub ShowWithPasswordHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles RadioButton07.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382313911)
     End Sub
-    Private Sub ShowHelpHint24(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox56.Enter
+    Private Sub ShowDefaultTempFolderHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles GetCheckBox56.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314175)
     End Sub
-    Private Sub ShowHelpHint25(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox06.Enter
+    Private Sub ShowZipMarginHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles TextBox06.Enter
         TextBox03.TextAlign = HorizontalAlignment.Left
         TextBox03.Text = StringTable.LookupString(382314272)
     End Sub
-    Private Sub ShowHelpHint26(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox04.Enter
+    Private Sub ShowZipAccessHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox04.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312518)
     End Sub
-    Private Sub ShowHelpHint27(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox03.Enter
+    Private Sub ShowZipShareHelp(ByVal e As Object, ByVal [as] As EventArgs) Handles ComboBox03.Enter
         TextBox03.TextAlign = HorizontalAlignment.Center
         TextBox03.Text = StringTable.LookupString(382312858)
     End Sub
@@ -612,22 +611,22 @@ Partial Public Class Setari_Form
     End Sub
 
     ''' <summary>
-    ''' The retry count and interval inputs, along with the three FTP labels, are enabled only
+    ''' The retry count and interval inputs, along with their three labels, are enabled only
     ''' while upload retry is on.
     ''' </summary>
     Private Sub FtpRetryUploadChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles FtpRetryUploadCheckBox.CheckedChanged
         If FtpRetryUploadCheckBox.Checked = True Then
             FtpRetryCountNumeric.Enabled = True
             FtpRetryIntervalNumeric.Enabled = True
-            FtpUserLabel.Enabled = True
-            FtpServerLabel.Enabled = True
-            FtpPathLabel.Enabled = True
+            FtpRetryCountLabel.Enabled = True
+            FtpRetryIntervalLabel.Enabled = True
+            FtpRetryMinutesLabel.Enabled = True
         Else
             FtpRetryCountNumeric.Enabled = False
             FtpRetryIntervalNumeric.Enabled = False
-            FtpUserLabel.Enabled = False
-            FtpServerLabel.Enabled = False
-            FtpPathLabel.Enabled = False
+            FtpRetryCountLabel.Enabled = False
+            FtpRetryIntervalLabel.Enabled = False
+            FtpRetryMinutesLabel.Enabled = False
         End If
         ' When the retry box matches the saved value, the count and interval slots are
         ' recomputed from their values, so edits made to them meanwhile still count. Otherwise
