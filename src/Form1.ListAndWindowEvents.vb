@@ -261,10 +261,10 @@ Partial Public Class Form1
                     Exit Sub
                 Case Keys.F5
                     If SplitButton2.Enabled = True Then
-                        OnPauseClicked(sender, e)
+                        OnStartBackupsClicked(sender, e)
                     End If
                 Case Keys.F12
-                    OnStartBackupClicked(sender, e)
+                    OnStopClicked(sender, e)
                 Case Keys.F2
                     ' F2 cycles through the types the list holds (0 -> 1 -> 2 -> 3 -> 0, or
                     ' 0 -> 1 -> 2 -> 0 once the sync type is removed). Any other index, such as -1
@@ -289,10 +289,10 @@ Partial Public Class Form1
                     End If
                 Case Keys.F9
                     If MenuItem29.Enabled = True Then
-                        OnStopClicked(sender, e)
+                        OnRefreshSourceInfoClicked(sender, e)
                     End If
                 Case Keys.F1
-                    OnOpenAppFolderClicked(sender, e)
+                    OnOpenDocumentationClicked(sender, e)
                 Case Else
                     Exit Sub
             End Select

@@ -15,15 +15,15 @@ Partial Public Class Form1
     ''' </summary>
     Public Shared Event scrie_log_aplicatie As LogMessageHandler
 
-    Private Sub OnWebsiteLinkClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem15.Click, MenuItem12.Click
+    Private Sub OnAddSeveralFoldersClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem15.Click, MenuItem12.Click
         StartBackup(ActionKind.Ftp, String.Empty)
     End Sub
 
-    Private Sub OnLocalBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem11.Click, SplitButton1.ButtonClick, MenuItem20.Click
+    Private Sub OnAddFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem11.Click, SplitButton1.ButtonClick, MenuItem20.Click
         StartBackup(ActionKind.Folder, String.Empty)
     End Sub
 
-    Private Sub OnRunNowClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem13.Click, ToolButton1.Click, MenuItem18.Click
+    Private Sub OnRemoveSelectedClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem13.Click, ToolButton1.Click, MenuItem18.Click
         RemoveSelectedBackups()
     End Sub
 
@@ -48,23 +48,23 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnStopClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem29.Click
+    Private Sub OnRefreshSourceInfoClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem29.Click
         InitializeListItems()
     End Sub
 
-    Private Sub OnPauseClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem7.Click, SplitButton2.ButtonClick
+    Private Sub OnStartBackupsClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem7.Click, SplitButton2.ButtonClick
         GetStatusTextBox.Text = StringTable.LookupString(382282876)
-        ' RunBackup runs with this flag set. OnResumeClicked makes the same call with it
+        ' RunBackup runs with this flag set. OnStartUndatedBackupsClicked makes the same call with it
         ' cleared.
         _autoStartTriggered = True
         RunBackup()
     End Sub
 
-    Private Sub OnDocumentsBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem21.Click
+    Private Sub OnExitClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem21.Click
         Me.Invoke(New UiActionHandler(AddressOf ExitApplication))
     End Sub
 
-    Private Sub OnShowHelpClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem3.Click
+    Private Sub OnAboutClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem3.Click
         My.Forms.Despre_Form.Show()
     End Sub
 
@@ -90,20 +90,20 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnRunBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem9.Click
+    Private Sub OnSystemInfoClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem9.Click
         SetStatusBusy()
-        Dim dialogThread As New Thread(New ThreadStart(AddressOf ShowBackupDialog))
+        Dim dialogThread As New Thread(New ThreadStart(AddressOf ShowSystemInfoDialog))
         ' As a background thread, an open dialog here does not keep the process alive after
         ' the main form exits.
         dialogThread.IsBackground = True
         dialogThread.Start()
     End Sub
 
-    Private Sub ShowBackupDialog()
+    Private Sub ShowSystemInfoDialog()
         My.Forms.info_sistem_form.ShowDialog()
     End Sub
 
-    Private Sub OnHistoryClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetAboutMenuItem.Click
+    Private Sub OnRegisterClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetAboutMenuItem.Click
         My.Forms.Inregistreaza_Form.ShowDialog()
     End Sub
 
@@ -111,7 +111,7 @@ Partial Public Class Form1
         My.Forms.Cod_calculator_Form.ShowDialog()
     End Sub
 
-    Private Sub OnOpenAppFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem2.Click
+    Private Sub OnOpenDocumentationClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem2.Click
         ' Application.StartupPath has no trailing separator, so the looked-up string must
         ' begin with one.
         Process.Start(Application.StartupPath & StringTable.LookupString(382283717))
@@ -121,7 +121,7 @@ Partial Public Class Form1
         GetStatusTextBox.Text = StringTable.LookupString(382283757)
     End Sub
 
-    Private Sub OnBackupNetworkClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem17.Click
+    Private Sub OnAddFileClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem17.Click
         StartBackup(ActionKind.Fisier, String.Empty)
     End Sub
 
@@ -151,7 +151,7 @@ Partial Public Class Form1
         StartBackup(ActionKind.Reinnoire_setari_Backup, Environment.GetFolderPath(Environment.SpecialFolder.InternetCache))
     End Sub
 
-    Private Sub OnResumeClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem26.Click
+    Private Sub OnStartUndatedBackupsClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem26.Click
         _autoStartTriggered = False
         RunBackup()
     End Sub
@@ -161,7 +161,7 @@ Partial Public Class Form1
     ''' acted on: a running backup, a running worker, or a pending auto-start. With none set, a
     ''' click does nothing.
     ''' </summary>
-    Private Sub OnStartBackupClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetStartButton.Click
+    Private Sub OnStopClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetStartButton.Click
         Dim reportThread As Thread
         Try
             reportThread = New Thread(New ThreadStart(AddressOf SendLogEmail))

@@ -891,7 +891,7 @@ Public Class Form1Tests
                 If TypeOf w Is Inregistreaza_Form Then cod = w.Controls.Find("cod_unic_calculator_TextBox", True).First().Text
                 Return False
             End Function)
-            CallPrivate(f, "OnHistoryClicked", Nothing, EventArgs.Empty)
+            CallPrivate(f, "OnRegisterClicked", Nothing, EventArgs.Empty)
             Assert.Contains(a.Seen, Function(w) TypeOf w Is Inregistreaza_Form)
         End Using
         Assert.False(String.IsNullOrEmpty(f.inter))
