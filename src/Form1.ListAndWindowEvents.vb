@@ -18,7 +18,7 @@ Partial Public Class Form1
     Private serviciu_pornit_actualizare_sistem As Boolean
     Private service_se_inchide As Boolean
 
-    Private Sub ExecutaBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles MenuItem33.Click
+    Private Sub OnSimulateClicked(sender As Object, e As EventArgs) Handles MenuItem33.Click
 
         ' Count - 1 picks the last selected item. With nothing selected the index is -1 and the
         ' lookup throws, so the menu needs a selection. The same holds in the other handlers that
@@ -190,15 +190,15 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub pornire_Backup_task(sender As Object, e As EventArgs) Handles GetOpenMenuItem.Click
+    Private Sub OnRefreshDrivesClicked(sender As Object, e As EventArgs) Handles GetOpenMenuItem.Click
         StartLoadingThread()
         GetStatusTextBox.Text = StringTable.LookupString(382280358)
     End Sub
-    Private Sub ButtonSelectAll_Click(sender As Object, e As EventArgs) Handles GetStartMenuItem.Click
+    Private Sub OnClearMessagesClicked(sender As Object, e As EventArgs) Handles GetStartMenuItem.Click
         TextBox1.Clear()
     End Sub
 
-    Private Sub DeschideSursaToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ListView2.DoubleClick
+    Private Sub OnDriveDoubleClick(sender As Object, e As EventArgs) Handles ListView2.DoubleClick
         GetStatusTextBox.Text = StringTable.LookupString(382280198)
         salt_la_Folder_sau_Fisier(ListView2.SelectedItems(0).Text)
         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382280292) & ListView2.SelectedItems(0).Text, 3)
@@ -219,7 +219,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs) Handles CheckBox1.Click
+    Private Sub OnCheckAllClick(sender As Object, e As EventArgs) Handles CheckBox1.Click
 
         Try
             GetStatusTextBox.Text = StringTable.LookupString(382287287)
@@ -248,7 +248,7 @@ Partial Public Class Form1
         End Try
 
     End Sub
-    Private Sub ListView1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
             Select Case e.KeyValue
                 ' With Ctrl held, e.Control is True, which is -1 with all bits set, so the case
@@ -458,7 +458,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ListView1VERIFICA_BUTOANELE_INT_SCHIMBARE_LISTVIEW1(sender As Object, e As EventArgs) Handles ListView1.SelectedIndexChanged
+    Private Sub ListView1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListView1.SelectedIndexChanged
 
         ' Without a selection, the item actions are off. MenuItem20 follows only the activity
         ' flags.
@@ -558,7 +558,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MeniuStatus_Opening(sender As Object, e As EventArgs) Handles MenuItem10.DropDownOpening
-        ' The menu item is usable only while the status thread runs; CheckActualizaManual_Click
+        ' The menu item is usable only while the status thread runs; OnStopSourceInfoClicked
         ' needs that thread to abort it.
         If _isCalculatingInfo = True Then
             GetProfileMenuItem.Enabled = True
@@ -567,7 +567,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CheckActualizaManual_Click(sender As Object, e As EventArgs) Handles GetProfileMenuItem.Click
+    Private Sub OnStopSourceInfoClicked(sender As Object, e As EventArgs) Handles GetProfileMenuItem.Click
         If _isCalculatingInfo = True Then
 
             ' After aborting the status thread, rows whose third column still holds the
