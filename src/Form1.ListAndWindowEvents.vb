@@ -44,13 +44,13 @@ Partial Public Class Form1
                 ' The worker receives the backup as its start parameter rather than reading
                 ' backup_curent, which the next manual start overwrites. IsBackground lets the
                 ' process end without waiting for it.
-                thread_statistica_listview = New Thread(AddressOf RunBackupWorker)
+                thread_statistica_listview = New Thread(AddressOf RunSimulation)
                 thread_statistica_listview.IsBackground = True
                 thread_statistica_listview.Start(_backupJob)
 
                 ' This thread only marshals back to the UI thread. The start time and the duration
                 ' timer are therefore set on the UI thread after the worker has been started.
-                Dim DExecutaBackupManual_PornesteBackup As New Thread(AddressOf Me.DPornesteBackup)
+                Dim DExecutaBackupManual_PornesteBackup As New Thread(AddressOf Me.InvokeStartElapsedTimer)
                 DExecutaBackupManual_PornesteBackup.IsBackground = True
                 DExecutaBackupManual_PornesteBackup.Start()
 
@@ -191,7 +191,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnRefreshDrivesClicked(sender As Object, e As EventArgs) Handles GetOpenMenuItem.Click
-        StartLoadingThread()
+        StartDriveListRefresh()
         GetStatusTextBox.Text = StringTable.LookupString(382280358)
     End Sub
     Private Sub OnClearMessagesClicked(sender As Object, e As EventArgs) Handles GetStartMenuItem.Click
@@ -281,7 +281,7 @@ Partial Public Class Form1
                     End If
                 Case Keys.Insert
                     If SplitButton1.Enabled = True Then
-                        StartBackup(ActionKind.Folder, String.Empty)
+                        AddBackupEntry(ActionKind.Folder, String.Empty)
                     End If
                 Case Keys.Delete
                     If ToolButton1.Enabled = True Then
@@ -522,10 +522,10 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub DPornesteBackup()
-        Me.Invoke(New UiActionHandler(AddressOf PorneBackups))
+    Private Sub InvokeStartElapsedTimer()
+        Me.Invoke(New UiActionHandler(AddressOf StartElapsedTimer))
     End Sub
-    Private Sub PorneBackups()
+    Private Sub StartElapsedTimer()
         ' Start time of the duration timer; the countdown measures from its own start time.
         data_ora_pornire_backup = Now()
         GetStatusLabel.Text = StringTable.LookupString(382275718)
@@ -536,7 +536,7 @@ Partial Public Class Form1
     Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs) Handles GetBackupTimer.Tick
         If verificare_actualizari_indreptata_de_utiliz = False Then
             ' The countdown text is shown only when the check was not started by the user. It
-            ' counts seconds since data_ora_pornire_countdown, which actualizarea_programata sets
+            ' counts seconds since data_ora_pornire_countdown, which StartCountdown sets
             ' just before starting the timer.
             StatusLabel1.Text = StringTable.LookupString(382285308) & _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_countdown, Now) & StringTable.LookupString(382285095)
         End If
@@ -549,10 +549,10 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub start_verificare_actualizari_de_utilizator()
-        Me.Invoke(New UiActionHandler(AddressOf actualizarea_programata))
+    Private Sub InvokeStartCountdown()
+        Me.Invoke(New UiActionHandler(AddressOf StartCountdown))
     End Sub
-    Private Sub actualizarea_programata()
+    Private Sub StartCountdown()
         data_ora_pornire_countdown = Now
         GetBackupTimer.Start()
     End Sub

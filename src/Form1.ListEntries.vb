@@ -4,7 +4,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     'metoda de adaugare backup in lista
-    Private Sub StartBackup(ByVal tip_backup As ActionKind, ByVal path_interior_tipul_Folder As String)
+    Private Sub AddBackupEntry(ByVal tip_backup As ActionKind, ByVal path_interior_tipul_Folder As String)
         Dim nr_inregistrari_inainte As Integer = Me.ListView1.Items.Count
         Try
 
@@ -275,7 +275,7 @@ Partial Public Class Form1
             ' stops when a dialog is cancelled or validation fails, since those paths exit early
             ' or leave _isLoaded True.
             If tip_backup = ActionKind.FTP And Not Me._isLoaded Then
-                Me.StartBackup(ActionKind.FTP, String.Empty)
+                Me.AddBackupEntry(ActionKind.FTP, String.Empty)
                 ' This call's own entry passed validation, whatever the next call left.
                 Me._isLoaded = False
             End If
@@ -285,7 +285,7 @@ Partial Public Class Form1
             End If
 
             Me.controale_activare_dezactivare()
-            Me.StartLoadingThread()
+            Me.StartDriveListRefresh()
 
             If backup_nou Is Nothing Then
                 Exit Sub
@@ -555,7 +555,7 @@ Partial Public Class Form1
         Dim aduc_arrow_mouse As Thread
 
         If Me._isAutoStarting Then
-            aduc_arrow_mouse = New Thread(AddressOf Me.start_verificare_actualizari_de_utilizator)
+            aduc_arrow_mouse = New Thread(AddressOf Me.InvokeStartCountdown)
             aduc_arrow_mouse.IsBackground = True
             aduc_arrow_mouse.Start()
         End If

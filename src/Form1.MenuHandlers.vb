@@ -16,11 +16,11 @@ Partial Public Class Form1
     Public Shared Event scrie_log_aplicatie As LogMessageHandler
 
     Private Sub OnAddSeveralFoldersClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem15.Click, MenuItem12.Click
-        StartBackup(ActionKind.Ftp, String.Empty)
+        AddBackupEntry(ActionKind.Ftp, String.Empty)
     End Sub
 
     Private Sub OnAddFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem11.Click, SplitButton1.ButtonClick, MenuItem20.Click
-        StartBackup(ActionKind.Folder, String.Empty)
+        AddBackupEntry(ActionKind.Folder, String.Empty)
     End Sub
 
     Private Sub OnRemoveSelectedClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem13.Click, ToolButton1.Click, MenuItem18.Click
@@ -49,7 +49,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnRefreshSourceInfoClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem29.Click
-        InitializeListItems()
+        StartSourceInfoRefresh()
     End Sub
 
     Private Sub OnStartBackupsClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem7.Click, SplitButton2.ButtonClick
@@ -122,33 +122,33 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnAddFileClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem17.Click
-        StartBackup(ActionKind.Fisier, String.Empty)
+        AddBackupEntry(ActionKind.Fisier, String.Empty)
     End Sub
 
     Private Sub OnDocumentsFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem19.Click
         ' Folder backups take a special-folder path. The other backup kinds pass an empty
         ' string.
-        StartBackup(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyDocuments)
+        AddBackupEntry(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyDocuments)
     End Sub
 
     Private Sub OnDesktopFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem22.Click
-        StartBackup(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.Desktop)
+        AddBackupEntry(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.Desktop)
     End Sub
 
     Private Sub OnMusicFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem25.Click
-        StartBackup(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyMusic)
+        AddBackupEntry(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyMusic)
     End Sub
 
     Private Sub OnPicturesFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem23.Click
-        StartBackup(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyPictures)
+        AddBackupEntry(ActionKind.Reinnoire_setari_Backup, My.Computer.FileSystem.SpecialDirectories.MyPictures)
     End Sub
 
     Private Sub OnFavoritesFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem27.Click
-        StartBackup(ActionKind.Reinnoire_setari_Backup, Environment.GetFolderPath(Environment.SpecialFolder.Favorites))
+        AddBackupEntry(ActionKind.Reinnoire_setari_Backup, Environment.GetFolderPath(Environment.SpecialFolder.Favorites))
     End Sub
 
     Private Sub OnInternetCacheFolderClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem24.Click
-        StartBackup(ActionKind.Reinnoire_setari_Backup, Environment.GetFolderPath(Environment.SpecialFolder.InternetCache))
+        AddBackupEntry(ActionKind.Reinnoire_setari_Backup, Environment.GetFolderPath(Environment.SpecialFolder.InternetCache))
     End Sub
 
     Private Sub OnStartUndatedBackupsClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem26.Click

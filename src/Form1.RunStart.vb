@@ -204,7 +204,7 @@ Partial Public Class Form1
                     ' Background threads do not keep the process alive after the form closes.
                     BackupThread.IsBackground = True
                     BackupThread.Start(ArrayListExchnageData)
-                    Dim th_backup As Threading.Thread = New Threading.Thread(AddressOf DPornesteBackup)
+                    Dim th_backup As Threading.Thread = New Threading.Thread(AddressOf InvokeStartElapsedTimer)
                     th_backup.IsBackground = True
                     th_backup.Start()
                 Else

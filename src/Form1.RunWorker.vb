@@ -396,7 +396,7 @@ Partial Public Class Form1
                 Invoke(New UiActionHandler(AddressOf ExitApplication))
             Else
                 Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
-                StartLoadingThread()
+                StartDriveListRefresh()
             End If
         End If
     End Sub

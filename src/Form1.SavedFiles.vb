@@ -168,9 +168,9 @@ Partial Public Class Form1
         Next
 
         If Not My.Settings.aplicatie_porneste_Automat Then
-            InitializeListItems()
+            StartSourceInfoRefresh()
         Else
-            StartLoadingThread()
+            StartDriveListRefresh()
         End If
         controale_activare_dezactivare()
     End Sub
@@ -202,11 +202,11 @@ Partial Public Class Form1
 #End Region
 
 
-    Private Sub InitializeListItems()
+    Private Sub StartSourceInfoRefresh()
         Dim lista_inregistrari_pt_calc_info_sursa As New List(Of Backup)
         _backgroundThread = New System.Threading.Thread(AddressOf reimprospateaza_info_sursa)
         _backgroundThread.IsBackground = True
-        StartLoadingThread()
+        StartDriveListRefresh()
         For Each ListViewITEM As ListViewItem In ListView1.Items
             ListViewITEM.SubItems(2).Text = ("În curs de calcul...")
             Dim elementul_curent As Backup = ListViewITEM.Tag
@@ -288,19 +288,19 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub StartLoadingThread()
+    Private Sub StartDriveListRefresh()
         Dim thread_culegere_info_exlusa As System.Threading.Thread
-        thread_culegere_info_exlusa = New System.Threading.Thread(AddressOf LoadListViewData)
+        thread_culegere_info_exlusa = New System.Threading.Thread(AddressOf LoadDriveList)
         thread_culegere_info_exlusa.IsBackground = True
         thread_culegere_info_exlusa.Start()
     End Sub
-    Private Sub LoadListViewData()
+    Private Sub LoadDriveList()
         Dim info_harti_Unitati As New DriveInventory
         info_harti_Unitati.LoadDrives()
-        Me.Invoke(New BackupItemHandler(AddressOf FillListView), info_harti_Unitati.Drives)
+        Me.Invoke(New BackupItemHandler(AddressOf FillDriveList), info_harti_Unitati.Drives)
         info_harti_Unitati = Nothing
     End Sub
-    Private Sub FillListView(ByVal harti As Object)
+    Private Sub FillDriveList(ByVal harti As Object)
 
         ListView2.Items.Clear()
         For Each par As DriveInventory.DriveEntry In harti

@@ -16,7 +16,7 @@ Partial Public Class Form1
     Private Delegate Sub BackupStageHandler(ByVal p0 As Backup.BackupType, ByVal p1 As String)
     Private Delegate Sub ProgressEventHandler(ByVal p0 As streamuri.ProgressBar_EventArgs)
 
-    Private Sub RunBackupWorker(ByVal p0 As Object)
+    Private Sub RunSimulation(ByVal p0 As Object)
         Try
             ' The handler is attached before the simulation starts so the final report can reach
             ' UpdateBackupStage.
@@ -251,7 +251,7 @@ Partial Public Class Form1
             bloc_pornire_task = New Thread(AddressOf LoadBackupState)
             bloc_pornire_task.IsBackground = True
             bloc_pornire_task.Start()
-            StartLoadingThread()
+            StartDriveListRefresh()
             SetStatusBusy()
             If My.Settings.aplicatie_porneste_Automat Then
                 StatusLabel1.Text = String.Empty
@@ -310,7 +310,7 @@ Partial Public Class Form1
                             ' only paths whose root is also "Z:\". Every matching drive in the
                             ' list is remapped, not only the first.
                             If partajare.GetDrive().RootDirectory.ToString = New DirectoryInfo(elementul_listei.SubItems(1).Text).Root.ToString Then
-                                RunUnitBackup(partajare)
+                                MapNetworkDrive(partajare)
                             End If
 
                         Next
@@ -324,7 +324,7 @@ Partial Public Class Form1
                             For Each partajare In setari_backup_general.lista_unitati_mapate
                                 If partajare.GetDrive().RootDirectory.ToString = New DirectoryInfo(elementul_listei.SubItems(0).Text).Root.ToString Then
 
-                                    RunUnitBackup(partajare)
+                                    MapNetworkDrive(partajare)
                                 End If
 
                             Next
@@ -344,7 +344,7 @@ Partial Public Class Form1
                                 ' which is the same as the file's root.
                                 If partajare.GetDrive().RootDirectory.ToString = New DirectoryInfo(elementul_listei.SubItems(0).Text).Root.ToString Then
 
-                                    RunUnitBackup(partajare)
+                                    MapNetworkDrive(partajare)
                                 End If
 
                             Next
@@ -365,7 +365,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RunUnitBackup(ByVal p0 As Backup.unitatate_retea)
+    Private Sub MapNetworkDrive(ByVal p0 As Backup.unitatate_retea)
 
         Dim cale_fisier As String
         Dim rezultatul_bloc_cmd As Process
@@ -462,7 +462,7 @@ Partial Public Class Form1
         asociere_unitati_Form = Nothing
 
         ' The list is reloaded after the dialog closes so it reflects any mapping changes.
-        StartLoadingThread()
+        StartDriveListRefresh()
 
     End Sub
 

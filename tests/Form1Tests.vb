@@ -685,7 +685,7 @@ Public Class Form1Tests
     End Sub
 
     ''' <summary>
-    ''' The menu item starts RunBackupWorker on a worker thread, where the engine shows the simulation
+    ''' The menu item starts RunSimulation on a worker thread, where the engine shows the simulation
     ''' result in a message box; Mono deadlocks now and then when a box on a worker thread is
     ''' closed while the window's thread pumps, so the test runs the worker on the window's thread.
     ''' </summary>
@@ -697,7 +697,7 @@ Public Class Form1Tests
         Add(f, b)
         SetField(f, "_isBackupRunning", True)
         Using a As New DialogAnswerer()
-            CallPrivate(f, "RunBackupWorker", b)
+            CallPrivate(f, "RunSimulation", b)
             Assert.NotEmpty(a.Seen)
         End Using
         Assert.False(Flag(f, "_isBackupRunning"))
@@ -710,7 +710,7 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         SetField(f, "_isRunning", True)
-        CallPrivate(f, "PorneBackups")
+        CallPrivate(f, "StartElapsedTimer")
         Dim ceas As ToolStripItem = Item(f, "GetStatusLabel")
         Dim inceput As String = ceas.Text
         Assert.True(PumpUntil(Function() ceas.Text <> inceput, 5000))
@@ -723,7 +723,7 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         SetField(f, "_autoStartDelaySeconds", 3)
-        CallPrivate(f, "actualizarea_programata")
+        CallPrivate(f, "StartCountdown")
         Dim eticheta As ToolStripItem = Item(f, "StatusLabel1")
         Assert.True(PumpUntil(Function() eticheta.Text = "2", 5000))
         Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetBackupTimer").Enabled, 5000))
@@ -734,7 +734,7 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         SetField(f, "_autoStartDelaySeconds", 2)
-        CallPrivate(f, "actualizarea_programata")
+        CallPrivate(f, "StartCountdown")
         Thread.Sleep(2100)
         Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetBackupTimer").Enabled, 3000))
     End Sub
