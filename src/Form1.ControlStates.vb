@@ -39,7 +39,7 @@ Partial Public Class Form1
                 StatusLabel6.Visible = False
                 StatusLabel3.Visible = False
 
-            ElseIf ListView1.Items.Count <> 0 And (_isBackupRunning = True Or _isRunning = True) Then
+            ElseIf ListView1.Items.Count <> 0 And (_isSimulating = True Or _isRunning = True) Then
 
                 ' Jobs exist and a job is running, so everything that edits or starts jobs is
                 ' locked. GetStartButton stays enabled.
@@ -63,9 +63,9 @@ Partial Public Class Form1
                 StatusLabel5.Visible = True
                 ProgressBar1.Visible = True
 
-                ' When _isBackupRunning is set, no percentage is shown and the bar runs as a
+                ' When _isSimulating is set, no percentage is shown and the bar runs as a
                 ' marquee. Otherwise the bar uses blocks and the percent label is shown.
-                If _isBackupRunning = True Then
+                If _isSimulating = True Then
                     StatusLabel4.Visible = False
                     ProgressBar1.Style = ProgressBarStyle.Marquee
                     StatusLabel5.Image = ImageList1.Images.Item(12)
@@ -80,7 +80,7 @@ Partial Public Class Form1
                 StatusLabel6.Visible = True
                 StatusLabel3.Visible = True
 
-            ElseIf ListView1.Items.Count <> 0 And (_isBackupRunning = False Or _isRunning = False) Then
+            ElseIf ListView1.Items.Count <> 0 And (_isSimulating = False Or _isRunning = False) Then
 
                 ' Reached only when neither flag is set.
                 If _backupFinished = True Then
@@ -184,13 +184,13 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Does nothing unless _isRunning is set and _isBackupRunning is not. backup_curent must be a
+    ''' Does nothing unless _isRunning is set and _isSimulating is not. backup_curent must be a
     ''' Backup; any other type throws inside the Try and ends in the error box.
     ''' </summary>
     Public Sub activare_dezactivare_optiuni_controale_la_nivel_De_Backup(ByVal backup_curent As Object)
 
         Try
-            If _isRunning And Not _isBackupRunning Then
+            If _isRunning And Not _isSimulating Then
                 Dim backup_selectat As Backup = CType(backup_curent, Backup)
 
                 ' True for every type other than Copiere, and for Copiere in any mode except

@@ -4,7 +4,7 @@ Imports System.Threading
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private thread_statistica_listview As Thread
+    Private _simulationThread As Thread
 
     Public Shared Event actiune_sistem As LogMessageHandler
 
@@ -29,7 +29,7 @@ Partial Public Class Form1
         If _backupJob.IsDirectory() = True Then
             If _backupJob.SourceDirectory().Exists = True Then
 
-                _isBackupRunning = True
+                _isSimulating = True
                 TextBox1.Clear()
                 Me.UseWaitCursor = True
                 _statusText = StringTable.LookupString(382281148)
@@ -44,9 +44,9 @@ Partial Public Class Form1
                 ' The worker receives the backup as its start parameter rather than reading
                 ' backup_curent, which the next manual start overwrites. IsBackground lets the
                 ' process end without waiting for it.
-                thread_statistica_listview = New Thread(AddressOf RunSimulation)
-                thread_statistica_listview.IsBackground = True
-                thread_statistica_listview.Start(_backupJob)
+                _simulationThread = New Thread(AddressOf RunSimulation)
+                _simulationThread.IsBackground = True
+                _simulationThread.Start(_backupJob)
 
                 ' This thread only marshals back to the UI thread. The start time and the duration
                 ' timer are therefore set on the UI thread after the worker has been started.
@@ -469,26 +469,26 @@ Partial Public Class Form1
             GetMainMenuItem.Enabled = False
 
 
-            If _isRunning = True Or _isBackupRunning = True Or service_se_inchide = True Then
+            If _isRunning = True Or _isSimulating = True Or service_se_inchide = True Then
                 MenuItem20.Enabled = False
 
             Else
                 MenuItem20.Enabled = True
             End If
 
-        ElseIf _isRunning = True And _isBackupRunning = False Then
+        ElseIf _isRunning = True And _isSimulating = False Then
             MenuItem20.Enabled = False
             MenuItem18.Enabled = False
             GetMainMenuItem.Enabled = False
             MenuItem30.Enabled = True
             MenuItem33.Enabled = False
-        ElseIf _isRunning = False And _isBackupRunning = True Then
+        ElseIf _isRunning = False And _isSimulating = True Then
             MenuItem20.Enabled = False
             MenuItem18.Enabled = False
             GetMainMenuItem.Enabled = False
             MenuItem30.Enabled = True
             MenuItem33.Enabled = False
-        ElseIf _isRunning = False And _isBackupRunning = False Then
+        ElseIf _isRunning = False And _isSimulating = False Then
             If service_se_inchide = True Then
                 MenuItem18.Enabled = False
                 MenuItem33.Enabled = False
@@ -510,7 +510,7 @@ Partial Public Class Form1
 
         Dim data_timp_noua As New DataTimp
 
-        If _isRunning = True Or _isBackupRunning = True Then
+        If _isRunning = True Or _isSimulating = True Then
             ' Elapsed time from the backup start to now. Hours, minutes and seconds are each
             ' passed through CInt and the same format string. The timer stops itself once no
             ' backup is active.

@@ -24,8 +24,8 @@ Partial Public Class Form1
             param_bkp.parametrii_sincronizare.optiune_foloseste_vss = setari_backup_general.foloseste_VSS
 
             ' Set True here and cleared only when ValidateBackupPath passes every check, so the
-            ' "Not _isLoaded" tests at 248, 260 and 303 mean "validation passed".
-            Me._isLoaded = True
+            ' "Not _entryRejected" tests below mean "validation passed".
+            Me._entryRejected = True
             backup_nou = New Backup
 
             Me._backgroundThread = New Thread(AddressOf Me.CalculateSourceInfo)
@@ -259,7 +259,7 @@ Partial Public Class Form1
 
             ' Offers FTP settings only after validation passes and when both server and user are
             ' empty.
-            If Not Me._isLoaded AndAlso (backup_nou.GetBackupType() = Backup.BackupType.FTP And backup_nou.param_backup.parametrii_ftp.server_ftp = String.Empty And backup_nou.param_backup.parametrii_ftp.utilizator = String.Empty) Then
+            If Not Me._entryRejected AndAlso (backup_nou.GetBackupType() = Backup.BackupType.FTP And backup_nou.param_backup.parametrii_ftp.server_ftp = String.Empty And backup_nou.param_backup.parametrii_ftp.utilizator = String.Empty) Then
                 If MessageBox.Show(StringTable.LookupString(382290027), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     Me.vine_de_pe_adaugare_in_lista = True
                     Me.setari_backup(backup_nou)
@@ -273,11 +273,11 @@ Partial Public Class Form1
 
             ' After a valid FTP add, the method calls itself to ask for another folder. The chain
             ' stops when a dialog is cancelled or validation fails, since those paths exit early
-            ' or leave _isLoaded True.
-            If tip_backup = ActionKind.FTP And Not Me._isLoaded Then
+            ' or leave _entryRejected True.
+            If tip_backup = ActionKind.FTP And Not Me._entryRejected Then
                 Me.AddBackupEntry(ActionKind.FTP, String.Empty)
                 ' This call's own entry passed validation, whatever the next call left.
-                Me._isLoaded = False
+                Me._entryRejected = False
             End If
 
             If Me.ListView1.Items.Count = 1 Then
@@ -326,7 +326,7 @@ Partial Public Class Form1
             backup_nou = Nothing
 
             ' A rejected entry has already been removed, so only validated additions are saved.
-            If Not Me._isLoaded Then
+            If Not Me._entryRejected Then
                 Me.salveaza_lista_si_parametrii()
             End If
 
@@ -383,7 +383,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Checks run in order and stop at the first failure. That failure removes the last list item
-    ''' and leaves _isLoaded True; only passing every check clears it.
+    ''' and leaves _entryRejected True; only passing every check clears it.
     ''' </summary>
     Private Sub ValidateBackupPath(ByVal item_path As String, ByVal path_folder_backup As String, ByVal index_comboTipBkp As Integer)
         If Me.ListView1.Items.Count <> 0 Then
@@ -490,7 +490,7 @@ Partial Public Class Form1
         End If
 
 
-        Me._isLoaded = False
+        Me._entryRejected = False
 
     End Sub
 

@@ -209,9 +209,9 @@ Partial Public Class Form1
                 End If
                 Return
             End If
-            If _isBackupRunning Then
-                _isBackupRunning = False
-                thread_statistica_listview.Abort()
+            If _isSimulating Then
+                _isSimulating = False
+                _simulationThread.Abort()
                 Me.UseWaitCursor = False
                 GetStartButton.Enabled = False
                 GetStatusLabel.Image = ImageList1.Images(15)
@@ -242,7 +242,7 @@ Partial Public Class Form1
         Dim evenimente As New List(Of Backup)()
         ' When mail is turned off, the event is only logged and no report is built.
         If Not My.Settings.mail_nu_trimite Then
-            _hasPendingWork = True
+            _isSendingReport = True
             Dim mesaj As New StringBuilder()
             Dim subiect_email As String = String.Empty
             Dim mod_pornire As String = String.Empty

@@ -456,12 +456,12 @@ Partial Public Class Form1
             _statusText = StringTable.LookupString(382292007)
         Finally
             ' The send result stays on the status bar for a moment, then the final text replaces
-            ' it. _hasPendingWork is cleared whatever the outcome.
+            ' it. _isSendingReport is cleared whatever the outcome.
             Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), _statusText, 3)
             Delay(3)
             _statusText = "Am terminat tot!"
             Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), _statusText, 3)
-            _hasPendingWork = False
+            _isSendingReport = False
             If mesaj IsNot Nothing Then mesaj.Dispose()
             If client_smtp IsNot Nothing Then client_smtp.Dispose()
         End Try

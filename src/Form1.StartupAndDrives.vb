@@ -22,7 +22,7 @@ Partial Public Class Form1
             ' UpdateBackupStage.
             Backup.SubscribeFinalSimulationReport(New Backup.SimulationReportHandler(AddressOf mesaj_actiune_in_log))
             CType(p0, Backup).SimulateBackup(CType(p0, Backup).GetBackupType())
-            _isBackupRunning = False
+            _isSimulating = False
             Invoke(New UiActionHandler(Sub() Me.UseWaitCursor = False))
 
             _statusText = StringTable.LookupString(382274649)
@@ -35,7 +35,7 @@ Partial Public Class Form1
         Catch ex As Exception
             ' A failure clears the running flag, the wait cursor and the locked controls, and is
             ' shown, unless the window has already closed.
-            _isBackupRunning = False
+            _isSimulating = False
             If IsHandleCreated Then
                 Invoke(New UiActionHandler(Sub() Me.UseWaitCursor = False))
                 Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
@@ -137,12 +137,12 @@ Partial Public Class Form1
                 Me._logFileInfo = New System.IO.FileInfo(System.IO.Path.Combine(My.Settings.aplicatie_cale_Fisier_Log, nume_fisier_log_aplicatie))
                 ' Logs over 11,000,000 bytes are emptied before appending resumes. A
                 ' 12,000,000-byte file is cleared, but one of exactly 11,000,000 bytes is kept
-                ' because the test is strictly greater. _isActive records the truncation so it can
+                ' because the test is strictly greater. _logTruncated records the truncation so it can
                 ' be logged once the handler is attached.
                 If _logFileInfo.Exists = True AndAlso _logFileInfo.Length > 11000000 Then
 
                     System.IO.File.WriteAllText(_logFileInfo.FullName, String.Empty)
-                    _isActive = True
+                    _logTruncated = True
                 End If
 
                 ' The log is opened in append mode. AutoFlush writes each line to disk at once, so
@@ -164,7 +164,7 @@ Partial Public Class Form1
 
         Try
 
-            If _isActive = True Then
+            If _logTruncated = True Then
                 RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382299615) & _timeStamper.GetTimeSummary() & StringTable.LookupString(382290914))
 
             End If
@@ -485,7 +485,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ShowRegistryValue(ByVal sender As Object, ByVal e As EventArgs)
-        MsgBox(_helperForm.cs(My.Computer.Registry.GetValue(StringTable.LookupString(382298338), StringTable.LookupString(382298150), _
+        MsgBox(_decryptor.cs(My.Computer.Registry.GetValue(StringTable.LookupString(382298338), StringTable.LookupString(382298150), _
                         StringTable.LookupString(382298173))?.ToString))
 
     End Sub

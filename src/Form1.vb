@@ -169,7 +169,7 @@ Partial Public Class Form1
     Private BackupThread As Threading.Thread
     Private _backgroundThread As Threading.Thread
     Private _delayThread As Threading.Thread
-    Private _isActive As Boolean
+    Private _logTruncated As Boolean
 
     ''' <summary>
     ''' Nothing until assigned, so code that appends to it must not run before it is created.
@@ -210,10 +210,10 @@ Partial Public Class Form1
     Private _autoStartAborted As Boolean
     Private _autoStartPending As Boolean
     Private _isLogEnabled As Boolean
-    Private _hasPendingWork As Boolean
+    Private _isSendingReport As Boolean
     Public vine_de_pe_adaugare_in_lista As Boolean
     Private _isRunning As Boolean
-    Private _isBackupRunning As Boolean
+    Private _isSimulating As Boolean
     Private _isCalculatingInfo As Boolean
     Private _autoStartTriggered As Boolean
     Private _isAutoStarting As Boolean
@@ -224,12 +224,12 @@ Partial Public Class Form1
     Private _fileDialog As OpenFileDialog
 
     Private _statusText As String
-    Private _isLoaded As Boolean
+    Private _entryRejected As Boolean
     Public cale_aplicatie As String
     Public cale_fisiere_Setari As String
     Public cale_fisier_log_backup As String
 
-    Private _helperForm As Decryptor
+    Private _decryptor As Decryptor
 
     ''' <summary>
     ''' Sets the start-up values that the Shown handler, InitializeApplication and the log read: the
@@ -247,7 +247,7 @@ Partial Public Class Form1
         nume_fisier_log_aplicatie = "Log aplicatie.txt"
         log_aplicatie_pt_email = New System.Text.StringBuilder()
         _timeStamper = New DataTimp()
-        _helperForm = New Decryptor()
+        _decryptor = New Decryptor()
     End Sub
 
     ''' <summary>

@@ -695,12 +695,12 @@ Public Class Form1Tests
         Dim f As TestForm1 = Start(root)
         Dim b As Backup = Entry(root, "sursa")
         Add(f, b)
-        SetField(f, "_isBackupRunning", True)
+        SetField(f, "_isSimulating", True)
         Using a As New DialogAnswerer()
             CallPrivate(f, "RunSimulation", b)
             Assert.NotEmpty(a.Seen)
         End Using
-        Assert.False(Flag(f, "_isBackupRunning"))
+        Assert.False(Flag(f, "_isSimulating"))
         Assert.Contains(b.SourceDirectory.FullName, Ctl(Of TextBox)(f, "TextBox1").Text)
         Assert.Empty(Directory.GetFileSystemEntries(b.DestinationDirectory.FullName))
     End Sub
@@ -791,13 +791,13 @@ Public Class Form1Tests
         Dim sursa As String = Directory.CreateDirectory(Path.Combine(root, "sursa")).FullName
         Dim dest As String = Directory.CreateDirectory(Path.Combine(sursa, "copii")).FullName
         Lista(f).Items.Add(sursa).SubItems.Add(dest)
-        SetField(f, "_isLoaded", True)
+        SetField(f, "_entryRejected", True)
         Using a As New DialogAnswerer()
             CallPrivate(f, "ValidateBackupPath", sursa, dest, 0)
             Assert.Single(a.Seen)
         End Using
         Assert.Equal(0, Lista(f).Items.Count)
-        Assert.True(Flag(f, "_isLoaded"))
+        Assert.True(Flag(f, "_entryRejected"))
         Assert.DoesNotContain(sursa, Lines(AppLog(f)).Last())
     End Sub
 
