@@ -167,7 +167,7 @@ Partial Public Class Form1
                 ' it without changes keeps param_backup as it was.
                 param_backup.param_backup = formular_setari.setari_backup_buffer
 
-                ' Retention is updated with the new number of days, the folder from vs_sa_copiaza
+                ' Retention is updated with the new number of days, the folder from DestinationDirectory
                 ' and the auto-delete flag just stored.
                 UpdateRetention(formular_setari.setari_backup_buffer.zile_stergere, param_backup.DestinationDirectory().FullName, param_backup.param_backup.sterge_automat)
 
@@ -230,7 +230,7 @@ Partial Public Class Form1
                     Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382287588), 3)
                 End If
             End If
-            ' Every row follows the CheckBoxAllCheck state. For an empty list the loop does
+            ' Every row follows the CheckBox1 state. For an empty list the loop does
             ' nothing and no status message is shown.
             For Each Items As ListViewItem In ListView1.Items
                 If CheckBox1.Checked = False Then
@@ -353,7 +353,7 @@ Partial Public Class Form1
     Private Sub aplicatie_start_ca_aplicatie_formClosing(ByVal sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' And binds tighter than Or, so this whole condition is true whenever
-            ' formClosing_se_declanseaza_programatic is set, whatever the other flags hold.
+            ' _closeRequested is set, whatever the other flags hold.
             ' Otherwise the list is saved only when no backup is active, start-up finished, no
             ' shutdown is in progress, no operation is running and no system update is running.
             ' In both cases the files are written only once the saved list has been loaded.
@@ -384,7 +384,7 @@ Partial Public Class Form1
                 Else
                     ' Reached only for close reasons other than UserClosing, such as a Windows
                     ' shutdown or Task Manager. These closes are not cancelled; the copy thread is
-                    ' aborted instead. thread_copiaza must already have been created when this
+                    ' aborted instead. BackupThread must already have been created when this
                     ' branch runs.
                     BackupThread.Abort()
                 End If

@@ -73,7 +73,7 @@ Partial Public Class Form1
             End If
 
             ' The combo index 0..3 maps to Copiere, Zip, FTP, Sincronizare and also picks the list
-            ' group, so lstBackupuri needs at least four groups in this order.
+            ' group, so ListView1 needs at least four groups in this order.
             Select Case Me.GetProfileComboBox().SelectedIndex
                 Case 0
                     backup_nou.SetBackupType(Backup.BackupType.Copiere)
