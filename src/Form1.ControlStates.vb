@@ -24,8 +24,8 @@ Partial Public Class Form1
                 ToolButton1.Enabled = False
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
-                GetStartButton.Enabled = False
-                GetExitMenuItem.Enabled = False
+                StopButton.Enabled = False
+                SchedulerMenuItem.Enabled = False
                 GetProfileComboBox.Enabled = True
                 Label1.Enabled = True
                 MenuItem29.Enabled = False
@@ -42,7 +42,7 @@ Partial Public Class Form1
             ElseIf ListView1.Items.Count <> 0 And (_isSimulating = True Or _isRunning = True) Then
 
                 ' Jobs exist and a job is running, so everything that edits or starts jobs is
-                ' locked. GetStartButton stays enabled.
+                ' locked. StopButton stays enabled.
                 SplitButton2.Enabled = False
                 MenuItem7.Enabled = False
                 SplitButton1.Enabled = False
@@ -53,8 +53,8 @@ Partial Public Class Form1
                 ToolButton1.Enabled = False
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
-                GetStartButton.Enabled = True
-                GetExitMenuItem.Enabled = False
+                StopButton.Enabled = True
+                SchedulerMenuItem.Enabled = False
                 GetProfileComboBox.Enabled = False
                 Label1.Enabled = False
                 MenuItem29.Enabled = False
@@ -95,8 +95,8 @@ Partial Public Class Form1
                     ToolButton1.Enabled = True
                     MenuItem13.Enabled = True
                     MenuItem14.Enabled = True
-                    GetStartButton.Enabled = False
-                    GetExitMenuItem.Enabled = True
+                    StopButton.Enabled = False
+                    SchedulerMenuItem.Enabled = True
                     MenuItem29.Enabled = True
 
                     ' Value is reset before the bar is hidden, so the next run starts from zero.
@@ -128,8 +128,8 @@ Partial Public Class Form1
                     ToolButton1.Enabled = False
                     MenuItem13.Enabled = False
                     MenuItem14.Enabled = False
-                    GetStartButton.Enabled = False
-                    GetExitMenuItem.Enabled = True
+                    StopButton.Enabled = False
+                    SchedulerMenuItem.Enabled = True
                     MenuItem29.Enabled = False
 
                     ProgressBar1.Style = ProgressBarStyle.Marquee
@@ -158,8 +158,8 @@ Partial Public Class Form1
                 ToolButton1.Enabled = False
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
-                GetStartButton.Enabled = True
-                GetExitMenuItem.Enabled = False
+                StopButton.Enabled = True
+                SchedulerMenuItem.Enabled = False
                 MenuItem29.Enabled = True
                 GetProfileComboBox.Enabled = False
                 Label1.Enabled = False
@@ -195,9 +195,9 @@ Partial Public Class Form1
 
                 ' True for every type other than Copiere, and for Copiere in any mode except
                 ' Windows. Only Copiere in Windows mode falls to the Else branch, which hides
-                ' progress and disables GetStartButton.
+                ' progress and disables StopButton.
                 If backup_selectat.GetBackupType <> Backup.BackupType.Copiere Or (backup_selectat.param_backup.parametrii_copiere.tip_copiere <> Copiere.parametrii.TransferMode.Windows And backup_selectat.GetBackupType = Backup.BackupType.Copiere) Then
-                    GetStartButton.Enabled = True
+                    StopButton.Enabled = True
                     ProgressBar1.Value = 0
                     StatusLabel4.Text = StringTable.LookupString(382288443)
 
@@ -232,7 +232,7 @@ Partial Public Class Form1
                 Else
                     If backup_selectat.GetBackupType = Backup.BackupType.Copiere And backup_selectat.param_backup.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows Then
 
-                        GetStartButton.Enabled = False
+                        StopButton.Enabled = False
                         ProgressBar1.Value = 0
 
                         ProgressBar1.Visible = False

@@ -21,14 +21,14 @@ Partial Class Form1
         Me.MenuItem13 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem14 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem29 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GetProfileMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StopSourceInfoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem7 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem21 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem8 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem9 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GetExitMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SchedulerMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetHelpMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
@@ -60,11 +60,11 @@ Partial Class Form1
         Me.SetToolbarInfoLabel = New System.Windows.Forms.ToolStripLabel()
         Me.SplitButton2 = New System.Windows.Forms.ToolStripSplitButton()
         Me.MenuItem26 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GetStartButton = New System.Windows.Forms.ToolStripButton()
+        Me.StopButton = New System.Windows.Forms.ToolStripButton()
         Me.ContextMenu1 = New System.Windows.Forms.ContextMenuStrip(Me._components)
         Me.MenuItem20 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem18 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GetMainMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BackupSettingsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem30 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem31 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem32 = New System.Windows.Forms.ToolStripMenuItem()
@@ -105,8 +105,8 @@ Partial Class Form1
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.GetTrayContextMenu = New System.Windows.Forms.ContextMenuStrip(Me._components)
         Me.GetStartMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GetUpdateTimer = New System.Windows.Forms.Timer(Me._components)
-        Me.GetBackupTimer = New System.Windows.Forms.Timer(Me._components)
+        Me.ElapsedTimer = New System.Windows.Forms.Timer(Me._components)
+        Me.CountdownTimer = New System.Windows.Forms.Timer(Me._components)
         Me.GetMainTabControl = New System.Windows.Forms.TabControl()
         Me.SetSettingsTabPage = New System.Windows.Forms.TabPage()
         Me.GetInfoLabel = New System.Windows.Forms.Label()
@@ -170,7 +170,7 @@ Partial Class Form1
         '
         'MenuItem10
         '
-        Me.MenuItem10.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem11, Me.MenuItem12, Me.MenuItem13, Me.MenuItem14, Me.MenuItem29, Me.GetProfileMenuItem})
+        Me.MenuItem10.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem11, Me.MenuItem12, Me.MenuItem13, Me.MenuItem14, Me.MenuItem29, Me.StopSourceInfoMenuItem})
         Me.MenuItem10.Image = CType(resources.GetObject(StringTable.LookupString(382275495)), System.Drawing.Image)
         Me.MenuItem10.Name = StringTable.LookupString(382275529)
         Me.MenuItem10.Size = New System.Drawing.Size(143, 22)
@@ -219,12 +219,12 @@ Partial Class Form1
         Me.MenuItem29.Text = StringTable.LookupString(382274243)
         Me.MenuItem29.ToolTipText = StringTable.LookupString(382274265)
         '
-        'GetProfileMenuItem
+        'StopSourceInfoMenuItem
         '
-        Me.GetProfileMenuItem.Name = StringTable.LookupString(382274123)
-        Me.GetProfileMenuItem.Size = New System.Drawing.Size(192, 22)
-        Me.GetProfileMenuItem.Text = StringTable.LookupString(382274174)
-        Me.GetProfileMenuItem.ToolTipText = StringTable.LookupString(382274461)
+        Me.StopSourceInfoMenuItem.Name = StringTable.LookupString(382274123)
+        Me.StopSourceInfoMenuItem.Size = New System.Drawing.Size(192, 22)
+        Me.StopSourceInfoMenuItem.Text = StringTable.LookupString(382274174)
+        Me.StopSourceInfoMenuItem.ToolTipText = StringTable.LookupString(382274461)
         '
         'MenuItem7
         '
@@ -259,7 +259,7 @@ Partial Class Form1
         '
         'MenuItem5
         '
-        Me.MenuItem5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem6, Me.GetExitMenuItem, Me.GetHelpMenuItem})
+        Me.MenuItem5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem6, Me.SchedulerMenuItem, Me.GetHelpMenuItem})
         Me.MenuItem5.Name = StringTable.LookupString(382272921)
         Me.MenuItem5.Size = New System.Drawing.Size(53, 20)
         Me.MenuItem5.Text = StringTable.LookupString(382272959)
@@ -272,13 +272,13 @@ Partial Class Form1
         Me.MenuItem6.Text = StringTable.LookupString(382272794)
         Me.MenuItem6.ToolTipText = StringTable.LookupString(382272816)
         '
-        'GetExitMenuItem
+        'SchedulerMenuItem
         '
-        Me.GetExitMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382273153)), System.Drawing.Image)
-        Me.GetExitMenuItem.Name = StringTable.LookupString(382273192)
-        Me.GetExitMenuItem.Size = New System.Drawing.Size(183, 22)
-        Me.GetExitMenuItem.Text = StringTable.LookupString(382273237)
-        Me.GetExitMenuItem.ToolTipText = StringTable.LookupString(382273255)
+        Me.SchedulerMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382273153)), System.Drawing.Image)
+        Me.SchedulerMenuItem.Name = StringTable.LookupString(382273192)
+        Me.SchedulerMenuItem.Size = New System.Drawing.Size(183, 22)
+        Me.SchedulerMenuItem.Text = StringTable.LookupString(382273237)
+        Me.SchedulerMenuItem.ToolTipText = StringTable.LookupString(382273255)
         '
         'GetHelpMenuItem
         '
@@ -365,7 +365,7 @@ Partial Class Form1
         Me.ToolStrip1.AutoSize = False
         Me.ToolStrip1.BackColor = System.Drawing.SystemColors.ControlLight
         Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetVersionLabel, Me.Label1, Me.GetProfileComboBox, Me.Label2, Me.SplitButton1, Me.ToolButton1, Me.GetToolbarLabel, Me.GetTopSeparator, Me.SetToolbarInfoLabel, Me.SplitButton2, Me.GetStartButton})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetVersionLabel, Me.Label1, Me.GetProfileComboBox, Me.Label2, Me.SplitButton1, Me.ToolButton1, Me.GetToolbarLabel, Me.GetTopSeparator, Me.SetToolbarInfoLabel, Me.SplitButton2, Me.StopButton})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 24)
         Me.ToolStrip1.Name = StringTable.LookupString(382271839)
         Me.ToolStrip1.Size = New System.Drawing.Size(1092, 48)
@@ -531,21 +531,21 @@ Partial Class Form1
         Me.MenuItem26.Text = StringTable.LookupString(382277821)
         Me.MenuItem26.ToolTipText = StringTable.LookupString(382277838)
         '
-        'GetStartButton
+        'StopButton
         '
-        Me.GetStartButton.AutoSize = False
-        Me.GetStartButton.Image = CType(resources.GetObject(StringTable.LookupString(382277658)), System.Drawing.Image)
-        Me.GetStartButton.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.GetStartButton.Name = StringTable.LookupString(382277701)
-        Me.GetStartButton.Size = New System.Drawing.Size(100, 40)
-        Me.GetStartButton.Text = StringTable.LookupString(382277726)
-        Me.GetStartButton.TextAlign = System.Drawing.ContentAlignment.BottomCenter
-        Me.GetStartButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        Me.GetStartButton.ToolTipText = StringTable.LookupString(382277737)
+        Me.StopButton.AutoSize = False
+        Me.StopButton.Image = CType(resources.GetObject(StringTable.LookupString(382277658)), System.Drawing.Image)
+        Me.StopButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.StopButton.Name = StringTable.LookupString(382277701)
+        Me.StopButton.Size = New System.Drawing.Size(100, 40)
+        Me.StopButton.Text = StringTable.LookupString(382277726)
+        Me.StopButton.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.StopButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.StopButton.ToolTipText = StringTable.LookupString(382277737)
         '
         'ContextMenu1
         '
-        Me.ContextMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem20, Me.MenuItem18, Me.GetMainMenuItem, Me.MenuItem30, Me.MenuItem33})
+        Me.ContextMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem20, Me.MenuItem18, Me.BackupSettingsMenuItem, Me.MenuItem30, Me.MenuItem33})
         Me.ContextMenu1.Name = StringTable.LookupString(382278045)
         Me.ContextMenu1.Size = New System.Drawing.Size(163, 114)
         '
@@ -565,13 +565,13 @@ Partial Class Form1
         Me.MenuItem18.Text = StringTable.LookupString(382278004)
         Me.MenuItem18.ToolTipText = StringTable.LookupString(382273954)
         '
-        'GetMainMenuItem
+        'BackupSettingsMenuItem
         '
-        Me.GetMainMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382278275)), System.Drawing.Image)
-        Me.GetMainMenuItem.Name = StringTable.LookupString(382278327)
-        Me.GetMainMenuItem.Size = New System.Drawing.Size(162, 22)
-        Me.GetMainMenuItem.Text = StringTable.LookupString(382278365)
-        Me.GetMainMenuItem.ToolTipText = StringTable.LookupString(382278379)
+        Me.BackupSettingsMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382278275)), System.Drawing.Image)
+        Me.BackupSettingsMenuItem.Name = StringTable.LookupString(382278327)
+        Me.BackupSettingsMenuItem.Size = New System.Drawing.Size(162, 22)
+        Me.BackupSettingsMenuItem.Text = StringTable.LookupString(382278365)
+        Me.BackupSettingsMenuItem.ToolTipText = StringTable.LookupString(382278379)
         '
         'MenuItem30
         '
@@ -908,13 +908,13 @@ Partial Class Form1
         Me.GetStartMenuItem.Size = New System.Drawing.Size(107, 22)
         Me.GetStartMenuItem.Text = StringTable.LookupString(382273951)
         '
-        'GetUpdateTimer
+        'ElapsedTimer
         '
-        Me.GetUpdateTimer.Interval = 1000
+        Me.ElapsedTimer.Interval = 1000
         '
-        'GetBackupTimer
+        'CountdownTimer
         '
-        Me.GetBackupTimer.Interval = 1000
+        Me.CountdownTimer.Interval = 1000
         '
         'GetMainTabControl
         '

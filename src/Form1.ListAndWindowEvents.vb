@@ -107,7 +107,7 @@ Partial Public Class Form1
       MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub SetariBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles GetMainMenuItem.Click
+    Private Sub SetariBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles BackupSettingsMenuItem.Click
         GetStatusTextBox.Text = StringTable.LookupString(382281573)
         Dim backup_selectat As Backup
         Dim index As Integer = ListView1.SelectedItems.Count() - 1
@@ -466,7 +466,7 @@ Partial Public Class Form1
             MenuItem18.Enabled = False
             MenuItem30.Enabled = False
             MenuItem33.Enabled = False
-            GetMainMenuItem.Enabled = False
+            BackupSettingsMenuItem.Enabled = False
 
 
             If _isRunning = True Or _isSimulating = True Or service_se_inchide = True Then
@@ -479,34 +479,34 @@ Partial Public Class Form1
         ElseIf _isRunning = True And _isSimulating = False Then
             MenuItem20.Enabled = False
             MenuItem18.Enabled = False
-            GetMainMenuItem.Enabled = False
+            BackupSettingsMenuItem.Enabled = False
             MenuItem30.Enabled = True
             MenuItem33.Enabled = False
         ElseIf _isRunning = False And _isSimulating = True Then
             MenuItem20.Enabled = False
             MenuItem18.Enabled = False
-            GetMainMenuItem.Enabled = False
+            BackupSettingsMenuItem.Enabled = False
             MenuItem30.Enabled = True
             MenuItem33.Enabled = False
         ElseIf _isRunning = False And _isSimulating = False Then
             If service_se_inchide = True Then
                 MenuItem18.Enabled = False
                 MenuItem33.Enabled = False
-                GetMainMenuItem.Enabled = False
+                BackupSettingsMenuItem.Enabled = False
                 MenuItem20.Enabled = False
                 MenuItem30.Enabled = True
                 MenuItem33.Enabled = True
             Else
                 MenuItem18.Enabled = True
                 MenuItem20.Enabled = False
-                GetMainMenuItem.Enabled = True
+                BackupSettingsMenuItem.Enabled = True
                 MenuItem30.Enabled = True
                 MenuItem33.Enabled = True
             End If
         End If
     End Sub
 
-    Private Sub Timer_interval_de_timp_pornire_backup_trece_Tick(sender As Object, e As EventArgs) Handles GetUpdateTimer.Tick
+    Private Sub Timer_interval_de_timp_pornire_backup_trece_Tick(sender As Object, e As EventArgs) Handles ElapsedTimer.Tick
 
         Dim data_timp_noua As New DataTimp
 
@@ -518,7 +518,7 @@ Partial Public Class Form1
             GetStatusLabel.Text = CInt(info_interval.Hours).ToString(StringTable.LookupString(382285293)) &
             StringTable.LookupString(382285300) & CInt(info_interval.minute).ToString(StringTable.LookupString(382285293)) & StringTable.LookupString(382285300) & CInt(info_interval.secunde).ToString(StringTable.LookupString(382285293))
         Else
-            GetUpdateTimer.Stop()
+            ElapsedTimer.Stop()
         End If
 
     End Sub
@@ -530,10 +530,10 @@ Partial Public Class Form1
         data_ora_pornire_backup = Now()
         GetStatusLabel.Text = StringTable.LookupString(382275718)
         GetStatusLabel.Image = ImageList1.Images(14)
-        GetUpdateTimer.Start()
+        ElapsedTimer.Start()
 
     End Sub
-    Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs) Handles GetBackupTimer.Tick
+    Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs) Handles CountdownTimer.Tick
         If verificare_actualizari_indreptata_de_utiliz = False Then
             ' The countdown text is shown only when the check was not started by the user. It
             ' counts seconds since data_ora_pornire_countdown, which StartCountdown sets
@@ -544,7 +544,7 @@ Partial Public Class Form1
         ' 10:00:00, a tick at 10:00:29 gives 30 - 29 = 1 and stops the timer. A check started by
         ' the user stops it on the first tick.
         If _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_countdown, Now) <= 1 Or verificare_actualizari_indreptata_de_utiliz = True Then
-            GetBackupTimer.Stop()
+            CountdownTimer.Stop()
         End If
 
     End Sub
@@ -554,20 +554,20 @@ Partial Public Class Form1
     End Sub
     Private Sub StartCountdown()
         data_ora_pornire_countdown = Now
-        GetBackupTimer.Start()
+        CountdownTimer.Start()
     End Sub
 
     Private Sub MeniuStatus_Opening(sender As Object, e As EventArgs) Handles MenuItem10.DropDownOpening
         ' The menu item is usable only while the status thread runs; OnStopSourceInfoClicked
         ' needs that thread to abort it.
         If _isCalculatingInfo = True Then
-            GetProfileMenuItem.Enabled = True
+            StopSourceInfoMenuItem.Enabled = True
         Else
-            GetProfileMenuItem.Enabled = False
+            StopSourceInfoMenuItem.Enabled = False
         End If
     End Sub
 
-    Private Sub OnStopSourceInfoClicked(sender As Object, e As EventArgs) Handles GetProfileMenuItem.Click
+    Private Sub OnStopSourceInfoClicked(sender As Object, e As EventArgs) Handles StopSourceInfoMenuItem.Click
         If _isCalculatingInfo = True Then
 
             ' After aborting the status thread, rows whose third column still holds the

@@ -161,7 +161,7 @@ Partial Public Class Form1
     ''' acted on: a running backup, a running worker, or a pending auto-start. With none set, a
     ''' click does nothing.
     ''' </summary>
-    Private Sub OnStopClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetStartButton.Click
+    Private Sub OnStopClicked(ByVal sender As Object, ByVal e As EventArgs) Handles StopButton.Click
         Dim reportThread As Thread
         Try
             reportThread = New Thread(New ThreadStart(AddressOf SendLogEmail))
@@ -186,7 +186,7 @@ Partial Public Class Form1
                         ' delay below falls past this branch instead of aborting again.
                         _isRunning = False
                         BackupThread.Abort()
-                        GetStartButton.Enabled = False
+                        StopButton.Enabled = False
                         GetStatusLabel.Image = ImageList1.Images(15)
                         _statusText = StringTable.LookupString(382281991)
                         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), New Object() {_statusText, 3})
@@ -213,7 +213,7 @@ Partial Public Class Form1
                 _isSimulating = False
                 _simulationThread.Abort()
                 Me.UseWaitCursor = False
-                GetStartButton.Enabled = False
+                StopButton.Enabled = False
                 GetStatusLabel.Image = ImageList1.Images(15)
                 _statusText = StringTable.LookupString(382282258)
                 mesaj_status_bar(_statusText, 3)

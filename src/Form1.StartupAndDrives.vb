@@ -444,7 +444,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnSchedulerClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetExitMenuItem.Click
+    Private Sub OnSchedulerClicked(ByVal sender As Object, ByVal e As EventArgs) Handles SchedulerMenuItem.Click
         Dim Unit As programator_Form
 
         Unit = New programator_Form()

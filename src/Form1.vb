@@ -63,7 +63,7 @@ Partial Public Class Form1
     Friend WithEvents Label1 As System.Windows.Forms.ToolStripLabel
     Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents MenuItem18 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GetMainMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BackupSettingsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
@@ -121,24 +121,24 @@ Partial Public Class Form1
     ''' A Windows Forms Timer raises Tick on the UI thread, so its handler can update the status
     ''' labels directly.
     ''' </summary>
-    Friend WithEvents GetUpdateTimer As System.Windows.Forms.Timer
+    Friend WithEvents ElapsedTimer As System.Windows.Forms.Timer
     Friend WithEvents GetColumnProgressHeader As System.Windows.Forms.ColumnHeader
     Friend WithEvents GetToolbarLabel As System.Windows.Forms.ToolStripLabel
     Friend WithEvents SetToolbarInfoLabel As System.Windows.Forms.ToolStripLabel
     ''' <summary>
     ''' This one also ticks on the UI thread, so a long-running Tick handler blocks the form.
     ''' </summary>
-    Friend WithEvents GetBackupTimer As System.Windows.Forms.Timer
-    Friend WithEvents GetStartButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CountdownTimer As System.Windows.Forms.Timer
+    Friend WithEvents StopButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents GetProfileComboBox As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents GetStatusTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents GetProfileMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StopSourceInfoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetMainTabControl As System.Windows.Forms.TabControl
     Friend WithEvents SetSettingsTabPage As System.Windows.Forms.TabPage
     Friend WithEvents GetContentPanel As System.Windows.Forms.Panel
     Friend WithEvents GetAboutMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetVersionLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents GetExitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SchedulerMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetInfoLabel As System.Windows.Forms.Label
     Friend WithEvents GetHelpMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetLogMenuItem As System.Windows.Forms.ToolStripMenuItem

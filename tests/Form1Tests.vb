@@ -264,7 +264,7 @@ Public Class Form1Tests
         Using t As New System.Windows.Forms.Timer With {.Interval = 1500}
             AddHandler t.Tick, Sub()
                                    t.Stop()
-                                   Item(f, "GetStartButton").PerformClick()
+                                   Item(f, "StopButton").PerformClick()
                                End Sub
             t.Start()
             Using New DialogAnswerer()
@@ -521,7 +521,7 @@ Public Class Form1Tests
                 DirectCast(GetType(Setari_Form).GetProperty("Button01", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(d, Nothing), Button).PerformClick()
                 Return True
             End Function)
-            Item(f, "GetMainMenuItem").PerformClick()
+            Item(f, "BackupSettingsMenuItem").PerformClick()
         End Using
         Assert.True(b.param_backup.sterge_automat)
         Assert.Equal(30D, b.param_backup.zile_stergere)
@@ -557,7 +557,7 @@ Public Class Form1Tests
         Assert.True(PumpUntil(Function() Flag(f, "_isCalculatingInfo"), 10000))
         Dim fir As Thread = DirectCast(GetField(f, "_backgroundThread"), Thread)
         Using a As New DialogAnswerer()
-            Item(f, "GetProfileMenuItem").PerformClick()
+            Item(f, "StopSourceInfoMenuItem").PerformClick()
             Assert.Empty(a.Seen)
         End Using
         Assert.False(Flag(f, "_isCalculatingInfo"))
@@ -715,7 +715,7 @@ Public Class Form1Tests
         Dim inceput As String = ceas.Text
         Assert.True(PumpUntil(Function() ceas.Text <> inceput, 5000))
         SetField(f, "_isRunning", False)
-        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetUpdateTimer").Enabled, 5000))
+        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "ElapsedTimer").Enabled, 5000))
     End Sub
 
     <Fact>
@@ -726,7 +726,7 @@ Public Class Form1Tests
         CallPrivate(f, "StartCountdown")
         Dim eticheta As ToolStripItem = Item(f, "StatusLabel1")
         Assert.True(PumpUntil(Function() eticheta.Text = "2", 5000))
-        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetBackupTimer").Enabled, 5000))
+        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "CountdownTimer").Enabled, 5000))
     End Sub
 
     <Fact>
@@ -736,7 +736,7 @@ Public Class Form1Tests
         SetField(f, "_autoStartDelaySeconds", 2)
         CallPrivate(f, "StartCountdown")
         Thread.Sleep(2100)
-        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetBackupTimer").Enabled, 3000))
+        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "CountdownTimer").Enabled, 3000))
     End Sub
 
 #End Region
@@ -850,7 +850,7 @@ Public Class Form1Tests
         Dim f As TestForm1 = Start(root)
         Add(f, Entry(root, "unu"))
         Using a As New DialogAnswerer(DialogResult.Cancel)
-            Item(f, "GetExitMenuItem").PerformClick()
+            Item(f, "SchedulerMenuItem").PerformClick()
             Assert.Contains(a.Seen, Function(w) TypeOf w Is programator_Form)
         End Using
     End Sub
