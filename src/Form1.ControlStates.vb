@@ -26,7 +26,7 @@ Partial Public Class Form1
                 MenuItem14.Enabled = False
                 StopButton.Enabled = False
                 SchedulerMenuItem.Enabled = False
-                GetProfileComboBox.Enabled = True
+                BackupTypeComboBox.Enabled = True
                 Label1.Enabled = True
                 MenuItem29.Enabled = False
 
@@ -55,7 +55,7 @@ Partial Public Class Form1
                 MenuItem14.Enabled = False
                 StopButton.Enabled = True
                 SchedulerMenuItem.Enabled = False
-                GetProfileComboBox.Enabled = False
+                BackupTypeComboBox.Enabled = False
                 Label1.Enabled = False
                 MenuItem29.Enabled = False
 
@@ -114,7 +114,7 @@ Partial Public Class Form1
                     StatusLabel6.Visible = False
                     StatusLabel3.Visible = False
 
-                    GetProfileComboBox.Enabled = True
+                    BackupTypeComboBox.Enabled = True
                     Label1.Enabled = True
                 Else
 
@@ -143,7 +143,7 @@ Partial Public Class Form1
                     StatusLabel6.Visible = True
                     StatusLabel3.Visible = True
 
-                    GetProfileComboBox.Enabled = True
+                    BackupTypeComboBox.Enabled = True
                     Label1.Enabled = True
                 End If
 
@@ -161,7 +161,7 @@ Partial Public Class Form1
                 StopButton.Enabled = True
                 SchedulerMenuItem.Enabled = False
                 MenuItem29.Enabled = True
-                GetProfileComboBox.Enabled = False
+                BackupTypeComboBox.Enabled = False
                 Label1.Enabled = False
 
             End If

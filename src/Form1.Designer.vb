@@ -42,7 +42,7 @@ Partial Class Form1
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.GetVersionLabel = New System.Windows.Forms.ToolStripLabel()
         Me.Label1 = New System.Windows.Forms.ToolStripLabel()
-        Me.GetProfileComboBox = New System.Windows.Forms.ToolStripComboBox()
+        Me.BackupTypeComboBox = New System.Windows.Forms.ToolStripComboBox()
         Me.Label2 = New System.Windows.Forms.ToolStripLabel()
         Me.SplitButton1 = New System.Windows.Forms.ToolStripSplitButton()
         Me.MenuItem15 = New System.Windows.Forms.ToolStripMenuItem()
@@ -365,7 +365,7 @@ Partial Class Form1
         Me.ToolStrip1.AutoSize = False
         Me.ToolStrip1.BackColor = System.Drawing.SystemColors.ControlLight
         Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetVersionLabel, Me.Label1, Me.GetProfileComboBox, Me.Label2, Me.SplitButton1, Me.ToolButton1, Me.GetToolbarLabel, Me.GetTopSeparator, Me.SetToolbarInfoLabel, Me.SplitButton2, Me.StopButton})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetVersionLabel, Me.Label1, Me.BackupTypeComboBox, Me.Label2, Me.SplitButton1, Me.ToolButton1, Me.GetToolbarLabel, Me.GetTopSeparator, Me.SetToolbarInfoLabel, Me.SplitButton2, Me.StopButton})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 24)
         Me.ToolStrip1.Name = StringTable.LookupString(382271839)
         Me.ToolStrip1.Size = New System.Drawing.Size(1092, 48)
@@ -384,13 +384,13 @@ Partial Class Form1
         Me.Label1.Size = New System.Drawing.Size(98, 45)
         Me.Label1.Text = StringTable.LookupString(382272173)
         '
-        'GetProfileComboBox
+        'BackupTypeComboBox
         '
-        Me.GetProfileComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.GetProfileComboBox.FlatStyle = System.Windows.Forms.FlatStyle.Standard
-        Me.GetProfileComboBox.Name = StringTable.LookupString(382272196)
-        Me.GetProfileComboBox.Size = New System.Drawing.Size(140, 48)
-        Me.GetProfileComboBox.ToolTipText = StringTable.LookupString(382272230)
+        Me.BackupTypeComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.BackupTypeComboBox.FlatStyle = System.Windows.Forms.FlatStyle.Standard
+        Me.BackupTypeComboBox.Name = StringTable.LookupString(382272196)
+        Me.BackupTypeComboBox.Size = New System.Drawing.Size(140, 48)
+        Me.BackupTypeComboBox.ToolTipText = StringTable.LookupString(382272230)
         '
         'Label2
         '

@@ -269,15 +269,15 @@ Partial Public Class Form1
                     ' F2 cycles through the types the list holds (0 -> 1 -> 2 -> 3 -> 0, or
                     ' 0 -> 1 -> 2 -> 0 once the sync type is removed). Any other index, such as -1
                     ' with nothing selected, is left unchanged.
-                    If GetProfileComboBox.SelectedIndex = 0 Then
-                        GetProfileComboBox.SelectedIndex = 1
-                    ElseIf GetProfileComboBox.SelectedIndex = 1 Then
-                        GetProfileComboBox.SelectedIndex = 2
-                    ElseIf GetProfileComboBox.SelectedIndex = 2 Then
-                        GetProfileComboBox.SelectedIndex = 3 Mod GetProfileComboBox.Items.Count
+                    If BackupTypeComboBox.SelectedIndex = 0 Then
+                        BackupTypeComboBox.SelectedIndex = 1
+                    ElseIf BackupTypeComboBox.SelectedIndex = 1 Then
+                        BackupTypeComboBox.SelectedIndex = 2
+                    ElseIf BackupTypeComboBox.SelectedIndex = 2 Then
+                        BackupTypeComboBox.SelectedIndex = 3 Mod BackupTypeComboBox.Items.Count
 
-                    ElseIf GetProfileComboBox.SelectedIndex = 3 Then
-                        GetProfileComboBox.SelectedIndex = 0
+                    ElseIf BackupTypeComboBox.SelectedIndex = 3 Then
+                        BackupTypeComboBox.SelectedIndex = 0
                     End If
                 Case Keys.Insert
                     If SplitButton1.Enabled = True Then
@@ -422,25 +422,25 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles GetProfileComboBox.SelectedIndexChanged
+    Private Sub BackupTypeComboBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles BackupTypeComboBox.SelectedIndexChanged
 
-        Select Case GetProfileComboBox.SelectedIndex
+        Select Case BackupTypeComboBox.SelectedIndex
             Case 0
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286513)
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286513)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
                 MenuItem12.Enabled = True
                 CheckBox2.Enabled = True
             Case 1
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286438)
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286438)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
                 MenuItem12.Enabled = True
                 CheckBox2.Enabled = True
             Case 2
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286609)
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286609)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
@@ -448,7 +448,7 @@ Partial Public Class Form1
                 CheckBox2.Enabled = True
             ' Profile 3 turns off these menu items and CheckBox2; profiles 0 to 2 turn them on.
             Case 3
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382285041)
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382285041)
                 MenuItem15.Enabled = False
                 MenuItem17.Enabled = False
                 MenuItem16.Enabled = False

@@ -36,9 +36,9 @@ Partial Public Class Form1
                 Me._folderDialog.ShowNewFolderButton = False
 
                 If tip_backup = ActionKind.FTP Then
-                    Me._folderDialog.Description = StringTable.LookupString(382291447) & Me.GetProfileComboBox().SelectedItem.ToString.ToUpper
+                    Me._folderDialog.Description = StringTable.LookupString(382291447) & Me.BackupTypeComboBox.SelectedItem.ToString.ToUpper
                 Else
-                    Me._folderDialog.Description = StringTable.LookupString(382291302) & Me.GetProfileComboBox().SelectedItem.ToString.ToUpper
+                    Me._folderDialog.Description = StringTable.LookupString(382291302) & Me.BackupTypeComboBox.SelectedItem.ToString.ToUpper
                 End If
 
                 If Me._folderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -51,7 +51,7 @@ Partial Public Class Form1
 
             If tip_backup = ActionKind.Fisier Then
                 Me._fileDialog = New OpenFileDialog
-                Me._fileDialog.Title = StringTable.LookupString(382291691) & Me.GetProfileComboBox().SelectedItem.ToString.ToUpper
+                Me._fileDialog.Title = StringTable.LookupString(382291691) & Me.BackupTypeComboBox.SelectedItem.ToString.ToUpper
 
                 If Me._fileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                     backup_nou = New Backup(New FileInfo(Me._fileDialog.FileName), setari_backup_general)
@@ -74,7 +74,7 @@ Partial Public Class Form1
 
             ' The combo index 0..3 maps to Copiere, Zip, FTP, Sincronizare and also picks the list
             ' group, so ListView1 needs at least four groups in this order.
-            Select Case Me.GetProfileComboBox().SelectedIndex
+            Select Case Me.BackupTypeComboBox.SelectedIndex
                 Case 0
                     backup_nou.SetBackupType(Backup.BackupType.Copiere)
                     backup_nou.SetStatus(Backup.tip_status.Neefectuat)
@@ -91,7 +91,7 @@ Partial Public Class Form1
 
             If backup_nou.IsDirectory() Then
 
-                Me.ListView1.Items.Add(backup_nou.SourceDirectory().FullName).Group = Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex)
+                Me.ListView1.Items.Add(backup_nou.SourceDirectory().FullName).Group = Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex)
 
                 Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382291857), 3)
                 If _logSink IsNot Nothing Then
@@ -99,7 +99,7 @@ Partial Public Class Form1
                 End If
 
             Else
-                Me.ListView1.Items.Add(backup_nou.SourceFile().FullName).Group = Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex)
+                Me.ListView1.Items.Add(backup_nou.SourceFile().FullName).Group = Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex)
                 Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382291935), 3)
                 If _logSink IsNot Nothing Then
                     _logSink.Invoke(StringTable.LookupString(382291965) & backup_nou.SourceFile().FullName & StringTable.LookupString(382281192) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
@@ -111,7 +111,7 @@ Partial Public Class Form1
             ' The new item is always the last one in Items; Tag holds the Backup that
             ' UpdateRetention and other code read back.
             Me.ListView1.Items(Me.ListView1.Items.Count - 1).Tag = backup_nou
-            backup_nou.SetGroupIndex(Me.GetProfileComboBox().SelectedIndex)
+            backup_nou.SetGroupIndex(Me.BackupTypeComboBox.SelectedIndex)
 
             backup_nou.SetCurrentItem(Me.ListView1.Items.Count - 1)
             ' The loop runs Columns.Count + 1 times. For example, 5 columns add 6 empty subitems,
@@ -148,7 +148,7 @@ Partial Public Class Form1
 
             ' Sync (index 3) always asks for a destination. Other types ask only when CheckBox2 is
             ' unchecked or this is the first list item; otherwise they inherit the destination.
-            If Me.GetProfileComboBox().SelectedIndex <> 3 Then
+            If Me.BackupTypeComboBox.SelectedIndex <> 3 Then
                 If Not Me.CheckBox2.Checked Or Me.ListView1.Items.Count = 1 Then
 
                     If Me.CheckBox2.Checked Then
@@ -179,8 +179,8 @@ Partial Public Class Form1
                 Else
                     ' Inherits the destination of the item just before the new one in the same
                     ' group, which is Items.Count - 2 of that group.
-                    If Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items.Count > 1 Then
-                        backup_nou.DestinationDirectory(New DirectoryInfo(Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items(Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items.Count - 2).SubItems(1).Text))
+                    If Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex).Items.Count > 1 Then
+                        backup_nou.DestinationDirectory(New DirectoryInfo(Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex).Items(Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex).Items.Count - 2).SubItems(1).Text))
 
                     Else
                         ' The group holds only the new item, so the destination comes from the
@@ -252,9 +252,9 @@ Partial Public Class Form1
             If backup_nou.IsDirectory() Then
                 ' On failure, ValidateBackupPath removes the last list item, which relies on the
                 ' new item still being last.
-                Me.ValidateBackupPath(backup_nou.SourceDirectory().FullName, backup_nou.DestinationDirectory().FullName, Me.GetProfileComboBox().SelectedIndex)
+                Me.ValidateBackupPath(backup_nou.SourceDirectory().FullName, backup_nou.DestinationDirectory().FullName, Me.BackupTypeComboBox.SelectedIndex)
             Else
-                Me.ValidateBackupPath(backup_nou.SourceFile().FullName, backup_nou.DestinationDirectory().FullName, Me.GetProfileComboBox().SelectedIndex)
+                Me.ValidateBackupPath(backup_nou.SourceFile().FullName, backup_nou.DestinationDirectory().FullName, Me.BackupTypeComboBox.SelectedIndex)
             End If
 
             ' Offers FTP settings only after validation passes and when both server and user are
@@ -292,7 +292,7 @@ Partial Public Class Form1
             End If
 
 
-            If Me.GetProfileComboBox().SelectedIndex = 3 Then
+            If Me.BackupTypeComboBox.SelectedIndex = 3 Then
 
                 ' For sync, the parameters are replaced only after retention and validation used
                 ' the old ones. The new set carries fresh source and destination GUIDs plus the

@@ -232,15 +232,15 @@ Partial Public Class Form1
 
             For Each tipuri_arhiva In System.Enum.GetNames(GetType(Backup.BackupType))
 
-                GetProfileComboBox().Items.Add(tipuri_arhiva)
+                BackupTypeComboBox.Items.Add(tipuri_arhiva)
 
             Next
 
             ' This removes the fourth name in declaration order of Backup.BackupType, so
             ' reordering that enum hides a different type. The enum must declare at least four
             ' names or RemoveAt throws.
-            GetProfileComboBox().Items.RemoveAt(3)
-            GetProfileComboBox().SelectedItem = GetProfileComboBox().Items(0)
+            BackupTypeComboBox.Items.RemoveAt(3)
+            BackupTypeComboBox.SelectedItem = BackupTypeComboBox.Items(0)
 
             Me.Show()
             Me.Focus()

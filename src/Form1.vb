@@ -130,7 +130,7 @@ Partial Public Class Form1
     ''' </summary>
     Friend WithEvents CountdownTimer As System.Windows.Forms.Timer
     Friend WithEvents StopButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents GetProfileComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents BackupTypeComboBox As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents GetStatusTextBox As System.Windows.Forms.TextBox
     Friend WithEvents StopSourceInfoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetMainTabControl As System.Windows.Forms.TabControl

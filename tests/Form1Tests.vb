@@ -210,7 +210,7 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         Assert.True(Directory.Exists(f.cale_fisiere_Setari))
-        Dim tipuri As String() = Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+        Dim tipuri As String() = Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
         Assert.Equal(New String() {"Copiere", "Zip", "FTP"}, tipuri)
         Assert.Equal(f.cale_fisiere_Setari, Settings.aplicatie_cale_Fisier_Log)
         Assert.NotEmpty(Lines(AppLog(f)))
@@ -230,7 +230,7 @@ Public Class Form1Tests
             Assert.NotEmpty(a.Seen)
         End Using
         Assert.True(f.IsDisposed)
-        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").Items.Count)
+        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").Items.Count)
         Assert.Equal(1, SavedList(f).Count)
     End Sub
 
@@ -289,7 +289,7 @@ Public Class Form1Tests
         For tip As Integer = 0 To 2
             Dim sursa As String = Directory.CreateDirectory(Path.Combine(root, "s" & tip)).FullName
             Dim dest As String = Directory.CreateDirectory(Path.Combine(root, "d" & tip)).FullName
-            Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex = tip
+            Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex = tip
             Dim dialoguri As New List(Of Object)
             Using a As New DialogAnswerer(DialogResult.Cancel, Pick(dialoguri, sursa, dest))
                 Item(f, "MenuItem11").PerformClick()
@@ -470,7 +470,7 @@ Public Class Form1Tests
         For Each n As String In {"MenuItem15", "MenuItem17", "MenuItem16", "MenuItem12"}
             Item(f, n).Enabled = False
         Next
-        Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex = 2
+        Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex = 2
         For Each n As String In {"MenuItem15", "MenuItem17", "MenuItem16", "MenuItem12"}
             Assert.True(Item(f, n).Enabled, n)
         Next
@@ -484,7 +484,7 @@ Public Class Form1Tests
         Dim b1 As Backup = Entry(root, "unu")
         Add(f, b1, Entry(root, "doi"))
         Key(f, Keys.F2)
-        Assert.Equal(1, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex)
+        Assert.Equal(1, Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex)
         Lista(f).Items(1).Selected = True
         Using New DialogAnswerer()
             Key(f, Keys.Delete)
@@ -497,12 +497,12 @@ Public Class Form1Tests
     Public Sub Keys_F2OnTheLastType_GoesBackToTheFirst()
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
-        Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex = 2
+        Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex = 2
         Using a As New DialogAnswerer()
             Key(f, Keys.F2)
             Assert.Empty(a.Seen)
         End Using
-        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex)
+        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex)
     End Sub
 
     <Fact>
