@@ -363,7 +363,7 @@ Partial Public Class Form1
 
             If lsty.SubItems(1).Text.Trim = path_folder_backup.Trim And Not o_bkp.GetBackupType() = Backup.BackupType.Sincronizare Then
                 If sterge_auto Then
-                    lsty.SubItems(5).Text = CDec(nr_zile_stergere).ToString & StringTable.LookupString(382291363)
+                    lsty.SubItems(5).Text = nr_zile_stergere.ToString & StringTable.LookupString(382291363)
                     o_bkp.param_backup.zile_stergere = nr_zile_stergere
                     o_bkp.param_backup.sterge_automat = True
                 Else
@@ -529,11 +529,8 @@ Partial Public Class Form1
     Public Sub salt_la_Folder_sau_Fisier(ByVal dir As String)
         Dim pi As New ProcessStartInfo(StringTable.LookupString(382288567))
 
-        Dim aux As String
-        aux = dir
-
         ' dir is passed as the whole argument string, without added quotes.
-        pi.Arguments = aux
+        pi.Arguments = dir
         Process.Start(pi)
     End Sub
 

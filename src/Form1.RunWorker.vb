@@ -525,7 +525,7 @@ Partial Public Class Form1
                     ' The cutoff is inclusive. With zile_stergere = 7, a folder dated seven days
                     ' before today is deleted and one dated six days before is kept. With 0, every
                     ' folder dated today or earlier goes.
-                    If data_director <= Today.AddDays(CDbl(-zile_stergere)) AndAlso New DirectoryInfo(director).Exists Then
+                    If data_director <= Today.AddDays(-zile_stergere) AndAlso New DirectoryInfo(director).Exists Then
                         directoare_de_sters.Add(director)
                     End If
                 End If

@@ -71,8 +71,7 @@ Partial Public Class Form1
                 Using Stream_Process_List As FileStream = New FileStream(IO.Path.Combine(cale_fisiere_Setari, "SetariListaBackupuri.dat"), FileMode.Open)
                     Dim bf_setari As BinaryFormatter = New BinaryFormatter()
                     bf_setari.Binder = New SetariSerializationBinder()
-                    Dim obj As Object = bf_setari.Deserialize(Stream_Process_List)
-                    lista_backupuri = CType(obj, List(Of Backup))
+                    lista_backupuri = CType(bf_setari.Deserialize(Stream_Process_List), List(Of Backup))
                 End Using
                 Try
                     Me.Invoke(New BackupItemHandler(AddressOf PopulateBackupList), lista_backupuri)

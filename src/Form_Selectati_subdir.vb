@@ -11,8 +11,7 @@ Public Class Form_Selectati_subdir
         set_dir.Description = "Alegti directorul sursa:"
         ' Cancelling adds nothing to the list.
         If set_dir.ShowDialog() = DialogResult.OK Then
-            Dim _subdir As String = set_dir.SelectedPath
-            Me.Sursa_subdir_ListBox.Items.Add(_subdir)
+            Me.Sursa_subdir_ListBox.Items.Add(set_dir.SelectedPath)
             Me.Sursa_subdir_ListBox.Refresh()
         End If
 
