@@ -63,7 +63,7 @@ Partial Public Class Form1
     Friend WithEvents Label1 As System.Windows.Forms.ToolStripLabel
     Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents MenuItem18 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GetMainMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BackupSettingsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
@@ -121,24 +121,24 @@ Partial Public Class Form1
     ''' A Windows Forms Timer raises Tick on the UI thread, so its handler can update the status
     ''' labels directly.
     ''' </summary>
-    Friend WithEvents GetUpdateTimer As System.Windows.Forms.Timer
+    Friend WithEvents ElapsedTimer As System.Windows.Forms.Timer
     Friend WithEvents GetColumnProgressHeader As System.Windows.Forms.ColumnHeader
     Friend WithEvents GetToolbarLabel As System.Windows.Forms.ToolStripLabel
     Friend WithEvents SetToolbarInfoLabel As System.Windows.Forms.ToolStripLabel
     ''' <summary>
     ''' This one also ticks on the UI thread, so a long-running Tick handler blocks the form.
     ''' </summary>
-    Friend WithEvents GetBackupTimer As System.Windows.Forms.Timer
-    Friend WithEvents GetStartButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents GetProfileComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents CountdownTimer As System.Windows.Forms.Timer
+    Friend WithEvents StopButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BackupTypeComboBox As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents GetStatusTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents GetProfileMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StopSourceInfoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetMainTabControl As System.Windows.Forms.TabControl
     Friend WithEvents SetSettingsTabPage As System.Windows.Forms.TabPage
     Friend WithEvents GetContentPanel As System.Windows.Forms.Panel
     Friend WithEvents GetAboutMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetVersionLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents GetExitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SchedulerMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetInfoLabel As System.Windows.Forms.Label
     Friend WithEvents GetHelpMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetLogMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -169,7 +169,7 @@ Partial Public Class Form1
     Private BackupThread As Threading.Thread
     Private _backgroundThread As Threading.Thread
     Private _delayThread As Threading.Thread
-    Private _isActive As Boolean
+    Private _logTruncated As Boolean
 
     ''' <summary>
     ''' Nothing until assigned, so code that appends to it must not run before it is created.
@@ -210,10 +210,10 @@ Partial Public Class Form1
     Private _autoStartAborted As Boolean
     Private _autoStartPending As Boolean
     Private _isLogEnabled As Boolean
-    Private _hasPendingWork As Boolean
+    Private _isSendingReport As Boolean
     Public vine_de_pe_adaugare_in_lista As Boolean
     Private _isRunning As Boolean
-    Private _isBackupRunning As Boolean
+    Private _isSimulating As Boolean
     Private _isCalculatingInfo As Boolean
     Private _autoStartTriggered As Boolean
     Private _isAutoStarting As Boolean
@@ -224,12 +224,12 @@ Partial Public Class Form1
     Private _fileDialog As OpenFileDialog
 
     Private _statusText As String
-    Private _isLoaded As Boolean
+    Private _entryRejected As Boolean
     Public cale_aplicatie As String
     Public cale_fisiere_Setari As String
     Public cale_fisier_log_backup As String
 
-    Private _helperForm As Decryptor
+    Private _decryptor As Decryptor
 
     ''' <summary>
     ''' Sets the start-up values that the Shown handler, InitializeApplication and the log read: the
@@ -247,7 +247,7 @@ Partial Public Class Form1
         nume_fisier_log_aplicatie = "Log aplicatie.txt"
         log_aplicatie_pt_email = New System.Text.StringBuilder()
         _timeStamper = New DataTimp()
-        _helperForm = New Decryptor()
+        _decryptor = New Decryptor()
     End Sub
 
     ''' <summary>

@@ -210,7 +210,7 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         Assert.True(Directory.Exists(f.cale_fisiere_Setari))
-        Dim tipuri As String() = Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+        Dim tipuri As String() = Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
         Assert.Equal(New String() {"Copiere", "Zip", "FTP"}, tipuri)
         Assert.Equal(f.cale_fisiere_Setari, Settings.aplicatie_cale_Fisier_Log)
         Assert.NotEmpty(Lines(AppLog(f)))
@@ -230,7 +230,7 @@ Public Class Form1Tests
             Assert.NotEmpty(a.Seen)
         End Using
         Assert.True(f.IsDisposed)
-        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").Items.Count)
+        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").Items.Count)
         Assert.Equal(1, SavedList(f).Count)
     End Sub
 
@@ -264,7 +264,7 @@ Public Class Form1Tests
         Using t As New System.Windows.Forms.Timer With {.Interval = 1500}
             AddHandler t.Tick, Sub()
                                    t.Stop()
-                                   Item(f, "GetStartButton").PerformClick()
+                                   Item(f, "StopButton").PerformClick()
                                End Sub
             t.Start()
             Using New DialogAnswerer()
@@ -289,7 +289,7 @@ Public Class Form1Tests
         For tip As Integer = 0 To 2
             Dim sursa As String = Directory.CreateDirectory(Path.Combine(root, "s" & tip)).FullName
             Dim dest As String = Directory.CreateDirectory(Path.Combine(root, "d" & tip)).FullName
-            Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex = tip
+            Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex = tip
             Dim dialoguri As New List(Of Object)
             Using a As New DialogAnswerer(DialogResult.Cancel, Pick(dialoguri, sursa, dest))
                 Item(f, "MenuItem11").PerformClick()
@@ -470,7 +470,7 @@ Public Class Form1Tests
         For Each n As String In {"MenuItem15", "MenuItem17", "MenuItem16", "MenuItem12"}
             Item(f, n).Enabled = False
         Next
-        Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex = 2
+        Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex = 2
         For Each n As String In {"MenuItem15", "MenuItem17", "MenuItem16", "MenuItem12"}
             Assert.True(Item(f, n).Enabled, n)
         Next
@@ -484,7 +484,7 @@ Public Class Form1Tests
         Dim b1 As Backup = Entry(root, "unu")
         Add(f, b1, Entry(root, "doi"))
         Key(f, Keys.F2)
-        Assert.Equal(1, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex)
+        Assert.Equal(1, Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex)
         Lista(f).Items(1).Selected = True
         Using New DialogAnswerer()
             Key(f, Keys.Delete)
@@ -497,12 +497,12 @@ Public Class Form1Tests
     Public Sub Keys_F2OnTheLastType_GoesBackToTheFirst()
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
-        Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex = 2
+        Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex = 2
         Using a As New DialogAnswerer()
             Key(f, Keys.F2)
             Assert.Empty(a.Seen)
         End Using
-        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "GetProfileComboBox").SelectedIndex)
+        Assert.Equal(0, Ctl(Of ToolStripComboBox)(f, "BackupTypeComboBox").SelectedIndex)
     End Sub
 
     <Fact>
@@ -521,7 +521,7 @@ Public Class Form1Tests
                 DirectCast(GetType(Setari_Form).GetProperty("Button01", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(d, Nothing), Button).PerformClick()
                 Return True
             End Function)
-            Item(f, "GetMainMenuItem").PerformClick()
+            Item(f, "BackupSettingsMenuItem").PerformClick()
         End Using
         Assert.True(b.param_backup.sterge_automat)
         Assert.Equal(30D, b.param_backup.zile_stergere)
@@ -557,7 +557,7 @@ Public Class Form1Tests
         Assert.True(PumpUntil(Function() Flag(f, "_isCalculatingInfo"), 10000))
         Dim fir As Thread = DirectCast(GetField(f, "_backgroundThread"), Thread)
         Using a As New DialogAnswerer()
-            Item(f, "GetProfileMenuItem").PerformClick()
+            Item(f, "StopSourceInfoMenuItem").PerformClick()
             Assert.Empty(a.Seen)
         End Using
         Assert.False(Flag(f, "_isCalculatingInfo"))
@@ -685,7 +685,7 @@ Public Class Form1Tests
     End Sub
 
     ''' <summary>
-    ''' The menu item starts RunBackupWorker on a worker thread, where the engine shows the simulation
+    ''' The menu item starts RunSimulation on a worker thread, where the engine shows the simulation
     ''' result in a message box; Mono deadlocks now and then when a box on a worker thread is
     ''' closed while the window's thread pumps, so the test runs the worker on the window's thread.
     ''' </summary>
@@ -695,12 +695,12 @@ Public Class Form1Tests
         Dim f As TestForm1 = Start(root)
         Dim b As Backup = Entry(root, "sursa")
         Add(f, b)
-        SetField(f, "_isBackupRunning", True)
+        SetField(f, "_isSimulating", True)
         Using a As New DialogAnswerer()
-            CallPrivate(f, "RunBackupWorker", b)
+            CallPrivate(f, "RunSimulation", b)
             Assert.NotEmpty(a.Seen)
         End Using
-        Assert.False(Flag(f, "_isBackupRunning"))
+        Assert.False(Flag(f, "_isSimulating"))
         Assert.Contains(b.SourceDirectory.FullName, Ctl(Of TextBox)(f, "TextBox1").Text)
         Assert.Empty(Directory.GetFileSystemEntries(b.DestinationDirectory.FullName))
     End Sub
@@ -710,12 +710,12 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         SetField(f, "_isRunning", True)
-        CallPrivate(f, "PorneBackups")
+        CallPrivate(f, "StartElapsedTimer")
         Dim ceas As ToolStripItem = Item(f, "GetStatusLabel")
         Dim inceput As String = ceas.Text
         Assert.True(PumpUntil(Function() ceas.Text <> inceput, 5000))
         SetField(f, "_isRunning", False)
-        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetUpdateTimer").Enabled, 5000))
+        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "ElapsedTimer").Enabled, 5000))
     End Sub
 
     <Fact>
@@ -723,10 +723,10 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         SetField(f, "_autoStartDelaySeconds", 3)
-        CallPrivate(f, "actualizarea_programata")
+        CallPrivate(f, "StartCountdown")
         Dim eticheta As ToolStripItem = Item(f, "StatusLabel1")
         Assert.True(PumpUntil(Function() eticheta.Text = "2", 5000))
-        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetBackupTimer").Enabled, 5000))
+        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "CountdownTimer").Enabled, 5000))
     End Sub
 
     <Fact>
@@ -734,9 +734,9 @@ Public Class Form1Tests
         Dim root As String = NewRoot()
         Dim f As TestForm1 = Start(root)
         SetField(f, "_autoStartDelaySeconds", 2)
-        CallPrivate(f, "actualizarea_programata")
+        CallPrivate(f, "StartCountdown")
         Thread.Sleep(2100)
-        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "GetBackupTimer").Enabled, 3000))
+        Assert.True(PumpUntil(Function() Not Ctl(Of System.Windows.Forms.Timer)(f, "CountdownTimer").Enabled, 3000))
     End Sub
 
 #End Region
@@ -791,13 +791,13 @@ Public Class Form1Tests
         Dim sursa As String = Directory.CreateDirectory(Path.Combine(root, "sursa")).FullName
         Dim dest As String = Directory.CreateDirectory(Path.Combine(sursa, "copii")).FullName
         Lista(f).Items.Add(sursa).SubItems.Add(dest)
-        SetField(f, "_isLoaded", True)
+        SetField(f, "_entryRejected", True)
         Using a As New DialogAnswerer()
             CallPrivate(f, "ValidateBackupPath", sursa, dest, 0)
             Assert.Single(a.Seen)
         End Using
         Assert.Equal(0, Lista(f).Items.Count)
-        Assert.True(Flag(f, "_isLoaded"))
+        Assert.True(Flag(f, "_entryRejected"))
         Assert.DoesNotContain(sursa, Lines(AppLog(f)).Last())
     End Sub
 
@@ -850,7 +850,7 @@ Public Class Form1Tests
         Dim f As TestForm1 = Start(root)
         Add(f, Entry(root, "unu"))
         Using a As New DialogAnswerer(DialogResult.Cancel)
-            Item(f, "GetExitMenuItem").PerformClick()
+            Item(f, "SchedulerMenuItem").PerformClick()
             Assert.Contains(a.Seen, Function(w) TypeOf w Is programator_Form)
         End Using
     End Sub
@@ -891,7 +891,7 @@ Public Class Form1Tests
                 If TypeOf w Is Inregistreaza_Form Then cod = w.Controls.Find("cod_unic_calculator_TextBox", True).First().Text
                 Return False
             End Function)
-            CallPrivate(f, "OnHistoryClicked", Nothing, EventArgs.Empty)
+            CallPrivate(f, "OnRegisterClicked", Nothing, EventArgs.Empty)
             Assert.Contains(a.Seen, Function(w) TypeOf w Is Inregistreaza_Form)
         End Using
         Assert.False(String.IsNullOrEmpty(f.inter))

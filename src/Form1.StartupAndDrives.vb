@@ -16,13 +16,13 @@ Partial Public Class Form1
     Private Delegate Sub BackupStageHandler(ByVal p0 As Backup.BackupType, ByVal p1 As String)
     Private Delegate Sub ProgressEventHandler(ByVal p0 As streamuri.ProgressBar_EventArgs)
 
-    Private Sub RunBackupWorker(ByVal p0 As Object)
+    Private Sub RunSimulation(ByVal p0 As Object)
         Try
             ' The handler is attached before the simulation starts so the final report can reach
             ' UpdateBackupStage.
             Backup.SubscribeFinalSimulationReport(New Backup.SimulationReportHandler(AddressOf mesaj_actiune_in_log))
             CType(p0, Backup).SimulateBackup(CType(p0, Backup).GetBackupType())
-            _isBackupRunning = False
+            _isSimulating = False
             Invoke(New UiActionHandler(Sub() Me.UseWaitCursor = False))
 
             _statusText = StringTable.LookupString(382274649)
@@ -35,7 +35,7 @@ Partial Public Class Form1
         Catch ex As Exception
             ' A failure clears the running flag, the wait cursor and the locked controls, and is
             ' shown, unless the window has already closed.
-            _isBackupRunning = False
+            _isSimulating = False
             If IsHandleCreated Then
                 Invoke(New UiActionHandler(Sub() Me.UseWaitCursor = False))
                 Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
@@ -137,12 +137,12 @@ Partial Public Class Form1
                 Me._logFileInfo = New System.IO.FileInfo(System.IO.Path.Combine(My.Settings.aplicatie_cale_Fisier_Log, nume_fisier_log_aplicatie))
                 ' Logs over 11,000,000 bytes are emptied before appending resumes. A
                 ' 12,000,000-byte file is cleared, but one of exactly 11,000,000 bytes is kept
-                ' because the test is strictly greater. _isActive records the truncation so it can
+                ' because the test is strictly greater. _logTruncated records the truncation so it can
                 ' be logged once the handler is attached.
                 If _logFileInfo.Exists = True AndAlso _logFileInfo.Length > 11000000 Then
 
                     System.IO.File.WriteAllText(_logFileInfo.FullName, String.Empty)
-                    _isActive = True
+                    _logTruncated = True
                 End If
 
                 ' The log is opened in append mode. AutoFlush writes each line to disk at once, so
@@ -164,7 +164,7 @@ Partial Public Class Form1
 
         Try
 
-            If _isActive = True Then
+            If _logTruncated = True Then
                 RaiseEvent scrie_log_aplicatie(StringTable.LookupString(382299615) & _timeStamper.GetTimeSummary() & StringTable.LookupString(382290914))
 
             End If
@@ -232,15 +232,15 @@ Partial Public Class Form1
 
             For Each tipuri_arhiva In System.Enum.GetNames(GetType(Backup.BackupType))
 
-                GetProfileComboBox().Items.Add(tipuri_arhiva)
+                BackupTypeComboBox.Items.Add(tipuri_arhiva)
 
             Next
 
             ' This removes the fourth name in declaration order of Backup.BackupType, so
             ' reordering that enum hides a different type. The enum must declare at least four
             ' names or RemoveAt throws.
-            GetProfileComboBox().Items.RemoveAt(3)
-            GetProfileComboBox().SelectedItem = GetProfileComboBox().Items(0)
+            BackupTypeComboBox.Items.RemoveAt(3)
+            BackupTypeComboBox.SelectedItem = BackupTypeComboBox.Items(0)
 
             Me.Show()
             Me.Focus()
@@ -251,7 +251,7 @@ Partial Public Class Form1
             bloc_pornire_task = New Thread(AddressOf LoadBackupState)
             bloc_pornire_task.IsBackground = True
             bloc_pornire_task.Start()
-            StartLoadingThread()
+            StartDriveListRefresh()
             SetStatusBusy()
             If My.Settings.aplicatie_porneste_Automat Then
                 StatusLabel1.Text = String.Empty
@@ -310,7 +310,7 @@ Partial Public Class Form1
                             ' only paths whose root is also "Z:\". Every matching drive in the
                             ' list is remapped, not only the first.
                             If partajare.GetDrive().RootDirectory.ToString = New DirectoryInfo(elementul_listei.SubItems(1).Text).Root.ToString Then
-                                RunUnitBackup(partajare)
+                                MapNetworkDrive(partajare)
                             End If
 
                         Next
@@ -324,7 +324,7 @@ Partial Public Class Form1
                             For Each partajare In setari_backup_general.lista_unitati_mapate
                                 If partajare.GetDrive().RootDirectory.ToString = New DirectoryInfo(elementul_listei.SubItems(0).Text).Root.ToString Then
 
-                                    RunUnitBackup(partajare)
+                                    MapNetworkDrive(partajare)
                                 End If
 
                             Next
@@ -344,7 +344,7 @@ Partial Public Class Form1
                                 ' which is the same as the file's root.
                                 If partajare.GetDrive().RootDirectory.ToString = New DirectoryInfo(elementul_listei.SubItems(0).Text).Root.ToString Then
 
-                                    RunUnitBackup(partajare)
+                                    MapNetworkDrive(partajare)
                                 End If
 
                             Next
@@ -365,7 +365,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RunUnitBackup(ByVal p0 As Backup.unitatate_retea)
+    Private Sub MapNetworkDrive(ByVal p0 As Backup.unitatate_retea)
 
         Dim cale_fisier As String
         Dim rezultatul_bloc_cmd As Process
@@ -444,7 +444,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OpenProgrammer(ByVal sender As Object, ByVal e As EventArgs) Handles GetExitMenuItem.Click
+    Private Sub OnSchedulerClicked(ByVal sender As Object, ByVal e As EventArgs) Handles SchedulerMenuItem.Click
         Dim Unit As programator_Form
 
         Unit = New programator_Form()
@@ -462,7 +462,7 @@ Partial Public Class Form1
         asociere_unitati_Form = Nothing
 
         ' The list is reloaded after the dialog closes so it reflects any mapping changes.
-        StartLoadingThread()
+        StartDriveListRefresh()
 
     End Sub
 
@@ -485,7 +485,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ShowRegistryValue(ByVal sender As Object, ByVal e As EventArgs)
-        MsgBox(_helperForm.cs(My.Computer.Registry.GetValue(StringTable.LookupString(382298338), StringTable.LookupString(382298150), _
+        MsgBox(_decryptor.cs(My.Computer.Registry.GetValue(StringTable.LookupString(382298338), StringTable.LookupString(382298150), _
                         StringTable.LookupString(382298173))?.ToString))
 
     End Sub

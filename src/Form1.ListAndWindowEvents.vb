@@ -4,7 +4,7 @@ Imports System.Threading
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private thread_statistica_listview As Thread
+    Private _simulationThread As Thread
 
     Public Shared Event actiune_sistem As LogMessageHandler
 
@@ -18,7 +18,7 @@ Partial Public Class Form1
     Private serviciu_pornit_actualizare_sistem As Boolean
     Private service_se_inchide As Boolean
 
-    Private Sub ExecutaBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles MenuItem33.Click
+    Private Sub OnSimulateClicked(sender As Object, e As EventArgs) Handles MenuItem33.Click
 
         ' Count - 1 picks the last selected item. With nothing selected the index is -1 and the
         ' lookup throws, so the menu needs a selection. The same holds in the other handlers that
@@ -29,7 +29,7 @@ Partial Public Class Form1
         If _backupJob.IsDirectory() = True Then
             If _backupJob.SourceDirectory().Exists = True Then
 
-                _isBackupRunning = True
+                _isSimulating = True
                 TextBox1.Clear()
                 Me.UseWaitCursor = True
                 _statusText = StringTable.LookupString(382281148)
@@ -44,13 +44,13 @@ Partial Public Class Form1
                 ' The worker receives the backup as its start parameter rather than reading
                 ' backup_curent, which the next manual start overwrites. IsBackground lets the
                 ' process end without waiting for it.
-                thread_statistica_listview = New Thread(AddressOf RunBackupWorker)
-                thread_statistica_listview.IsBackground = True
-                thread_statistica_listview.Start(_backupJob)
+                _simulationThread = New Thread(AddressOf RunSimulation)
+                _simulationThread.IsBackground = True
+                _simulationThread.Start(_backupJob)
 
                 ' This thread only marshals back to the UI thread. The start time and the duration
                 ' timer are therefore set on the UI thread after the worker has been started.
-                Dim DExecutaBackupManual_PornesteBackup As New Thread(AddressOf Me.DPornesteBackup)
+                Dim DExecutaBackupManual_PornesteBackup As New Thread(AddressOf Me.InvokeStartElapsedTimer)
                 DExecutaBackupManual_PornesteBackup.IsBackground = True
                 DExecutaBackupManual_PornesteBackup.Start()
 
@@ -107,7 +107,7 @@ Partial Public Class Form1
       MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub SetariBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles GetMainMenuItem.Click
+    Private Sub SetariBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles BackupSettingsMenuItem.Click
         GetStatusTextBox.Text = StringTable.LookupString(382281573)
         Dim backup_selectat As Backup
         Dim index As Integer = ListView1.SelectedItems.Count() - 1
@@ -167,7 +167,7 @@ Partial Public Class Form1
                 ' it without changes keeps param_backup as it was.
                 param_backup.param_backup = formular_setari.setari_backup_buffer
 
-                ' Retention is updated with the new number of days, the folder from vs_sa_copiaza
+                ' Retention is updated with the new number of days, the folder from DestinationDirectory
                 ' and the auto-delete flag just stored.
                 UpdateRetention(formular_setari.setari_backup_buffer.zile_stergere, param_backup.DestinationDirectory().FullName, param_backup.param_backup.sterge_automat)
 
@@ -190,15 +190,15 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub pornire_Backup_task(sender As Object, e As EventArgs) Handles GetOpenMenuItem.Click
-        StartLoadingThread()
+    Private Sub OnRefreshDrivesClicked(sender As Object, e As EventArgs) Handles GetOpenMenuItem.Click
+        StartDriveListRefresh()
         GetStatusTextBox.Text = StringTable.LookupString(382280358)
     End Sub
-    Private Sub ButtonSelectAll_Click(sender As Object, e As EventArgs) Handles GetStartMenuItem.Click
+    Private Sub OnClearMessagesClicked(sender As Object, e As EventArgs) Handles GetStartMenuItem.Click
         TextBox1.Clear()
     End Sub
 
-    Private Sub DeschideSursaToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ListView2.DoubleClick
+    Private Sub OnDriveDoubleClick(sender As Object, e As EventArgs) Handles ListView2.DoubleClick
         GetStatusTextBox.Text = StringTable.LookupString(382280198)
         salt_la_Folder_sau_Fisier(ListView2.SelectedItems(0).Text)
         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382280292) & ListView2.SelectedItems(0).Text, 3)
@@ -219,7 +219,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs) Handles CheckBox1.Click
+    Private Sub OnCheckAllClick(sender As Object, e As EventArgs) Handles CheckBox1.Click
 
         Try
             GetStatusTextBox.Text = StringTable.LookupString(382287287)
@@ -230,7 +230,7 @@ Partial Public Class Form1
                     Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382287588), 3)
                 End If
             End If
-            ' Every row follows the CheckBoxAllCheck state. For an empty list the loop does
+            ' Every row follows the CheckBox1 state. For an empty list the loop does
             ' nothing and no status message is shown.
             For Each Items As ListViewItem In ListView1.Items
                 If CheckBox1.Checked = False Then
@@ -248,7 +248,7 @@ Partial Public Class Form1
         End Try
 
     End Sub
-    Private Sub ListView1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
             Select Case e.KeyValue
                 ' With Ctrl held, e.Control is True, which is -1 with all bits set, so the case
@@ -261,27 +261,27 @@ Partial Public Class Form1
                     Exit Sub
                 Case Keys.F5
                     If SplitButton2.Enabled = True Then
-                        OnPauseClicked(sender, e)
+                        OnStartBackupsClicked(sender, e)
                     End If
                 Case Keys.F12
-                    OnStartBackupClicked(sender, e)
+                    OnStopClicked(sender, e)
                 Case Keys.F2
                     ' F2 cycles through the types the list holds (0 -> 1 -> 2 -> 3 -> 0, or
                     ' 0 -> 1 -> 2 -> 0 once the sync type is removed). Any other index, such as -1
                     ' with nothing selected, is left unchanged.
-                    If GetProfileComboBox.SelectedIndex = 0 Then
-                        GetProfileComboBox.SelectedIndex = 1
-                    ElseIf GetProfileComboBox.SelectedIndex = 1 Then
-                        GetProfileComboBox.SelectedIndex = 2
-                    ElseIf GetProfileComboBox.SelectedIndex = 2 Then
-                        GetProfileComboBox.SelectedIndex = 3 Mod GetProfileComboBox.Items.Count
+                    If BackupTypeComboBox.SelectedIndex = 0 Then
+                        BackupTypeComboBox.SelectedIndex = 1
+                    ElseIf BackupTypeComboBox.SelectedIndex = 1 Then
+                        BackupTypeComboBox.SelectedIndex = 2
+                    ElseIf BackupTypeComboBox.SelectedIndex = 2 Then
+                        BackupTypeComboBox.SelectedIndex = 3 Mod BackupTypeComboBox.Items.Count
 
-                    ElseIf GetProfileComboBox.SelectedIndex = 3 Then
-                        GetProfileComboBox.SelectedIndex = 0
+                    ElseIf BackupTypeComboBox.SelectedIndex = 3 Then
+                        BackupTypeComboBox.SelectedIndex = 0
                     End If
                 Case Keys.Insert
                     If SplitButton1.Enabled = True Then
-                        StartBackup(ActionKind.Folder, String.Empty)
+                        AddBackupEntry(ActionKind.Folder, String.Empty)
                     End If
                 Case Keys.Delete
                     If ToolButton1.Enabled = True Then
@@ -289,10 +289,10 @@ Partial Public Class Form1
                     End If
                 Case Keys.F9
                     If MenuItem29.Enabled = True Then
-                        OnStopClicked(sender, e)
+                        OnRefreshSourceInfoClicked(sender, e)
                     End If
                 Case Keys.F1
-                    OnOpenAppFolderClicked(sender, e)
+                    OnOpenDocumentationClicked(sender, e)
                 Case Else
                     Exit Sub
             End Select
@@ -353,7 +353,7 @@ Partial Public Class Form1
     Private Sub aplicatie_start_ca_aplicatie_formClosing(ByVal sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' And binds tighter than Or, so this whole condition is true whenever
-            ' formClosing_se_declanseaza_programatic is set, whatever the other flags hold.
+            ' _closeRequested is set, whatever the other flags hold.
             ' Otherwise the list is saved only when no backup is active, start-up finished, no
             ' shutdown is in progress, no operation is running and no system update is running.
             ' In both cases the files are written only once the saved list has been loaded.
@@ -384,7 +384,7 @@ Partial Public Class Form1
                 Else
                     ' Reached only for close reasons other than UserClosing, such as a Windows
                     ' shutdown or Task Manager. These closes are not cancelled; the copy thread is
-                    ' aborted instead. thread_copiaza must already have been created when this
+                    ' aborted instead. BackupThread must already have been created when this
                     ' branch runs.
                     BackupThread.Abort()
                 End If
@@ -422,25 +422,25 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles GetProfileComboBox.SelectedIndexChanged
+    Private Sub BackupTypeComboBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles BackupTypeComboBox.SelectedIndexChanged
 
-        Select Case GetProfileComboBox.SelectedIndex
+        Select Case BackupTypeComboBox.SelectedIndex
             Case 0
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286513)
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286513)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
                 MenuItem12.Enabled = True
                 CheckBox2.Enabled = True
             Case 1
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286438)
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286438)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
                 MenuItem12.Enabled = True
                 CheckBox2.Enabled = True
             Case 2
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382286609)
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286609)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
@@ -448,7 +448,7 @@ Partial Public Class Form1
                 CheckBox2.Enabled = True
             ' Profile 3 turns off these menu items and CheckBox2; profiles 0 to 2 turn them on.
             Case 3
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & GetProfileComboBox.SelectedItem.ToString() & StringTable.LookupString(382285041)
+                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382285041)
                 MenuItem15.Enabled = False
                 MenuItem17.Enabled = False
                 MenuItem16.Enabled = False
@@ -458,7 +458,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ListView1VERIFICA_BUTOANELE_INT_SCHIMBARE_LISTVIEW1(sender As Object, e As EventArgs) Handles ListView1.SelectedIndexChanged
+    Private Sub ListView1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListView1.SelectedIndexChanged
 
         ' Without a selection, the item actions are off. MenuItem20 follows only the activity
         ' flags.
@@ -466,51 +466,51 @@ Partial Public Class Form1
             MenuItem18.Enabled = False
             MenuItem30.Enabled = False
             MenuItem33.Enabled = False
-            GetMainMenuItem.Enabled = False
+            BackupSettingsMenuItem.Enabled = False
 
 
-            If _isRunning = True Or _isBackupRunning = True Or service_se_inchide = True Then
+            If _isRunning = True Or _isSimulating = True Or service_se_inchide = True Then
                 MenuItem20.Enabled = False
 
             Else
                 MenuItem20.Enabled = True
             End If
 
-        ElseIf _isRunning = True And _isBackupRunning = False Then
+        ElseIf _isRunning = True And _isSimulating = False Then
             MenuItem20.Enabled = False
             MenuItem18.Enabled = False
-            GetMainMenuItem.Enabled = False
+            BackupSettingsMenuItem.Enabled = False
             MenuItem30.Enabled = True
             MenuItem33.Enabled = False
-        ElseIf _isRunning = False And _isBackupRunning = True Then
+        ElseIf _isRunning = False And _isSimulating = True Then
             MenuItem20.Enabled = False
             MenuItem18.Enabled = False
-            GetMainMenuItem.Enabled = False
+            BackupSettingsMenuItem.Enabled = False
             MenuItem30.Enabled = True
             MenuItem33.Enabled = False
-        ElseIf _isRunning = False And _isBackupRunning = False Then
+        ElseIf _isRunning = False And _isSimulating = False Then
             If service_se_inchide = True Then
                 MenuItem18.Enabled = False
                 MenuItem33.Enabled = False
-                GetMainMenuItem.Enabled = False
+                BackupSettingsMenuItem.Enabled = False
                 MenuItem20.Enabled = False
                 MenuItem30.Enabled = True
                 MenuItem33.Enabled = True
             Else
                 MenuItem18.Enabled = True
                 MenuItem20.Enabled = False
-                GetMainMenuItem.Enabled = True
+                BackupSettingsMenuItem.Enabled = True
                 MenuItem30.Enabled = True
                 MenuItem33.Enabled = True
             End If
         End If
     End Sub
 
-    Private Sub Timer_interval_de_timp_pornire_backup_trece_Tick(sender As Object, e As EventArgs) Handles GetUpdateTimer.Tick
+    Private Sub Timer_interval_de_timp_pornire_backup_trece_Tick(sender As Object, e As EventArgs) Handles ElapsedTimer.Tick
 
         Dim data_timp_noua As New DataTimp
 
-        If _isRunning = True Or _isBackupRunning = True Then
+        If _isRunning = True Or _isSimulating = True Then
             ' Elapsed time from the backup start to now. Hours, minutes and seconds are each
             ' passed through CInt and the same format string. The timer stops itself once no
             ' backup is active.
@@ -518,25 +518,25 @@ Partial Public Class Form1
             GetStatusLabel.Text = CInt(info_interval.Hours).ToString(StringTable.LookupString(382285293)) &
             StringTable.LookupString(382285300) & CInt(info_interval.minute).ToString(StringTable.LookupString(382285293)) & StringTable.LookupString(382285300) & CInt(info_interval.secunde).ToString(StringTable.LookupString(382285293))
         Else
-            GetUpdateTimer.Stop()
+            ElapsedTimer.Stop()
         End If
 
     End Sub
-    Private Sub DPornesteBackup()
-        Me.Invoke(New UiActionHandler(AddressOf PorneBackups))
+    Private Sub InvokeStartElapsedTimer()
+        Me.Invoke(New UiActionHandler(AddressOf StartElapsedTimer))
     End Sub
-    Private Sub PorneBackups()
+    Private Sub StartElapsedTimer()
         ' Start time of the duration timer; the countdown measures from its own start time.
         data_ora_pornire_backup = Now()
         GetStatusLabel.Text = StringTable.LookupString(382275718)
         GetStatusLabel.Image = ImageList1.Images(14)
-        GetUpdateTimer.Start()
+        ElapsedTimer.Start()
 
     End Sub
-    Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs) Handles GetBackupTimer.Tick
+    Private Sub PornesteTimerCountdown_Tick(sender As Object, e As EventArgs) Handles CountdownTimer.Tick
         If verificare_actualizari_indreptata_de_utiliz = False Then
             ' The countdown text is shown only when the check was not started by the user. It
-            ' counts seconds since data_ora_pornire_countdown, which actualizarea_programata sets
+            ' counts seconds since data_ora_pornire_countdown, which StartCountdown sets
             ' just before starting the timer.
             StatusLabel1.Text = StringTable.LookupString(382285308) & _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_countdown, Now) & StringTable.LookupString(382285095)
         End If
@@ -544,30 +544,30 @@ Partial Public Class Form1
         ' 10:00:00, a tick at 10:00:29 gives 30 - 29 = 1 and stops the timer. A check started by
         ' the user stops it on the first tick.
         If _autoStartDelaySeconds - DateDiff(DateInterval.Second, data_ora_pornire_countdown, Now) <= 1 Or verificare_actualizari_indreptata_de_utiliz = True Then
-            GetBackupTimer.Stop()
+            CountdownTimer.Stop()
         End If
 
     End Sub
 
-    Private Sub start_verificare_actualizari_de_utilizator()
-        Me.Invoke(New UiActionHandler(AddressOf actualizarea_programata))
+    Private Sub InvokeStartCountdown()
+        Me.Invoke(New UiActionHandler(AddressOf StartCountdown))
     End Sub
-    Private Sub actualizarea_programata()
+    Private Sub StartCountdown()
         data_ora_pornire_countdown = Now
-        GetBackupTimer.Start()
+        CountdownTimer.Start()
     End Sub
 
     Private Sub MeniuStatus_Opening(sender As Object, e As EventArgs) Handles MenuItem10.DropDownOpening
-        ' The menu item is usable only while the status thread runs; CheckActualizaManual_Click
+        ' The menu item is usable only while the status thread runs; OnStopSourceInfoClicked
         ' needs that thread to abort it.
         If _isCalculatingInfo = True Then
-            GetProfileMenuItem.Enabled = True
+            StopSourceInfoMenuItem.Enabled = True
         Else
-            GetProfileMenuItem.Enabled = False
+            StopSourceInfoMenuItem.Enabled = False
         End If
     End Sub
 
-    Private Sub CheckActualizaManual_Click(sender As Object, e As EventArgs) Handles GetProfileMenuItem.Click
+    Private Sub OnStopSourceInfoClicked(sender As Object, e As EventArgs) Handles StopSourceInfoMenuItem.Click
         If _isCalculatingInfo = True Then
 
             ' After aborting the status thread, rows whose third column still holds the

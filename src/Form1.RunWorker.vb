@@ -396,7 +396,7 @@ Partial Public Class Form1
                 Invoke(New UiActionHandler(AddressOf ExitApplication))
             Else
                 Invoke(New UiActionHandler(AddressOf controale_activare_dezactivare))
-                StartLoadingThread()
+                StartDriveListRefresh()
             End If
         End If
     End Sub
@@ -456,12 +456,12 @@ Partial Public Class Form1
             _statusText = StringTable.LookupString(382292007)
         Finally
             ' The send result stays on the status bar for a moment, then the final text replaces
-            ' it. _hasPendingWork is cleared whatever the outcome.
+            ' it. _isSendingReport is cleared whatever the outcome.
             Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), _statusText, 3)
             Delay(3)
             _statusText = "Am terminat tot!"
             Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), _statusText, 3)
-            _hasPendingWork = False
+            _isSendingReport = False
             If mesaj IsNot Nothing Then mesaj.Dispose()
             If client_smtp IsNot Nothing Then client_smtp.Dispose()
         End Try
@@ -525,7 +525,7 @@ Partial Public Class Form1
                     ' The cutoff is inclusive. With zile_stergere = 7, a folder dated seven days
                     ' before today is deleted and one dated six days before is kept. With 0, every
                     ' folder dated today or earlier goes.
-                    If data_director <= Today.AddDays(CDbl(-zile_stergere)) AndAlso New DirectoryInfo(director).Exists Then
+                    If data_director <= Today.AddDays(-zile_stergere) AndAlso New DirectoryInfo(director).Exists Then
                         directoare_de_sters.Add(director)
                     End If
                 End If

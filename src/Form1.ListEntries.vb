@@ -4,7 +4,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     'metoda de adaugare backup in lista
-    Private Sub StartBackup(ByVal tip_backup As ActionKind, ByVal path_interior_tipul_Folder As String)
+    Private Sub AddBackupEntry(ByVal tip_backup As ActionKind, ByVal path_interior_tipul_Folder As String)
         Dim nr_inregistrari_inainte As Integer = Me.ListView1.Items.Count
         Try
 
@@ -24,8 +24,8 @@ Partial Public Class Form1
             param_bkp.parametrii_sincronizare.optiune_foloseste_vss = setari_backup_general.foloseste_VSS
 
             ' Set True here and cleared only when ValidateBackupPath passes every check, so the
-            ' "Not _isLoaded" tests at 248, 260 and 303 mean "validation passed".
-            Me._isLoaded = True
+            ' "Not _entryRejected" tests below mean "validation passed".
+            Me._entryRejected = True
             backup_nou = New Backup
 
             Me._backgroundThread = New Thread(AddressOf Me.CalculateSourceInfo)
@@ -36,9 +36,9 @@ Partial Public Class Form1
                 Me._folderDialog.ShowNewFolderButton = False
 
                 If tip_backup = ActionKind.FTP Then
-                    Me._folderDialog.Description = StringTable.LookupString(382291447) & Me.GetProfileComboBox().SelectedItem.ToString.ToUpper
+                    Me._folderDialog.Description = StringTable.LookupString(382291447) & Me.BackupTypeComboBox.SelectedItem.ToString.ToUpper
                 Else
-                    Me._folderDialog.Description = StringTable.LookupString(382291302) & Me.GetProfileComboBox().SelectedItem.ToString.ToUpper
+                    Me._folderDialog.Description = StringTable.LookupString(382291302) & Me.BackupTypeComboBox.SelectedItem.ToString.ToUpper
                 End If
 
                 If Me._folderDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -51,7 +51,7 @@ Partial Public Class Form1
 
             If tip_backup = ActionKind.Fisier Then
                 Me._fileDialog = New OpenFileDialog
-                Me._fileDialog.Title = StringTable.LookupString(382291691) & Me.GetProfileComboBox().SelectedItem.ToString.ToUpper
+                Me._fileDialog.Title = StringTable.LookupString(382291691) & Me.BackupTypeComboBox.SelectedItem.ToString.ToUpper
 
                 If Me._fileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                     backup_nou = New Backup(New FileInfo(Me._fileDialog.FileName), setari_backup_general)
@@ -73,8 +73,8 @@ Partial Public Class Form1
             End If
 
             ' The combo index 0..3 maps to Copiere, Zip, FTP, Sincronizare and also picks the list
-            ' group, so lstBackupuri needs at least four groups in this order.
-            Select Case Me.GetProfileComboBox().SelectedIndex
+            ' group, so ListView1 needs at least four groups in this order.
+            Select Case Me.BackupTypeComboBox.SelectedIndex
                 Case 0
                     backup_nou.SetBackupType(Backup.BackupType.Copiere)
                     backup_nou.SetStatus(Backup.tip_status.Neefectuat)
@@ -91,7 +91,7 @@ Partial Public Class Form1
 
             If backup_nou.IsDirectory() Then
 
-                Me.ListView1.Items.Add(backup_nou.SourceDirectory().FullName).Group = Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex)
+                Me.ListView1.Items.Add(backup_nou.SourceDirectory().FullName).Group = Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex)
 
                 Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382291857), 3)
                 If _logSink IsNot Nothing Then
@@ -99,7 +99,7 @@ Partial Public Class Form1
                 End If
 
             Else
-                Me.ListView1.Items.Add(backup_nou.SourceFile().FullName).Group = Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex)
+                Me.ListView1.Items.Add(backup_nou.SourceFile().FullName).Group = Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex)
                 Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382291935), 3)
                 If _logSink IsNot Nothing Then
                     _logSink.Invoke(StringTable.LookupString(382291965) & backup_nou.SourceFile().FullName & StringTable.LookupString(382281192) & Me._timeStamper.LongTime() & StringTable.LookupString(382282868))
@@ -111,7 +111,7 @@ Partial Public Class Form1
             ' The new item is always the last one in Items; Tag holds the Backup that
             ' UpdateRetention and other code read back.
             Me.ListView1.Items(Me.ListView1.Items.Count - 1).Tag = backup_nou
-            backup_nou.SetGroupIndex(Me.GetProfileComboBox().SelectedIndex)
+            backup_nou.SetGroupIndex(Me.BackupTypeComboBox.SelectedIndex)
 
             backup_nou.SetCurrentItem(Me.ListView1.Items.Count - 1)
             ' The loop runs Columns.Count + 1 times. For example, 5 columns add 6 empty subitems,
@@ -148,7 +148,7 @@ Partial Public Class Form1
 
             ' Sync (index 3) always asks for a destination. Other types ask only when CheckBox2 is
             ' unchecked or this is the first list item; otherwise they inherit the destination.
-            If Me.GetProfileComboBox().SelectedIndex <> 3 Then
+            If Me.BackupTypeComboBox.SelectedIndex <> 3 Then
                 If Not Me.CheckBox2.Checked Or Me.ListView1.Items.Count = 1 Then
 
                     If Me.CheckBox2.Checked Then
@@ -179,8 +179,8 @@ Partial Public Class Form1
                 Else
                     ' Inherits the destination of the item just before the new one in the same
                     ' group, which is Items.Count - 2 of that group.
-                    If Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items.Count > 1 Then
-                        backup_nou.DestinationDirectory(New DirectoryInfo(Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items(Me.ListView1.Groups(Me.GetProfileComboBox().SelectedIndex).Items.Count - 2).SubItems(1).Text))
+                    If Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex).Items.Count > 1 Then
+                        backup_nou.DestinationDirectory(New DirectoryInfo(Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex).Items(Me.ListView1.Groups(Me.BackupTypeComboBox.SelectedIndex).Items.Count - 2).SubItems(1).Text))
 
                     Else
                         ' The group holds only the new item, so the destination comes from the
@@ -252,14 +252,14 @@ Partial Public Class Form1
             If backup_nou.IsDirectory() Then
                 ' On failure, ValidateBackupPath removes the last list item, which relies on the
                 ' new item still being last.
-                Me.ValidateBackupPath(backup_nou.SourceDirectory().FullName, backup_nou.DestinationDirectory().FullName, Me.GetProfileComboBox().SelectedIndex)
+                Me.ValidateBackupPath(backup_nou.SourceDirectory().FullName, backup_nou.DestinationDirectory().FullName, Me.BackupTypeComboBox.SelectedIndex)
             Else
-                Me.ValidateBackupPath(backup_nou.SourceFile().FullName, backup_nou.DestinationDirectory().FullName, Me.GetProfileComboBox().SelectedIndex)
+                Me.ValidateBackupPath(backup_nou.SourceFile().FullName, backup_nou.DestinationDirectory().FullName, Me.BackupTypeComboBox.SelectedIndex)
             End If
 
             ' Offers FTP settings only after validation passes and when both server and user are
             ' empty.
-            If Not Me._isLoaded AndAlso (backup_nou.GetBackupType() = Backup.BackupType.FTP And backup_nou.param_backup.parametrii_ftp.server_ftp = String.Empty And backup_nou.param_backup.parametrii_ftp.utilizator = String.Empty) Then
+            If Not Me._entryRejected AndAlso (backup_nou.GetBackupType() = Backup.BackupType.FTP And backup_nou.param_backup.parametrii_ftp.server_ftp = String.Empty And backup_nou.param_backup.parametrii_ftp.utilizator = String.Empty) Then
                 If MessageBox.Show(StringTable.LookupString(382290027), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     Me.vine_de_pe_adaugare_in_lista = True
                     Me.setari_backup(backup_nou)
@@ -273,11 +273,11 @@ Partial Public Class Form1
 
             ' After a valid FTP add, the method calls itself to ask for another folder. The chain
             ' stops when a dialog is cancelled or validation fails, since those paths exit early
-            ' or leave _isLoaded True.
-            If tip_backup = ActionKind.FTP And Not Me._isLoaded Then
-                Me.StartBackup(ActionKind.FTP, String.Empty)
+            ' or leave _entryRejected True.
+            If tip_backup = ActionKind.FTP And Not Me._entryRejected Then
+                Me.AddBackupEntry(ActionKind.FTP, String.Empty)
                 ' This call's own entry passed validation, whatever the next call left.
-                Me._isLoaded = False
+                Me._entryRejected = False
             End If
 
             If Me.ListView1.Items.Count = 1 Then
@@ -285,14 +285,14 @@ Partial Public Class Form1
             End If
 
             Me.controale_activare_dezactivare()
-            Me.StartLoadingThread()
+            Me.StartDriveListRefresh()
 
             If backup_nou Is Nothing Then
                 Exit Sub
             End If
 
 
-            If Me.GetProfileComboBox().SelectedIndex = 3 Then
+            If Me.BackupTypeComboBox.SelectedIndex = 3 Then
 
                 ' For sync, the parameters are replaced only after retention and validation used
                 ' the old ones. The new set carries fresh source and destination GUIDs plus the
@@ -326,7 +326,7 @@ Partial Public Class Form1
             backup_nou = Nothing
 
             ' A rejected entry has already been removed, so only validated additions are saved.
-            If Not Me._isLoaded Then
+            If Not Me._entryRejected Then
                 Me.salveaza_lista_si_parametrii()
             End If
 
@@ -363,7 +363,7 @@ Partial Public Class Form1
 
             If lsty.SubItems(1).Text.Trim = path_folder_backup.Trim And Not o_bkp.GetBackupType() = Backup.BackupType.Sincronizare Then
                 If sterge_auto Then
-                    lsty.SubItems(5).Text = CDec(nr_zile_stergere).ToString & StringTable.LookupString(382291363)
+                    lsty.SubItems(5).Text = nr_zile_stergere.ToString & StringTable.LookupString(382291363)
                     o_bkp.param_backup.zile_stergere = nr_zile_stergere
                     o_bkp.param_backup.sterge_automat = True
                 Else
@@ -383,7 +383,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Checks run in order and stop at the first failure. That failure removes the last list item
-    ''' and leaves _isLoaded True; only passing every check clears it.
+    ''' and leaves _entryRejected True; only passing every check clears it.
     ''' </summary>
     Private Sub ValidateBackupPath(ByVal item_path As String, ByVal path_folder_backup As String, ByVal index_comboTipBkp As Integer)
         If Me.ListView1.Items.Count <> 0 Then
@@ -490,7 +490,7 @@ Partial Public Class Form1
         End If
 
 
-        Me._isLoaded = False
+        Me._entryRejected = False
 
     End Sub
 
@@ -529,11 +529,8 @@ Partial Public Class Form1
     Public Sub salt_la_Folder_sau_Fisier(ByVal dir As String)
         Dim pi As New ProcessStartInfo(StringTable.LookupString(382288567))
 
-        Dim aux As String
-        aux = dir
-
         ' dir is passed as the whole argument string, without added quotes.
-        pi.Arguments = aux
+        pi.Arguments = dir
         Process.Start(pi)
     End Sub
 
@@ -555,7 +552,7 @@ Partial Public Class Form1
         Dim aduc_arrow_mouse As Thread
 
         If Me._isAutoStarting Then
-            aduc_arrow_mouse = New Thread(AddressOf Me.start_verificare_actualizari_de_utilizator)
+            aduc_arrow_mouse = New Thread(AddressOf Me.InvokeStartCountdown)
             aduc_arrow_mouse.IsBackground = True
             aduc_arrow_mouse.Start()
         End If

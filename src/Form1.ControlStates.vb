@@ -24,9 +24,9 @@ Partial Public Class Form1
                 ToolButton1.Enabled = False
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
-                GetStartButton.Enabled = False
-                GetExitMenuItem.Enabled = False
-                GetProfileComboBox.Enabled = True
+                StopButton.Enabled = False
+                SchedulerMenuItem.Enabled = False
+                BackupTypeComboBox.Enabled = True
                 Label1.Enabled = True
                 MenuItem29.Enabled = False
 
@@ -39,10 +39,10 @@ Partial Public Class Form1
                 StatusLabel6.Visible = False
                 StatusLabel3.Visible = False
 
-            ElseIf ListView1.Items.Count <> 0 And (_isBackupRunning = True Or _isRunning = True) Then
+            ElseIf ListView1.Items.Count <> 0 And (_isSimulating = True Or _isRunning = True) Then
 
                 ' Jobs exist and a job is running, so everything that edits or starts jobs is
-                ' locked. GetStartButton stays enabled.
+                ' locked. StopButton stays enabled.
                 SplitButton2.Enabled = False
                 MenuItem7.Enabled = False
                 SplitButton1.Enabled = False
@@ -53,9 +53,9 @@ Partial Public Class Form1
                 ToolButton1.Enabled = False
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
-                GetStartButton.Enabled = True
-                GetExitMenuItem.Enabled = False
-                GetProfileComboBox.Enabled = False
+                StopButton.Enabled = True
+                SchedulerMenuItem.Enabled = False
+                BackupTypeComboBox.Enabled = False
                 Label1.Enabled = False
                 MenuItem29.Enabled = False
 
@@ -63,9 +63,9 @@ Partial Public Class Form1
                 StatusLabel5.Visible = True
                 ProgressBar1.Visible = True
 
-                ' When _isBackupRunning is set, no percentage is shown and the bar runs as a
+                ' When _isSimulating is set, no percentage is shown and the bar runs as a
                 ' marquee. Otherwise the bar uses blocks and the percent label is shown.
-                If _isBackupRunning = True Then
+                If _isSimulating = True Then
                     StatusLabel4.Visible = False
                     ProgressBar1.Style = ProgressBarStyle.Marquee
                     StatusLabel5.Image = ImageList1.Images.Item(12)
@@ -80,7 +80,7 @@ Partial Public Class Form1
                 StatusLabel6.Visible = True
                 StatusLabel3.Visible = True
 
-            ElseIf ListView1.Items.Count <> 0 And (_isBackupRunning = False Or _isRunning = False) Then
+            ElseIf ListView1.Items.Count <> 0 And (_isSimulating = False Or _isRunning = False) Then
 
                 ' Reached only when neither flag is set.
                 If _backupFinished = True Then
@@ -95,8 +95,8 @@ Partial Public Class Form1
                     ToolButton1.Enabled = True
                     MenuItem13.Enabled = True
                     MenuItem14.Enabled = True
-                    GetStartButton.Enabled = False
-                    GetExitMenuItem.Enabled = True
+                    StopButton.Enabled = False
+                    SchedulerMenuItem.Enabled = True
                     MenuItem29.Enabled = True
 
                     ' Value is reset before the bar is hidden, so the next run starts from zero.
@@ -114,7 +114,7 @@ Partial Public Class Form1
                     StatusLabel6.Visible = False
                     StatusLabel3.Visible = False
 
-                    GetProfileComboBox.Enabled = True
+                    BackupTypeComboBox.Enabled = True
                     Label1.Enabled = True
                 Else
 
@@ -128,8 +128,8 @@ Partial Public Class Form1
                     ToolButton1.Enabled = False
                     MenuItem13.Enabled = False
                     MenuItem14.Enabled = False
-                    GetStartButton.Enabled = False
-                    GetExitMenuItem.Enabled = True
+                    StopButton.Enabled = False
+                    SchedulerMenuItem.Enabled = True
                     MenuItem29.Enabled = False
 
                     ProgressBar1.Style = ProgressBarStyle.Marquee
@@ -143,7 +143,7 @@ Partial Public Class Form1
                     StatusLabel6.Visible = True
                     StatusLabel3.Visible = True
 
-                    GetProfileComboBox.Enabled = True
+                    BackupTypeComboBox.Enabled = True
                     Label1.Enabled = True
                 End If
 
@@ -158,10 +158,10 @@ Partial Public Class Form1
                 ToolButton1.Enabled = False
                 MenuItem13.Enabled = False
                 MenuItem14.Enabled = False
-                GetStartButton.Enabled = True
-                GetExitMenuItem.Enabled = False
+                StopButton.Enabled = True
+                SchedulerMenuItem.Enabled = False
                 MenuItem29.Enabled = True
-                GetProfileComboBox.Enabled = False
+                BackupTypeComboBox.Enabled = False
                 Label1.Enabled = False
 
             End If
@@ -184,20 +184,20 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Does nothing unless _isRunning is set and _isBackupRunning is not. backup_curent must be a
+    ''' Does nothing unless _isRunning is set and _isSimulating is not. backup_curent must be a
     ''' Backup; any other type throws inside the Try and ends in the error box.
     ''' </summary>
     Public Sub activare_dezactivare_optiuni_controale_la_nivel_De_Backup(ByVal backup_curent As Object)
 
         Try
-            If _isRunning And Not _isBackupRunning Then
+            If _isRunning And Not _isSimulating Then
                 Dim backup_selectat As Backup = CType(backup_curent, Backup)
 
                 ' True for every type other than Copiere, and for Copiere in any mode except
                 ' Windows. Only Copiere in Windows mode falls to the Else branch, which hides
-                ' progress and disables GetStartButton.
+                ' progress and disables StopButton.
                 If backup_selectat.GetBackupType <> Backup.BackupType.Copiere Or (backup_selectat.param_backup.parametrii_copiere.tip_copiere <> Copiere.parametrii.TransferMode.Windows And backup_selectat.GetBackupType = Backup.BackupType.Copiere) Then
-                    GetStartButton.Enabled = True
+                    StopButton.Enabled = True
                     ProgressBar1.Value = 0
                     StatusLabel4.Text = StringTable.LookupString(382288443)
 
@@ -232,7 +232,7 @@ Partial Public Class Form1
                 Else
                     If backup_selectat.GetBackupType = Backup.BackupType.Copiere And backup_selectat.param_backup.parametrii_copiere.tip_copiere = Copiere.parametrii.TransferMode.Windows Then
 
-                        GetStartButton.Enabled = False
+                        StopButton.Enabled = False
                         ProgressBar1.Value = 0
 
                         ProgressBar1.Visible = False
