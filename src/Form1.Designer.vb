@@ -29,11 +29,11 @@ Partial Class Form1
         Me.MenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
         Me.SchedulerMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GetHelpMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MapNetworkDriveMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GetAboutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.GetLogMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RegisterMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ComputerCodeMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetOptionsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetMenuSeparator = New System.Windows.Forms.ToolStripSeparator()
         Me.MenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
@@ -100,11 +100,11 @@ Partial Class Form1
         Me.GetColumnDateHeader = New System.Windows.Forms.ColumnHeader()
         Me.GetColumnStatusHeader = New System.Windows.Forms.ColumnHeader()
         Me.GetListContextMenu = New System.Windows.Forms.ContextMenuStrip(Me._components)
-        Me.GetOpenMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RefreshDrivesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetIconImageList = New System.Windows.Forms.ImageList(Me._components)
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.GetTrayContextMenu = New System.Windows.Forms.ContextMenuStrip(Me._components)
-        Me.GetStartMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ClearMessagesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ElapsedTimer = New System.Windows.Forms.Timer(Me._components)
         Me.CountdownTimer = New System.Windows.Forms.Timer(Me._components)
         Me.GetMainTabControl = New System.Windows.Forms.TabControl()
@@ -259,7 +259,7 @@ Partial Class Form1
         '
         'MenuItem5
         '
-        Me.MenuItem5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem6, Me.SchedulerMenuItem, Me.GetHelpMenuItem})
+        Me.MenuItem5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem6, Me.SchedulerMenuItem, Me.MapNetworkDriveMenuItem})
         Me.MenuItem5.Name = StringTable.LookupString(382272921)
         Me.MenuItem5.Size = New System.Drawing.Size(53, 20)
         Me.MenuItem5.Text = StringTable.LookupString(382272959)
@@ -280,18 +280,18 @@ Partial Class Form1
         Me.SchedulerMenuItem.Text = StringTable.LookupString(382273237)
         Me.SchedulerMenuItem.ToolTipText = StringTable.LookupString(382273255)
         '
-        'GetHelpMenuItem
+        'MapNetworkDriveMenuItem
         '
-        Me.GetHelpMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382273108)), System.Drawing.Image)
-        Me.GetHelpMenuItem.Name = StringTable.LookupString(382273415)
-        Me.GetHelpMenuItem.Size = New System.Drawing.Size(183, 22)
-        Me.GetHelpMenuItem.Text = StringTable.LookupString(382273448)
-        Me.GetHelpMenuItem.ToolTipText = StringTable.LookupString(382273484)
+        Me.MapNetworkDriveMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382273108)), System.Drawing.Image)
+        Me.MapNetworkDriveMenuItem.Name = StringTable.LookupString(382273415)
+        Me.MapNetworkDriveMenuItem.Size = New System.Drawing.Size(183, 22)
+        Me.MapNetworkDriveMenuItem.Text = StringTable.LookupString(382273448)
+        Me.MapNetworkDriveMenuItem.ToolTipText = StringTable.LookupString(382273484)
         '
         'MenuItem1
         '
         Me.MenuItem1.BackColor = System.Drawing.SystemColors.ControlLight
-        Me.MenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem2, Me.GetAboutMenuItem, Me.GetLogMenuItem, Me.GetOptionsMenuItem, Me.GetMenuSeparator, Me.MenuItem3})
+        Me.MenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItem2, Me.RegisterMenuItem, Me.ComputerCodeMenuItem, Me.GetOptionsMenuItem, Me.GetMenuSeparator, Me.MenuItem3})
         Me.MenuItem1.Name = StringTable.LookupString(382273297)
         Me.MenuItem1.Size = New System.Drawing.Size(49, 20)
         Me.MenuItem1.Text = StringTable.LookupString(382273333)
@@ -304,20 +304,20 @@ Partial Class Form1
         Me.MenuItem2.Size = New System.Drawing.Size(184, 22)
         Me.MenuItem2.Text = StringTable.LookupString(382271625)
         '
-        'GetAboutMenuItem
+        'RegisterMenuItem
         '
-        Me.GetAboutMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382271654)), System.Drawing.Image)
-        Me.GetAboutMenuItem.Name = StringTable.LookupString(382271691)
-        Me.GetAboutMenuItem.Size = New System.Drawing.Size(184, 22)
-        Me.GetAboutMenuItem.Text = StringTable.LookupString(382271734)
-        Me.GetAboutMenuItem.Visible = False
+        Me.RegisterMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382271654)), System.Drawing.Image)
+        Me.RegisterMenuItem.Name = StringTable.LookupString(382271691)
+        Me.RegisterMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.RegisterMenuItem.Text = StringTable.LookupString(382271734)
+        Me.RegisterMenuItem.Visible = False
         '
-        'GetLogMenuItem
+        'ComputerCodeMenuItem
         '
-        Me.GetLogMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382271502)), System.Drawing.Image)
-        Me.GetLogMenuItem.Name = StringTable.LookupString(382271548)
-        Me.GetLogMenuItem.Size = New System.Drawing.Size(184, 22)
-        Me.GetLogMenuItem.Text = StringTable.LookupString(382271588)
+        Me.ComputerCodeMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382271502)), System.Drawing.Image)
+        Me.ComputerCodeMenuItem.Name = StringTable.LookupString(382271548)
+        Me.ComputerCodeMenuItem.Size = New System.Drawing.Size(184, 22)
+        Me.ComputerCodeMenuItem.Text = StringTable.LookupString(382271588)
         '
         'GetOptionsMenuItem
         '
@@ -858,16 +858,16 @@ Partial Class Form1
         '
         'GetListContextMenu
         '
-        Me.GetListContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetOpenMenuItem})
+        Me.GetListContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RefreshDrivesMenuItem})
         Me.GetListContextMenu.Name = StringTable.LookupString(382276013)
         Me.GetListContextMenu.Size = New System.Drawing.Size(165, 26)
         '
-        'GetOpenMenuItem
+        'RefreshDrivesMenuItem
         '
-        Me.GetOpenMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382276037)), System.Drawing.Image)
-        Me.GetOpenMenuItem.Name = StringTable.LookupString(382276058)
-        Me.GetOpenMenuItem.Size = New System.Drawing.Size(164, 22)
-        Me.GetOpenMenuItem.Text = StringTable.LookupString(382274243)
+        Me.RefreshDrivesMenuItem.Image = CType(resources.GetObject(StringTable.LookupString(382276037)), System.Drawing.Image)
+        Me.RefreshDrivesMenuItem.Name = StringTable.LookupString(382276058)
+        Me.RefreshDrivesMenuItem.Size = New System.Drawing.Size(164, 22)
+        Me.RefreshDrivesMenuItem.Text = StringTable.LookupString(382274243)
         '
         'GetIconImageList
         '
@@ -898,15 +898,15 @@ Partial Class Form1
         '
         'GetTrayContextMenu
         '
-        Me.GetTrayContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetStartMenuItem})
+        Me.GetTrayContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ClearMessagesMenuItem})
         Me.GetTrayContextMenu.Name = StringTable.LookupString(382276235)
         Me.GetTrayContextMenu.Size = New System.Drawing.Size(108, 26)
         '
-        'GetStartMenuItem
+        'ClearMessagesMenuItem
         '
-        Me.GetStartMenuItem.Name = StringTable.LookupString(382276259)
-        Me.GetStartMenuItem.Size = New System.Drawing.Size(107, 22)
-        Me.GetStartMenuItem.Text = StringTable.LookupString(382273951)
+        Me.ClearMessagesMenuItem.Name = StringTable.LookupString(382276259)
+        Me.ClearMessagesMenuItem.Size = New System.Drawing.Size(107, 22)
+        Me.ClearMessagesMenuItem.Text = StringTable.LookupString(382273951)
         '
         'ElapsedTimer
         '

@@ -190,11 +190,11 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub OnRefreshDrivesClicked(sender As Object, e As EventArgs) Handles GetOpenMenuItem.Click
+    Private Sub OnRefreshDrivesClicked(sender As Object, e As EventArgs) Handles RefreshDrivesMenuItem.Click
         StartDriveListRefresh()
         GetStatusTextBox.Text = StringTable.LookupString(382280358)
     End Sub
-    Private Sub OnClearMessagesClicked(sender As Object, e As EventArgs) Handles GetStartMenuItem.Click
+    Private Sub OnClearMessagesClicked(sender As Object, e As EventArgs) Handles ClearMessagesMenuItem.Click
         TextBox1.Clear()
     End Sub
 

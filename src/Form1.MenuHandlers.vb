@@ -103,11 +103,11 @@ Partial Public Class Form1
         My.Forms.info_sistem_form.ShowDialog()
     End Sub
 
-    Private Sub OnRegisterClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetAboutMenuItem.Click
+    Private Sub OnRegisterClicked(ByVal sender As Object, ByVal e As EventArgs) Handles RegisterMenuItem.Click
         My.Forms.Inregistreaza_Form.ShowDialog()
     End Sub
 
-    Private Sub OnComputerCodeClicked(ByVal sender As Object, ByVal e As EventArgs) Handles GetLogMenuItem.Click
+    Private Sub OnComputerCodeClicked(ByVal sender As Object, ByVal e As EventArgs) Handles ComputerCodeMenuItem.Click
         My.Forms.Cod_calculator_Form.ShowDialog()
     End Sub
 

@@ -453,7 +453,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OpenMapUnitDialog(ByVal sender As Object, ByVal e As EventArgs) Handles GetHelpMenuItem.Click
+    Private Sub OpenMapUnitDialog(ByVal sender As Object, ByVal e As EventArgs) Handles MapNetworkDriveMenuItem.Click
         Dim asociere_unitati_Form As mapeaza_unitate_Form
 
         asociere_unitati_Form = New mapeaza_unitate_Form()

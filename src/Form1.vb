@@ -112,10 +112,10 @@ Partial Public Class Form1
     Friend WithEvents GetColumnStatusHeader As System.Windows.Forms.ColumnHeader
     Friend WithEvents GetIconImageList As System.Windows.Forms.ImageList
     Friend WithEvents GetListContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents GetOpenMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RefreshDrivesMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuItem28 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetTrayContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents GetStartMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClearMessagesMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetStatusLabel As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
     ''' A Windows Forms Timer raises Tick on the UI thread, so its handler can update the status
@@ -136,12 +136,12 @@ Partial Public Class Form1
     Friend WithEvents GetMainTabControl As System.Windows.Forms.TabControl
     Friend WithEvents SetSettingsTabPage As System.Windows.Forms.TabPage
     Friend WithEvents GetContentPanel As System.Windows.Forms.Panel
-    Friend WithEvents GetAboutMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegisterMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetVersionLabel As System.Windows.Forms.ToolStripLabel
     Friend WithEvents SchedulerMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetInfoLabel As System.Windows.Forms.Label
-    Friend WithEvents GetHelpMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GetLogMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MapNetworkDriveMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ComputerCodeMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetHintLabel As System.Windows.Forms.Label
     Friend WithEvents GetOptionsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetMenuSeparator As System.Windows.Forms.ToolStripSeparator

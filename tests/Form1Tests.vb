@@ -750,7 +750,7 @@ Public Class Form1Tests
         Dim unitati As ListView = Ctl(Of ListView)(f, "ListView2")
         Assert.True(PumpUntil(Function() unitati.Items.Count > 0, 10000))
         unitati.Items.Clear()
-        Item(f, "GetOpenMenuItem").PerformClick()
+        Item(f, "RefreshDrivesMenuItem").PerformClick()
         Assert.True(PumpUntil(Function() unitati.Items.Count > 0, 10000))
         Assert.Contains(unitati.Items.Cast(Of ListViewItem), Function(i) i.Text = "/")
     End Sub
@@ -863,7 +863,7 @@ Public Class Form1Tests
         PumpUntil(Function() unitati.Items.Count > 0, 10000)
         unitati.Items.Clear()
         Using a As New DialogAnswerer(DialogResult.Cancel)
-            Item(f, "GetHelpMenuItem").PerformClick()
+            Item(f, "MapNetworkDriveMenuItem").PerformClick()
             Assert.Contains(a.Seen, Function(w) TypeOf w Is mapeaza_unitate_Form)
         End Using
         Assert.True(PumpUntil(Function() unitati.Items.Count > 0, 10000))
@@ -908,7 +908,7 @@ Public Class Form1Tests
                 If TypeOf w Is Cod_calculator_Form Then cod = w.Controls.Find("cod_unic_calculator_TextBox", True).First().Text
                 Return False
             End Function)
-            Item(f, "GetLogMenuItem").PerformClick()
+            Item(f, "ComputerCodeMenuItem").PerformClick()
             Assert.Contains(a.Seen, Function(w) TypeOf w Is Cod_calculator_Form)
         End Using
         Assert.Equal(f.inter, cod)
