@@ -153,10 +153,10 @@ Partial Class Setari_Form
         Me.Label22 = New System.Windows.Forms.Label
         Me.TextBox02 = New System.Windows.Forms.TextBox
         Me.SyncTabPage = New System.Windows.Forms.TabPage
-        Me.FtpOptionsGroupBox = New System.Windows.Forms.GroupBox
+        Me.SyncMarginGroupBox = New System.Windows.Forms.GroupBox
         Me.SyncMarginTextBox = New System.Windows.Forms.TextBox
-        Me.FtpIdentityLabel = New System.Windows.Forms.Label
-        Me.MailLabel = New System.Windows.Forms.Label
+        Me.SyncMarginUnitLabel = New System.Windows.Forms.Label
+        Me.SyncMarginLabel = New System.Windows.Forms.Label
         Me.SyncExcludeGroupBox = New System.Windows.Forms.GroupBox
         Me.SyncExcludeReadOnlyCheckBox = New System.Windows.Forms.CheckBox
         Me.SyncExcludeSystemCheckBox = New System.Windows.Forms.CheckBox
@@ -205,7 +205,7 @@ Partial Class Setari_Form
         Me.GroupBox11.SuspendLayout()
         Me.GroupBox12.SuspendLayout()
         Me.SyncTabPage.SuspendLayout()
-        Me.FtpOptionsGroupBox.SuspendLayout()
+        Me.SyncMarginGroupBox.SuspendLayout()
         Me.SyncExcludeGroupBox.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -1721,7 +1721,7 @@ Partial Class Setari_Form
         'SyncTabPage
         '
         Me.SyncTabPage.BackColor = System.Drawing.SystemColors.Window
-        Me.SyncTabPage.Controls.Add(Me.FtpOptionsGroupBox)
+        Me.SyncTabPage.Controls.Add(Me.SyncMarginGroupBox)
         Me.SyncTabPage.Controls.Add(Me.SyncExcludeGroupBox)
         Me.SyncTabPage.Location = New System.Drawing.Point(4, 22)
         Me.SyncTabPage.Name = StringTable.LookupString(382302089)
@@ -1729,17 +1729,17 @@ Partial Class Setari_Form
         Me.SyncTabPage.TabIndex = 8
         Me.SyncTabPage.Text = StringTable.LookupString(382275038)
         '
-        'FtpOptionsGroupBox
+        'SyncMarginGroupBox
         '
-        Me.FtpOptionsGroupBox.Controls.Add(Me.SyncMarginTextBox)
-        Me.FtpOptionsGroupBox.Controls.Add(Me.FtpIdentityLabel)
-        Me.FtpOptionsGroupBox.Controls.Add(Me.MailLabel)
-        Me.FtpOptionsGroupBox.Location = New System.Drawing.Point(8, 146)
-        Me.FtpOptionsGroupBox.Name = StringTable.LookupString(382302106)
-        Me.FtpOptionsGroupBox.Size = New System.Drawing.Size(378, 76)
-        Me.FtpOptionsGroupBox.TabIndex = 8
-        Me.FtpOptionsGroupBox.TabStop = False
-        Me.FtpOptionsGroupBox.Text = StringTable.LookupString(382303613)
+        Me.SyncMarginGroupBox.Controls.Add(Me.SyncMarginTextBox)
+        Me.SyncMarginGroupBox.Controls.Add(Me.SyncMarginUnitLabel)
+        Me.SyncMarginGroupBox.Controls.Add(Me.SyncMarginLabel)
+        Me.SyncMarginGroupBox.Location = New System.Drawing.Point(8, 146)
+        Me.SyncMarginGroupBox.Name = StringTable.LookupString(382302106)
+        Me.SyncMarginGroupBox.Size = New System.Drawing.Size(378, 76)
+        Me.SyncMarginGroupBox.TabIndex = 8
+        Me.SyncMarginGroupBox.TabStop = False
+        Me.SyncMarginGroupBox.Text = StringTable.LookupString(382303613)
         '
         'SyncMarginTextBox
         '
@@ -1748,23 +1748,23 @@ Partial Class Setari_Form
         Me.SyncMarginTextBox.Size = New System.Drawing.Size(100, 20)
         Me.SyncMarginTextBox.TabIndex = 3
         '
-        'FtpIdentityLabel
+        'SyncMarginUnitLabel
         '
-        Me.FtpIdentityLabel.AutoSize = True
-        Me.FtpIdentityLabel.Location = New System.Drawing.Point(242, 35)
-        Me.FtpIdentityLabel.Name = StringTable.LookupString(382302165)
-        Me.FtpIdentityLabel.Size = New System.Drawing.Size(35, 13)
-        Me.FtpIdentityLabel.TabIndex = 2
-        Me.FtpIdentityLabel.Text = StringTable.LookupString(382303921)
+        Me.SyncMarginUnitLabel.AutoSize = True
+        Me.SyncMarginUnitLabel.Location = New System.Drawing.Point(242, 35)
+        Me.SyncMarginUnitLabel.Name = StringTable.LookupString(382302165)
+        Me.SyncMarginUnitLabel.Size = New System.Drawing.Size(35, 13)
+        Me.SyncMarginUnitLabel.TabIndex = 2
+        Me.SyncMarginUnitLabel.Text = StringTable.LookupString(382303921)
         '
-        'MailLabel
+        'SyncMarginLabel
         '
-        Me.MailLabel.AutoSize = True
-        Me.MailLabel.Location = New System.Drawing.Point(10, 35)
-        Me.MailLabel.Name = StringTable.LookupString(382302171)
-        Me.MailLabel.Size = New System.Drawing.Size(132, 13)
-        Me.MailLabel.TabIndex = 0
-        Me.MailLabel.Text = StringTable.LookupString(382303946)
+        Me.SyncMarginLabel.AutoSize = True
+        Me.SyncMarginLabel.Location = New System.Drawing.Point(10, 35)
+        Me.SyncMarginLabel.Name = StringTable.LookupString(382302171)
+        Me.SyncMarginLabel.Size = New System.Drawing.Size(132, 13)
+        Me.SyncMarginLabel.TabIndex = 0
+        Me.SyncMarginLabel.Text = StringTable.LookupString(382303946)
         '
         'SyncExcludeGroupBox
         '
@@ -1898,8 +1898,8 @@ Partial Class Setari_Form
         Me.GroupBox12.ResumeLayout(False)
         Me.GroupBox12.PerformLayout()
         Me.SyncTabPage.ResumeLayout(False)
-        Me.FtpOptionsGroupBox.ResumeLayout(False)
-        Me.FtpOptionsGroupBox.PerformLayout()
+        Me.SyncMarginGroupBox.ResumeLayout(False)
+        Me.SyncMarginGroupBox.PerformLayout()
         Me.SyncExcludeGroupBox.ResumeLayout(False)
         Me.SyncExcludeGroupBox.PerformLayout()
         Me.ResumeLayout(False)
@@ -2051,10 +2051,10 @@ Partial Class Setari_Form
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents TextBox02 As System.Windows.Forms.TextBox
     Friend WithEvents SyncTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents FtpOptionsGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents SyncMarginGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents SyncMarginTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents FtpIdentityLabel As System.Windows.Forms.Label
-    Friend WithEvents MailLabel As System.Windows.Forms.Label
+    Friend WithEvents SyncMarginUnitLabel As System.Windows.Forms.Label
+    Friend WithEvents SyncMarginLabel As System.Windows.Forms.Label
     Friend WithEvents SyncExcludeGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents SyncExcludeReadOnlyCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents SyncExcludeSystemCheckBox As System.Windows.Forms.CheckBox
