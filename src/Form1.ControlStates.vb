@@ -31,7 +31,7 @@ Partial Public Class Form1
                 MenuItem29.Enabled = False
 
                 ' With no jobs, every status bar part is hidden, including the progress bar.
-                GetStatusLabel.Visible = False
+                ElapsedStatusLabel.Visible = False
                 StatusLabel5.Visible = False
                 ProgressBar1.Visible = False
                 StatusLabel4.Visible = False
@@ -59,7 +59,7 @@ Partial Public Class Form1
                 Label1.Enabled = False
                 MenuItem29.Enabled = False
 
-                GetStatusLabel.Visible = True
+                ElapsedStatusLabel.Visible = True
                 StatusLabel5.Visible = True
                 ProgressBar1.Visible = True
 
@@ -106,7 +106,7 @@ Partial Public Class Form1
                     StatusLabel2.Text = String.Empty
                     StatusLabel6.Text = String.Empty
 
-                    GetStatusLabel.Visible = False
+                    ElapsedStatusLabel.Visible = False
                     StatusLabel5.Visible = False
                     ProgressBar1.Visible = False
                     StatusLabel4.Visible = False
@@ -135,7 +135,7 @@ Partial Public Class Form1
                     ProgressBar1.Style = ProgressBarStyle.Marquee
                     StatusLabel2.Text = StringTable.LookupString(382288461)
 
-                    GetStatusLabel.Visible = True
+                    ElapsedStatusLabel.Visible = True
                     StatusLabel5.Visible = True
                     ProgressBar1.Visible = True
                     StatusLabel4.Visible = True
@@ -170,7 +170,7 @@ Partial Public Class Form1
         End Try
     End Sub
     ''' <summary>
-    ''' Hides the progress parts for the mail step. GetStatusLabel and StatusLabel2 keep their
+    ''' Hides the progress parts for the mail step. ElapsedStatusLabel and StatusLabel2 keep their
     ''' visibility, and only StatusLabel2's text changes.
     ''' </summary>
     Public Sub controale_statusbar_mail()

@@ -71,7 +71,7 @@ Partial Class Form1
         Me.MenuItem28 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuItem33 = New System.Windows.Forms.ToolStripMenuItem()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.GetStatusTextBox = New System.Windows.Forms.TextBox()
+        Me.HelpTextBox = New System.Windows.Forms.TextBox()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.GetContentPanel = New System.Windows.Forms.Panel()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
@@ -88,7 +88,7 @@ Partial Class Form1
         Me.ProgressBar1 = New System.Windows.Forms.ToolStripProgressBar()
         Me.StatusLabel4 = New System.Windows.Forms.ToolStripStatusLabel()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
-        Me.GetStatusLabel = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ElapsedStatusLabel = New System.Windows.Forms.ToolStripStatusLabel()
         Me.StatusLabel5 = New System.Windows.Forms.ToolStripStatusLabel()
         Me.StatusLabel6 = New System.Windows.Forms.ToolStripStatusLabel()
         Me.ListView2 = New System.Windows.Forms.ListView()
@@ -103,14 +103,14 @@ Partial Class Form1
         Me.RefreshDrivesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetIconImageList = New System.Windows.Forms.ImageList(Me._components)
         Me.TextBox1 = New System.Windows.Forms.TextBox()
-        Me.GetTrayContextMenu = New System.Windows.Forms.ContextMenuStrip(Me._components)
+        Me.MessagesContextMenu = New System.Windows.Forms.ContextMenuStrip(Me._components)
         Me.ClearMessagesMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ElapsedTimer = New System.Windows.Forms.Timer(Me._components)
         Me.CountdownTimer = New System.Windows.Forms.Timer(Me._components)
         Me.GetMainTabControl = New System.Windows.Forms.TabControl()
         Me.SetSettingsTabPage = New System.Windows.Forms.TabPage()
-        Me.GetInfoLabel = New System.Windows.Forms.Label()
-        Me.GetHintLabel = New System.Windows.Forms.Label()
+        Me.ShutdownLabel = New System.Windows.Forms.Label()
+        Me.AutoStartLabel = New System.Windows.Forms.Label()
         Me.GetWebsiteLinkLabel = New System.Windows.Forms.LinkLabel()
         Me.MainMenu.SuspendLayout()
         Me.ToolStrip1.SuspendLayout()
@@ -121,7 +121,7 @@ Partial Class Form1
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.StatusStrip1.SuspendLayout()
         Me.GetListContextMenu.SuspendLayout()
-        Me.GetTrayContextMenu.SuspendLayout()
+        Me.MessagesContextMenu.SuspendLayout()
         Me.GetMainTabControl.SuspendLayout()
         Me.SetSettingsTabPage.SuspendLayout()
         Me.SuspendLayout()
@@ -619,27 +619,27 @@ Partial Class Form1
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Panel1.BackColor = System.Drawing.SystemColors.ActiveCaptionText
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Panel1.Controls.Add(Me.GetStatusTextBox)
+        Me.Panel1.Controls.Add(Me.HelpTextBox)
         Me.Panel1.Location = New System.Drawing.Point(131, 11)
         Me.Panel1.Name = StringTable.LookupString(382276871)
         Me.Panel1.Size = New System.Drawing.Size(829, 71)
         Me.Panel1.TabIndex = 36
         '
-        'GetStatusTextBox
+        'HelpTextBox
         '
-        Me.GetStatusTextBox.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.HelpTextBox.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.GetStatusTextBox.BackColor = System.Drawing.Color.RoyalBlue
-        Me.GetStatusTextBox.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.GetStatusTextBox.Font = New System.Drawing.Font(StringTable.LookupString(382276874), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GetStatusTextBox.Location = New System.Drawing.Point(0, 0)
-        Me.GetStatusTextBox.Multiline = True
-        Me.GetStatusTextBox.Name = StringTable.LookupString(382276911)
-        Me.GetStatusTextBox.ReadOnly = True
-        Me.GetStatusTextBox.Size = New System.Drawing.Size(825, 67)
-        Me.GetStatusTextBox.TabIndex = 0
-        Me.GetStatusTextBox.TabStop = False
-        Me.GetStatusTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.HelpTextBox.BackColor = System.Drawing.Color.RoyalBlue
+        Me.HelpTextBox.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.HelpTextBox.Font = New System.Drawing.Font(StringTable.LookupString(382276874), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.HelpTextBox.Location = New System.Drawing.Point(0, 0)
+        Me.HelpTextBox.Multiline = True
+        Me.HelpTextBox.Name = StringTable.LookupString(382276911)
+        Me.HelpTextBox.ReadOnly = True
+        Me.HelpTextBox.Size = New System.Drawing.Size(825, 67)
+        Me.HelpTextBox.TabIndex = 0
+        Me.HelpTextBox.TabStop = False
+        Me.HelpTextBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'GroupBox1
         '
@@ -776,20 +776,20 @@ Partial Class Form1
         'StatusStrip1
         '
         Me.StatusStrip1.BackColor = System.Drawing.SystemColors.ControlLight
-        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusLabel1, Me.GetStatusLabel, Me.StatusLabel5, Me.StatusLabel3, Me.StatusLabel6, Me.ProgressBar1, Me.StatusLabel4, Me.StatusLabel2})
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusLabel1, Me.ElapsedStatusLabel, Me.StatusLabel5, Me.StatusLabel3, Me.StatusLabel6, Me.ProgressBar1, Me.StatusLabel4, Me.StatusLabel2})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 447)
         Me.StatusStrip1.Name = StringTable.LookupString(382277454)
         Me.StatusStrip1.Size = New System.Drawing.Size(1092, 25)
         Me.StatusStrip1.TabIndex = 24
         Me.StatusStrip1.Text = StringTable.LookupString(382277454)
         '
-        'GetStatusLabel
+        'ElapsedStatusLabel
         '
-        Me.GetStatusLabel.AutoSize = False
-        Me.GetStatusLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
-        Me.GetStatusLabel.Name = StringTable.LookupString(382277467)
-        Me.GetStatusLabel.Size = New System.Drawing.Size(62, 20)
-        Me.GetStatusLabel.Text = StringTable.LookupString(382275718)
+        Me.ElapsedStatusLabel.AutoSize = False
+        Me.ElapsedStatusLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
+        Me.ElapsedStatusLabel.Name = StringTable.LookupString(382277467)
+        Me.ElapsedStatusLabel.Size = New System.Drawing.Size(62, 20)
+        Me.ElapsedStatusLabel.Text = StringTable.LookupString(382275718)
         '
         'StatusLabel5
         '
@@ -885,7 +885,7 @@ Partial Class Form1
         Me.TextBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox1.BackColor = System.Drawing.SystemColors.ControlLight
-        Me.TextBox1.ContextMenuStrip = Me.GetTrayContextMenu
+        Me.TextBox1.ContextMenuStrip = Me.MessagesContextMenu
         Me.TextBox1.ForeColor = System.Drawing.Color.Black
         Me.TextBox1.Location = New System.Drawing.Point(0, 0)
         Me.TextBox1.Multiline = True
@@ -896,11 +896,11 @@ Partial Class Form1
         Me.TextBox1.TabIndex = 35
         Me.TextBox1.WordWrap = False
         '
-        'GetTrayContextMenu
+        'MessagesContextMenu
         '
-        Me.GetTrayContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ClearMessagesMenuItem})
-        Me.GetTrayContextMenu.Name = StringTable.LookupString(382276235)
-        Me.GetTrayContextMenu.Size = New System.Drawing.Size(108, 26)
+        Me.MessagesContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ClearMessagesMenuItem})
+        Me.MessagesContextMenu.Name = StringTable.LookupString(382276235)
+        Me.MessagesContextMenu.Size = New System.Drawing.Size(108, 26)
         '
         'ClearMessagesMenuItem
         '
@@ -939,27 +939,27 @@ Partial Class Form1
         Me.SetSettingsTabPage.TabIndex = 1
         Me.SetSettingsTabPage.Text = StringTable.LookupString(382276323)
         '
-        'GetInfoLabel
+        'ShutdownLabel
         '
-        Me.GetInfoLabel.AutoSize = True
-        Me.GetInfoLabel.Font = New System.Drawing.Font(StringTable.LookupString(382276874), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GetInfoLabel.Location = New System.Drawing.Point(742, 81)
-        Me.GetInfoLabel.Name = StringTable.LookupString(382276109)
-        Me.GetInfoLabel.Size = New System.Drawing.Size(349, 13)
-        Me.GetInfoLabel.TabIndex = 37
-        Me.GetInfoLabel.Text = StringTable.LookupString(382276140)
-        Me.GetInfoLabel.Visible = False
+        Me.ShutdownLabel.AutoSize = True
+        Me.ShutdownLabel.Font = New System.Drawing.Font(StringTable.LookupString(382276874), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ShutdownLabel.Location = New System.Drawing.Point(742, 81)
+        Me.ShutdownLabel.Name = StringTable.LookupString(382276109)
+        Me.ShutdownLabel.Size = New System.Drawing.Size(349, 13)
+        Me.ShutdownLabel.TabIndex = 37
+        Me.ShutdownLabel.Text = StringTable.LookupString(382276140)
+        Me.ShutdownLabel.Visible = False
         '
-        'GetHintLabel
+        'AutoStartLabel
         '
-        Me.GetHintLabel.AutoSize = True
-        Me.GetHintLabel.Font = New System.Drawing.Font(StringTable.LookupString(382276874), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GetHintLabel.Location = New System.Drawing.Point(99, 81)
-        Me.GetHintLabel.Name = StringTable.LookupString(382276203)
-        Me.GetHintLabel.Size = New System.Drawing.Size(291, 13)
-        Me.GetHintLabel.TabIndex = 38
-        Me.GetHintLabel.Text = StringTable.LookupString(382276494)
-        Me.GetHintLabel.Visible = False
+        Me.AutoStartLabel.AutoSize = True
+        Me.AutoStartLabel.Font = New System.Drawing.Font(StringTable.LookupString(382276874), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.AutoStartLabel.Location = New System.Drawing.Point(99, 81)
+        Me.AutoStartLabel.Name = StringTable.LookupString(382276203)
+        Me.AutoStartLabel.Size = New System.Drawing.Size(291, 13)
+        Me.AutoStartLabel.TabIndex = 38
+        Me.AutoStartLabel.Text = StringTable.LookupString(382276494)
+        Me.AutoStartLabel.Visible = False
         '
         'GetWebsiteLinkLabel
         '
@@ -980,7 +980,7 @@ Partial Class Form1
         Me.BackColor = System.Drawing.SystemColors.ControlLight
         Me.ClientSize = New System.Drawing.Size(1092, 472)
         Me.Controls.Add(Me.GetWebsiteLinkLabel)
-        Me.Controls.Add(Me.GetInfoLabel)
+        Me.Controls.Add(Me.ShutdownLabel)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.CheckBox1)
         Me.Controls.Add(Me.CheckBox2)
@@ -988,7 +988,7 @@ Partial Class Form1
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.MainMenu)
         Me.Controls.Add(Me.ListView1)
-        Me.Controls.Add(Me.GetHintLabel)
+        Me.Controls.Add(Me.AutoStartLabel)
         Me.Controls.Add(Me.GetMainTabControl)
         Me.Icon = CType(resources.GetObject(StringTable.LookupString(382276365)), System.Drawing.Icon)
         Me.KeyPreview = True
@@ -1010,7 +1010,7 @@ Partial Class Form1
         Me.StatusStrip1.ResumeLayout(False)
         Me.StatusStrip1.PerformLayout()
         Me.GetListContextMenu.ResumeLayout(False)
-        Me.GetTrayContextMenu.ResumeLayout(False)
+        Me.MessagesContextMenu.ResumeLayout(False)
         Me.GetMainTabControl.ResumeLayout(False)
         Me.SetSettingsTabPage.ResumeLayout(False)
         Me.SetSettingsTabPage.PerformLayout()

@@ -65,7 +65,7 @@ Partial Public Class Form1
             MessageBox.Show(StringTable.LookupString(382281356), StringTable.LookupString(382274759), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         ' Set on every path, including the two warnings.
-        GetStatusTextBox.Text = StringTable.LookupString(382281417)
+        HelpTextBox.Text = StringTable.LookupString(382281417)
     End Sub
 
     Private Sub DeschideFoderToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles MenuItem31.Click
@@ -108,7 +108,7 @@ Partial Public Class Form1
         End Try
     End Sub
     Private Sub SetariBackupToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles BackupSettingsMenuItem.Click
-        GetStatusTextBox.Text = StringTable.LookupString(382281573)
+        HelpTextBox.Text = StringTable.LookupString(382281573)
         Dim backup_selectat As Backup
         Dim index As Integer = ListView1.SelectedItems.Count() - 1
         backup_selectat = DirectCast(ListView1.SelectedItems(index).Tag, Backup)
@@ -192,14 +192,14 @@ Partial Public Class Form1
 
     Private Sub OnRefreshDrivesClicked(sender As Object, e As EventArgs) Handles RefreshDrivesMenuItem.Click
         StartDriveListRefresh()
-        GetStatusTextBox.Text = StringTable.LookupString(382280358)
+        HelpTextBox.Text = StringTable.LookupString(382280358)
     End Sub
     Private Sub OnClearMessagesClicked(sender As Object, e As EventArgs) Handles ClearMessagesMenuItem.Click
         TextBox1.Clear()
     End Sub
 
     Private Sub OnDriveDoubleClick(sender As Object, e As EventArgs) Handles ListView2.DoubleClick
-        GetStatusTextBox.Text = StringTable.LookupString(382280198)
+        HelpTextBox.Text = StringTable.LookupString(382280198)
         salt_la_Folder_sau_Fisier(ListView2.SelectedItems(0).Text)
         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382280292) & ListView2.SelectedItems(0).Text, 3)
 
@@ -207,7 +207,7 @@ Partial Public Class Form1
 
     Private Sub CheckBox2_Click(sender As Object, e As EventArgs) Handles CheckBox2.Click
         Try
-            GetStatusTextBox.Text = StringTable.LookupString(382280588)
+            HelpTextBox.Text = StringTable.LookupString(382280588)
             If CheckBox2.Checked = True Then
                 mesaj_status_bar(StringTable.LookupString(382286898), 3)
             Else
@@ -222,7 +222,7 @@ Partial Public Class Form1
     Private Sub OnCheckAllClick(sender As Object, e As EventArgs) Handles CheckBox1.Click
 
         Try
-            GetStatusTextBox.Text = StringTable.LookupString(382287287)
+            HelpTextBox.Text = StringTable.LookupString(382287287)
             If ListView1.Items.Count() <> 0 Then
                 If CheckBox1.Checked = True Then
                     Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), StringTable.LookupString(382287396), 3)
@@ -308,15 +308,15 @@ Partial Public Class Form1
         Me.Text = StringTable.LookupString(382276384)
 
         If My.Settings.inchide_calculatorul = True Then
-            GetInfoLabel.Visible = True
+            ShutdownLabel.Visible = True
         Else
-            GetInfoLabel.Visible = False
+            ShutdownLabel.Visible = False
         End If
 
         If My.Settings.aplicatie_porneste_Automat = True Then
-            GetHintLabel.Visible = True
+            AutoStartLabel.Visible = True
         Else
-            GetHintLabel.Visible = False
+            AutoStartLabel.Visible = False
         End If
 
         Try
@@ -426,21 +426,21 @@ Partial Public Class Form1
 
         Select Case BackupTypeComboBox.SelectedIndex
             Case 0
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286513)
+                HelpTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286513)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
                 MenuItem12.Enabled = True
                 CheckBox2.Enabled = True
             Case 1
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286438)
+                HelpTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286438)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
                 MenuItem12.Enabled = True
                 CheckBox2.Enabled = True
             Case 2
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286609)
+                HelpTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382286609)
                 MenuItem15.Enabled = True
                 MenuItem17.Enabled = True
                 MenuItem16.Enabled = True
@@ -448,7 +448,7 @@ Partial Public Class Form1
                 CheckBox2.Enabled = True
             ' Profile 3 turns off these menu items and CheckBox2; profiles 0 to 2 turn them on.
             Case 3
-                GetStatusTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382285041)
+                HelpTextBox.Text = StringTable.LookupString(382286472) & BackupTypeComboBox.SelectedItem.ToString() & StringTable.LookupString(382285041)
                 MenuItem15.Enabled = False
                 MenuItem17.Enabled = False
                 MenuItem16.Enabled = False
@@ -515,7 +515,7 @@ Partial Public Class Form1
             ' passed through CInt and the same format string. The timer stops itself once no
             ' backup is active.
             info_interval = data_timp_noua.GetInterval(data_ora_pornire_backup, Now)
-            GetStatusLabel.Text = CInt(info_interval.Hours).ToString(StringTable.LookupString(382285293)) &
+            ElapsedStatusLabel.Text = CInt(info_interval.Hours).ToString(StringTable.LookupString(382285293)) &
             StringTable.LookupString(382285300) & CInt(info_interval.minute).ToString(StringTable.LookupString(382285293)) & StringTable.LookupString(382285300) & CInt(info_interval.secunde).ToString(StringTable.LookupString(382285293))
         Else
             ElapsedTimer.Stop()
@@ -528,8 +528,8 @@ Partial Public Class Form1
     Private Sub StartElapsedTimer()
         ' Start time of the duration timer; the countdown measures from its own start time.
         data_ora_pornire_backup = Now()
-        GetStatusLabel.Text = StringTable.LookupString(382275718)
-        GetStatusLabel.Image = ImageList1.Images(14)
+        ElapsedStatusLabel.Text = StringTable.LookupString(382275718)
+        ElapsedStatusLabel.Image = ImageList1.Images(14)
         ElapsedTimer.Start()
 
     End Sub
@@ -594,16 +594,16 @@ Partial Public Class Form1
     End Sub
 
     Private Sub status_StatusBar_pauza_unui_backup(sender As Object, e As EventArgs)
-        GetStatusTextBox.Text = StringTable.LookupString(382285488)
+        HelpTextBox.Text = StringTable.LookupString(382285488)
 
     End Sub
 
     Private Sub Button7_Click(sender As Object, e As EventArgs)
-        GetStatusTextBox.Text = StringTable.LookupString(382285412)
+        HelpTextBox.Text = StringTable.LookupString(382285412)
     End Sub
 
     Private Sub Button10_Click(sender As Object, e As EventArgs)
-        GetStatusTextBox.Text = StringTable.LookupString(382285582)
+        HelpTextBox.Text = StringTable.LookupString(382285582)
     End Sub
 
     ''' <summary>

@@ -281,7 +281,7 @@ Partial Public Class Form1
             End If
 
             If Me.ListView1.Items.Count = 1 Then
-                Me.GetStatusTextBox().Text = StringTable.LookupString(382290240)
+                Me.HelpTextBox().Text = StringTable.LookupString(382290240)
             End If
 
             Me.controale_activare_dezactivare()

@@ -28,7 +28,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnClearListClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem14.Click
-        GetStatusTextBox.Text = StringTable.LookupString(382276445)
+        HelpTextBox.Text = StringTable.LookupString(382276445)
         If MessageBox.Show(StringTable.LookupString(382282938), StringTable.LookupString(382274759), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             ' Any background thread is aborted before the list is cleared and the emptied list
             ' is saved.
@@ -53,7 +53,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnStartBackupsClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem7.Click, SplitButton2.ButtonClick
-        GetStatusTextBox.Text = StringTable.LookupString(382282876)
+        HelpTextBox.Text = StringTable.LookupString(382282876)
         ' RunBackup runs with this flag set. OnStartUndatedBackupsClicked makes the same call with it
         ' cleared.
         _autoStartTriggered = True
@@ -69,7 +69,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnSettingsClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem6.Click
-        GetStatusTextBox.Text = StringTable.LookupString(382283134)
+        HelpTextBox.Text = StringTable.LookupString(382283134)
         Dim settingsForm As Setari_Form
         Dim parameters As New Backup.Parametrii()
         parameters.lista_unitati_mapate = setari_backup_general.lista_unitati_mapate
@@ -118,7 +118,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SetStatusBusy()
-        GetStatusTextBox.Text = StringTable.LookupString(382283757)
+        HelpTextBox.Text = StringTable.LookupString(382283757)
     End Sub
 
     Private Sub OnAddFileClicked(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem17.Click
@@ -187,7 +187,7 @@ Partial Public Class Form1
                         _isRunning = False
                         BackupThread.Abort()
                         StopButton.Enabled = False
-                        GetStatusLabel.Image = ImageList1.Images(15)
+                        ElapsedStatusLabel.Image = ImageList1.Images(15)
                         _statusText = StringTable.LookupString(382281991)
                         Me.Invoke(New StatusBarHandler(AddressOf mesaj_status_bar), New Object() {_statusText, 3})
                         ' This holds the stopped message on the status bar before the controls
@@ -214,7 +214,7 @@ Partial Public Class Form1
                 _simulationThread.Abort()
                 Me.UseWaitCursor = False
                 StopButton.Enabled = False
-                GetStatusLabel.Image = ImageList1.Images(15)
+                ElapsedStatusLabel.Image = ImageList1.Images(15)
                 _statusText = StringTable.LookupString(382282258)
                 mesaj_status_bar(_statusText, 3)
                 Delay(4)

@@ -244,7 +244,7 @@ Partial Public Class Form1
 
             Me.Show()
             Me.Focus()
-            GetStatusTextBox().ForeColor = Color.White
+            HelpTextBox().ForeColor = Color.White
             MenuItem3.Text = StringTable.LookupString(382271977)
 
             ' A background thread does not keep the process alive after the form closes.

@@ -114,9 +114,9 @@ Partial Public Class Form1
     Friend WithEvents GetListContextMenu As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents RefreshDrivesMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuItem28 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GetTrayContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MessagesContextMenu As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents ClearMessagesMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GetStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ElapsedStatusLabel As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
     ''' A Windows Forms Timer raises Tick on the UI thread, so its handler can update the status
     ''' labels directly.
@@ -131,7 +131,7 @@ Partial Public Class Form1
     Friend WithEvents CountdownTimer As System.Windows.Forms.Timer
     Friend WithEvents StopButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents BackupTypeComboBox As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents GetStatusTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents HelpTextBox As System.Windows.Forms.TextBox
     Friend WithEvents StopSourceInfoMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetMainTabControl As System.Windows.Forms.TabControl
     Friend WithEvents SetSettingsTabPage As System.Windows.Forms.TabPage
@@ -139,10 +139,10 @@ Partial Public Class Form1
     Friend WithEvents RegisterMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetVersionLabel As System.Windows.Forms.ToolStripLabel
     Friend WithEvents SchedulerMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GetInfoLabel As System.Windows.Forms.Label
+    Friend WithEvents ShutdownLabel As System.Windows.Forms.Label
     Friend WithEvents MapNetworkDriveMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ComputerCodeMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GetHintLabel As System.Windows.Forms.Label
+    Friend WithEvents AutoStartLabel As System.Windows.Forms.Label
     Friend WithEvents GetOptionsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GetMenuSeparator As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents GetWebsiteLinkLabel As System.Windows.Forms.LinkLabel

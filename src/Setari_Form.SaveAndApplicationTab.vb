@@ -291,9 +291,9 @@ Partial Public Class Setari_Form
         Me.Button01.Enabled = False
         ' Form1's hint label is shown only when auto-start is on in the settings just saved.
         If My.Settings.aplicatie_porneste_Automat = True Then
-            Form1.GetHintLabel.Visible = True
+            Form1.AutoStartLabel.Visible = True
         Else
-            Form1.GetHintLabel.Visible = False
+            Form1.AutoStartLabel.Visible = False
         End If
         Me.Close()
     End Sub

@@ -520,15 +520,15 @@ Public Class programator_Form
             ' aplicatie_porneste_Automat is set only by an automatic save; a manual save leaves it
             ' as it was.
             If My.Settings.inchide_calculatorul Then
-                My.Forms.Form1.GetInfoLabel.Visible = True
+                My.Forms.Form1.ShutdownLabel.Visible = True
             Else
-                My.Forms.Form1.GetInfoLabel.Visible = False
+                My.Forms.Form1.ShutdownLabel.Visible = False
             End If
 
             If My.Settings.aplicatie_porneste_Automat Then
-                My.Forms.Form1.GetHintLabel.Visible = True
+                My.Forms.Form1.AutoStartLabel.Visible = True
             Else
-                My.Forms.Form1.GetHintLabel.Visible = False
+                My.Forms.Form1.AutoStartLabel.Visible = False
             End If
 
             Me.Close()

@@ -711,7 +711,7 @@ Public Class Form1Tests
         Dim f As TestForm1 = Start(root)
         SetField(f, "_isRunning", True)
         CallPrivate(f, "StartElapsedTimer")
-        Dim ceas As ToolStripItem = Item(f, "GetStatusLabel")
+        Dim ceas As ToolStripItem = Item(f, "ElapsedStatusLabel")
         Dim inceput As String = ceas.Text
         Assert.True(PumpUntil(Function() ceas.Text <> inceput, 5000))
         SetField(f, "_isRunning", False)
